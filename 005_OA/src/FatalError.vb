@@ -1,0 +1,3 @@
+Partial Class FatalError
+
+End Class
