@@ -390,10 +390,9 @@ Public Class FormTechSupport
   End Sub
 
   Friend Function CreateRedemptionInst(ByVal progId As String) As Object
-    Dim t As Type = Type.GetTypeFromProgID(progId)
+    Dim o As Object = CreateObject(progId)
     ' If the ProgID is not registered, GetTypeFromProgID returns Nothing and CreateInstance
     ' throws.
-    Dim o As Object = Activator.CreateInstance(t)
     Return o
   End Function
 

@@ -72,7 +72,8 @@ Public Class AddOnPrograms
 
     Public Sub New()
         Dim addOnPath As String = My.Application.Info.DirectoryPath & "/" & My.Settings.AddOnDirectory
-        programs = Directory.GetFiles(addOnPath, "*.xml")
+        ' A missing add-on folder gives no programs (Count 0) instead of failing the type's initializer.
+        programs = If(Directory.Exists(addOnPath), Directory.GetFiles(addOnPath, "*.xml"), New String() {})
         ' This only logs, and Count is then 0.
         If IsNothing(programs) Or programs.Length = 0 Then
             My.Application.Log.WriteEntry("AOP: AON: 0", _

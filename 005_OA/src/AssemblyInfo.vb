@@ -5,8 +5,8 @@ Imports System.Runtime.InteropServices
 
 <Assembly: AssemblyTitle("OA")> 
 <Assembly: AssemblyDescription("Online Associate")> 
-<Assembly: AssemblyCompany("Sample Media Inc.")> 
-<Assembly: AssemblyProduct("OA")> 
+<Assembly: AssemblyCompany("TelmeVio")> 
+<Assembly: AssemblyProduct("Associate")> 
 <Assembly: AssemblyCopyright("Galdetor")> 
 <Assembly: AssemblyTrademark("")> 
 <Assembly: CLSCompliant(True)> 

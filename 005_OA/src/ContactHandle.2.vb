@@ -400,7 +400,6 @@ Partial Friend Class ContactHandle
     End Function
 
 
-    Private Delegate Sub SafeSetWaitStateCallBack(ByVal enable As Boolean)
     Private Sub SafeSetWaitState(ByVal enable As Boolean)
         ' InvokeRequired required compares the thread ID of the 
         ' calling thread to the thread ID of the creating thread. 
@@ -415,7 +414,6 @@ Partial Friend Class ContactHandle
         End If
     End Sub
 
-    Private Delegate Sub SafeSetStatusCallBack(ByVal text As String, Optional ByVal urlAction As LinkActions = LinkActions.None)
     Private Sub SafeSetStatus(ByVal text As String, Optional ByVal urlAction As LinkActions = LinkActions.None)
         ' InvokeRequired required compares the thread ID of the 
         ' calling thread to the thread ID of the creating thread. 
@@ -426,6 +424,8 @@ Partial Friend Class ContactHandle
         Else
             ContactStatus.Text = text
             ContactStatus.ToolTipText = text
+            ContactStatus.IsLink = urlAction <> LinkActions.None
+            ContactStatus.Tag = urlAction
         End If
     End Sub
 

@@ -16,15 +16,15 @@ Partial Friend Class ContactHandle
     ''' These are untyped ArrayLists, so items come back as Object and need a cast wherever they are
     ''' used.
     ''' </summary>
-    Friend buttons As ArrayList
-    Friend textBoxes As ArrayList
-    Friend InfWait As IndefiniteWait
-    Friend fatalErr As FatalError
+    Friend buttons As New ArrayList
+    Friend textBoxes As New ArrayList
+    Friend InfWait As New IndefiniteWait
+    Friend fatalErr As New FatalError
 
     Private myResultCount As Integer
     Private myResult As Interop.Outlook.Search
     Private mySearchCompleteResults As Interop.Outlook.Results
-    Private myContact As OutlookContactAccess
+    Private myContact As New OutlookContactAccess
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

@@ -350,7 +350,7 @@ Class EmailSender
                     End If
             End Select
         End If
-        match = Text.RegularExpressions.Regex.Match(emailAddress, _
+        match = System.Text.RegularExpressions.Regex.Match(emailAddress, _
             "(?<user>[^@]+)@(?<domain>.+)", _
                     System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         username = match.Groups("user").Value

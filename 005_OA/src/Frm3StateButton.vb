@@ -26,6 +26,21 @@ Partial Class Frm3StateButton
         Me.SetCloseButton(bmp, transparencyColor)
     End Sub
 
+    ''' <summary>
+    ''' Takes the strip of three frames (each a third of its width) with transparencyColor made
+    ''' transparent; the button sits in the top right corner.
+    ''' </summary>
+    Public Sub SetCloseButton(ByVal bmp As Bitmap, ByVal transparencyColor As Color)
+        closeButtonBitmap = New Bitmap(bmp)
+        closeButtonBitmap.MakeTransparent(transparencyColor)
+        closeButtonRect = New Rectangle(ClientSize.Width - bmp.Width \ 3 - 4, 4, bmp.Width \ 3, bmp.Height)
+    End Sub
+
+    Protected Overrides Sub OnResize(ByVal e As System.EventArgs)
+        MyBase.OnResize(e)
+        closeButtonRect.X = ClientSize.Width - closeButtonRect.Width - 4
+    End Sub
+
     Protected Sub DrawCloseButton(ByVal g As Graphics)
         If IsNothing(closeButtonBitmap) Then Return
         Dim location As Point

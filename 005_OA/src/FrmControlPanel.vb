@@ -78,6 +78,7 @@ Partial Friend Class FrmControlPanel
         Me.SaveContactFolderButton.Title = "Pick one contact folder"
         Me.ContactFolderErrorProvider.SetIconAlignment(Me.SaveContactFolderButton, ErrorIconAlignment.MiddleRight)
         Me.ContactFolderErrorProvider.SetIconPadding(Me.SaveContactFolderButton, 2)
+        LoadTabPages(My.Settings.AddOnDirectory)
     End Sub
 
     Private Sub LoadTabPages(ByVal dir As String)

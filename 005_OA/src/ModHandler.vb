@@ -539,7 +539,7 @@ Friend Class OutlookContactAccess
     ''' <param name="id">Code of the property that will be exposed</param>
     ''' <value>The value of the property to set.</value>
     ''' ----------------------------------------------------------------
-    Default Property Index(ByVal id As String) As Object
+    Default Property Item(ByVal id As String) As Object
         Get
 
             Dim res As Object

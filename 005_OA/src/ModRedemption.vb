@@ -6,8 +6,7 @@ Imports System.Runtime.InteropServices
 Module ModRedemption
 
     Friend Function CreateRedemptionInst(ByVal progId As String) As Object
-        Dim t As Type = System.Type.GetTypeFromProgID(progId)
-        Return System.Activator.CreateInstance(t)
+        Return CreateObject(progId)
     End Function
 
     Friend Function GetConfig(ByVal outlookApp As Outlook.Application, ByVal appGuid As String, ByVal name As String) As String

@@ -1,0 +1,221 @@
+' Stand-in for Outlook's [NameSpace], MAPIFolder, Folders and Items (Interop.Outlook).
+Namespace Interop.Outlook
+    Public Class [NameSpace]
+        Public ReadOnly Property Application() As Application
+            Get
+                Return Outlook.Application.Primary
+            End Get
+        End Property
+        Public ReadOnly Property Session() As [NameSpace]
+            Get
+                Return Me
+            End Get
+        End Property
+        ''' <summary>The root folder of every store.</summary>
+        Public ReadOnly Property Folders() As Folders
+            Get
+                Return New Folders(MailboxFile.Roots, Nothing)
+            End Get
+        End Property
+        Public ReadOnly Property CurrentUser() As Recipient
+            Get
+                Return New Recipient(Environment.UserName)
+            End Get
+        End Property
+        Public Function GetDefaultFolder(ByVal folderType As OlDefaultFolders) As MAPIFolder
+            Return MailboxFile.DefaultFolder(folderType)
+        End Function
+        Public Function GetFolderFromID(ByVal entryIDFolder As String, Optional ByVal entryIDStore As Object = Nothing) As MAPIFolder
+            Dim f As MAPIFolder = MailboxFile.FindFolder(entryIDFolder)
+            If f Is Nothing Then Throw New Runtime.InteropServices.COMException("The folder " & entryIDFolder & " is not in the mailbox.")
+            Return f
+        End Function
+        Public Function GetItemFromID(ByVal entryIDItem As String, Optional ByVal entryIDStore As Object = Nothing) As Object
+            Dim i As OutlookItem = MailboxFile.FindItem(entryIDItem)
+            If i Is Nothing Then Throw New Runtime.InteropServices.COMException("The item " & entryIDItem & " is not in the mailbox.")
+            Return i
+        End Function
+        Public Sub Logon(Optional ByVal profile As Object = Nothing, Optional ByVal password As Object = Nothing, Optional ByVal showDialog As Object = Nothing, Optional ByVal newSession As Object = Nothing)
+        End Sub
+        Public Sub Logoff()
+        End Sub
+    End Class
+
+    ''' <summary>
+    ''' A folder. MapiProps is its property bag (keyed by tag as 8 hex digits, or any name) and
+    ''' HiddenItems its hidden (associated) items; both are kept in the mailbox file.
+    ''' </summary>
+    Public Class MAPIFolder
+        Private myParent As MAPIFolder
+        Friend ReadOnly FolderList As New List(Of MAPIFolder)
+        Friend ReadOnly ItemList As New List(Of OutlookItem)
+        Public ReadOnly HiddenItems As New List(Of OutlookItem)
+        Public ReadOnly MapiProps As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+        Friend DefaultKind As String
+
+        Friend Sub New(ByVal name As String, ByVal parent As MAPIFolder)
+            Me.Name = name
+            myParent = parent
+            EntryID = MailboxFile.NewId()
+            If parent IsNot Nothing Then StoreID = parent.StoreID : DefaultItemType = parent.DefaultItemType
+        End Sub
+
+        Public Property Name() As String
+        Public Property EntryID() As String
+        Public Property StoreID() As String
+        Public Property DefaultItemType() As OlItemType
+        Public Property Description() As String
+        ''' <summary>The parent folder; for a store's root folder, the session ([NameSpace]).</summary>
+        Public ReadOnly Property Parent() As Object
+            Get
+                If myParent Is Nothing Then Return MailboxFile.Session
+                Return myParent
+            End Get
+        End Property
+        Public ReadOnly Property Folders() As Folders
+            Get
+                Return New Folders(FolderList, Me)
+            End Get
+        End Property
+        Public ReadOnly Property Items() As Items
+            Get
+                Return New Items(Me)
+            End Get
+        End Property
+        Public ReadOnly Property FolderPath() As String
+            Get
+                Return If(myParent Is Nothing, "\\", myParent.FolderPath & "\") & Name
+            End Get
+        End Property
+        Public ReadOnly Property Application() As Application
+            Get
+                Return Outlook.Application.Primary
+            End Get
+        End Property
+        Public ReadOnly Property Session() As [NameSpace]
+            Get
+                Return MailboxFile.Session
+            End Get
+        End Property
+        Public ReadOnly Property MAPIOBJECT() As Object
+            Get
+                Return Me
+            End Get
+        End Property
+        Friend ReadOnly Property Root() As MAPIFolder
+            Get
+                Return If(myParent Is Nothing, Me, myParent.Root)
+            End Get
+        End Property
+        ''' <summary>A new hidden item of this folder (written to the file when saved).</summary>
+        Public Function AddHiddenItem(ByVal messageClass As String) As OutlookItem
+            Dim i As OutlookItem = OutlookItem.Create(messageClass)
+            i.Folder = Me
+            SyncLock MailboxFile.Lock
+                HiddenItems.Add(i)
+            End SyncLock
+            Return i
+        End Function
+        ''' <summary>Writes the mailbox file (after changes to MapiProps or HiddenItems).</summary>
+        Public Sub Save()
+            MailboxFile.Save()
+        End Sub
+    End Class
+
+    Public Class Folders
+        Implements IEnumerable
+        Private ReadOnly myList As List(Of MAPIFolder)
+        Private ReadOnly myParent As MAPIFolder
+        Friend Sub New(ByVal list As List(Of MAPIFolder), ByVal parent As MAPIFolder)
+            myList = list
+            myParent = parent
+        End Sub
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return myList.Count
+            End Get
+        End Property
+        ''' <summary>1-based index, or a folder name.</summary>
+        Default Public ReadOnly Property Item(ByVal index As Object) As MAPIFolder
+            Get
+                If TypeOf index Is String Then
+                    Dim f As MAPIFolder = myList.Find(Function(x) String.Equals(x.Name, CStr(index), StringComparison.OrdinalIgnoreCase))
+                    If f Is Nothing Then Throw New Runtime.InteropServices.COMException("No folder " & CStr(index))
+                    Return f
+                End If
+                Return myList(CInt(index) - 1)
+            End Get
+        End Property
+        Public ReadOnly Property Parent() As Object
+            Get
+                Return If(myParent, CObj(MailboxFile.Session))
+            End Get
+        End Property
+        Public Function Add(ByVal name As String, Optional ByVal type As Object = Nothing) As MAPIFolder
+            If myParent Is Nothing Then Throw New NotSupportedException("A store is added in the mailbox file.")
+            Dim f As New MAPIFolder(name, myParent)
+            If type IsNot Nothing Then f.DefaultItemType = If(CInt(type) = OlDefaultFolders.olFolderContacts, OlItemType.olContactItem, OlItemType.olMailItem)
+            SyncLock MailboxFile.Lock
+                myList.Add(f)
+            End SyncLock
+            MailboxFile.Save()
+            Return f
+        End Function
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            SyncLock MailboxFile.Lock
+                Return myList.ToArray.GetEnumerator
+            End SyncLock
+        End Function
+    End Class
+
+    Public Class Items
+        Implements IEnumerable
+        Private ReadOnly myFolder As MAPIFolder
+        Private myPosition As Integer
+        Friend Sub New(ByVal folder As MAPIFolder)
+            myFolder = folder
+        End Sub
+        Public ReadOnly Property Count() As Integer
+            Get
+                Return myFolder.ItemList.Count
+            End Get
+        End Property
+        ''' <summary>1-based index.</summary>
+        Default Public ReadOnly Property Item(ByVal index As Object) As Object
+            Get
+                Return myFolder.ItemList(CInt(index) - 1)
+            End Get
+        End Property
+        Public ReadOnly Property Parent() As Object
+            Get
+                Return myFolder
+            End Get
+        End Property
+        Public Function GetFirst() As Object
+            myPosition = 0
+            Return GetNext()
+        End Function
+        Public Function GetNext() As Object
+            myPosition += 1
+            If myPosition > Count Then Return Nothing
+            Return Item(myPosition)
+        End Function
+        ''' <summary>Creates a new unsaved item of the folder's type, filed here when saved.</summary>
+        Public Function Add(Optional ByVal type As Object = Nothing) As Object
+            Dim i As OutlookItem = OutlookItem.Create(If(myFolder.DefaultItemType = OlItemType.olContactItem, "IPM.Contact", "IPM.Note"))
+            i.Folder = myFolder
+            Return i
+        End Function
+        Public Sub Remove(ByVal index As Integer)
+            SyncLock MailboxFile.Lock
+                myFolder.ItemList.RemoveAt(index - 1)
+            End SyncLock
+            MailboxFile.Save()
+        End Sub
+        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            SyncLock MailboxFile.Lock
+                Return myFolder.ItemList.ToArray.GetEnumerator
+            End SyncLock
+        End Function
+    End Class
+End Namespace

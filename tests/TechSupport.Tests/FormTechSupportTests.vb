@@ -1,0 +1,119 @@
+' T1 and T2 through FormTechSupport, with a mailbox file, the registry values and a user folder of
+' their own (XDG_DATA_HOME); registry values are put back afterwards.
+Imports Microsoft.Win32
+Imports Outlook = Interop.Outlook
+
+Public Class FormTechSupportTests
+    Implements IDisposable
+
+    Private Const HKCU As String = "HKEY_CURRENT_USER\Software\TelmeVio\Associate"
+    Private Const HKLM As String = "HKEY_LOCAL_MACHINE\Software\TelmeVio\Associate"
+    Private ReadOnly myDir As String = Path.Combine(Path.GetTempPath(), "ts-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly mySaved As New List(Of Object())
+    Private ReadOnly myUser As String
+
+    Public Sub New()
+        Directory.CreateDirectory(myDir)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", myDir)
+        myUser = Path.Combine(myDir, "TelmeVio", "Associate")
+        Dim box As String = Path.Combine(myDir, "mailbox.xml")
+        File.WriteAllText(box, "<mailbox><folder name=""Mailbox""><folder name=""Inbox"" default=""Inbox""/><folder name=""Sent Mail"" default=""SentMail""/>" & _
+                          "<folder name=""Deleted Items"" default=""DeletedItems""/><folder name=""Drafts"" default=""Drafts""/></folder></mailbox>")
+        Outlook.MailboxFile.Open(box)
+        ' The install folder holds an OA.dll: any assembly with a file version serves.
+        Directory.CreateDirectory(Path.Combine(myDir, "install"))
+        File.Copy(GetType(Outlook.MailboxFile).Assembly.Location, Path.Combine(myDir, "install", "OA.dll"))
+        SetReg(HKCU, "Path", Path.Combine(myDir, "install"))
+        SetReg(HKLM, "FN", "Ada Lovelace")
+        SetReg(HKLM, "SN", "SN-1234")
+    End Sub
+
+    Private Sub SetReg(ByVal key As String, ByVal name As String, ByVal value As String)
+        mySaved.Add(New Object() {key, name, Registry.GetValue(key, name, Nothing)})
+        Registry.SetValue(key, name, value)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each s As Object() In mySaved
+            If s(2) IsNot Nothing Then
+                Registry.SetValue(CStr(s(0)), CStr(s(1)), s(2))
+            Else
+                Using k As RegistryKey = If(CStr(s(0)) = HKCU, Registry.CurrentUser, Registry.LocalMachine).OpenSubKey("Software\TelmeVio\Associate", True)
+                    k.DeleteValue(CStr(s(1)), False)
+                End Using
+            End If
+        Next
+        Directory.Delete(myDir, True)
+    End Sub
+
+    Private Shared Function Text(ByVal form As Form, ByVal name As String) As String
+        Return form.Controls.Find(name, True)(0).Text
+    End Function
+
+    ' Clicks Send For Help; a timer closes the message box it shows and keeps its text.
+    Private Shared Function SendAndAnswer(ByVal form As Form) As String
+        Dim shown As String = Nothing
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f IsNot form Then
+                                       Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       shown = If(fi Is Nothing, f.Text, CStr(fi.GetValue(f)))
+                                       f.Close()
+                                       t.Stop()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        form.Show()
+        CType(form.Controls.Find("SendButton", True)(0), Button).PerformClick()
+        t.Dispose()
+        Return shown
+    End Function
+
+    Private Function SentMail() As Outlook.Items
+        Return New Outlook.Application().Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderSentMail).Items
+    End Function
+
+    <Fact>
+    Public Sub T1_SystemInformationAndLog()
+        Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
+        File.WriteAllText(Path.Combine(myUser, "Logs", "Associate.log"), "one" & vbLf & vbLf & "two" & vbLf & vbLf & vbLf & "three" & vbLf)
+        Using form As New BelriNor.FormTechSupport
+            Dim info() As String = Text(form, "SystemInfoRichTextBox").Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
+            Dim version As String = Diagnostics.FileVersionInfo.GetVersionInfo(Path.Combine(myDir, "install", "OA.dll")).FileVersion
+            Assert.Equal(New String() {"Outlook " & New Outlook.Application().Version, "Outlook Associate " & version, "Ada Lovelace", "SN-1234", ""}, info.Take(5).ToArray)
+            Assert.Contains("Running Processes:", info)
+            Assert.Equal("one" & vbCrLf & "two" & vbCrLf & "three" & vbCrLf, Text(form, "LogTextBox").Replace(vbLf, vbCrLf).Replace(vbCr & vbCrLf, vbCrLf))
+        End Using
+        File.Delete(Path.Combine(myUser, "Logs", "Associate.log"))
+        Using form As New BelriNor.FormTechSupport
+            Assert.Equal("Log is empty", Text(form, "LogTextBox").Trim)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub T2_SendFilesTheMailOrAborts()
+        Using form As New BelriNor.FormTechSupport
+            Assert.Equal("Abort sending message", SendAndAnswer(form))
+            Assert.True(form.IsDisposed)
+        End Using
+        Assert.Equal(0, SentMail.Count)
+
+        Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
+        File.WriteAllText(Path.Combine(myUser, "settings.xml"), "<s/>")
+        File.WriteAllText(Path.Combine(myUser, "Logs", "Associate.log"), "line")
+        Using form As New BelriNor.FormTechSupport
+            form.Controls.Find("ProblemTextBox", True)(0).Text = "It hangs."
+            Assert.Equal("Message Sent", SendAndAnswer(form))
+        End Using
+        Outlook.MailboxFile.Open(Outlook.MailboxFile.Path)
+        Dim mail As Outlook.MailItem = CType(SentMail.Item(1), Outlook.MailItem)
+        Assert.Equal("support@helpdesk.example", mail.To)
+        Assert.Equal("Need Help OutlookAssociate", mail.Subject)
+        Assert.StartsWith("It hangs." & Environment.NewLine & Environment.NewLine & "***System Information***", mail.Body)
+        Assert.Matches("EC: (True|False)EE: (True|False)$", mail.Body)
+        Assert.Equal(New String() {"settings.xml", "Associate.log"}, mail.Attachments.Cast(Of Outlook.Attachment).Select(Function(a) a.FileName).ToArray)
+    End Sub
+End Class

@@ -1,0 +1,70 @@
+Imports Xunit
+
+' Runs the Uninstall form in a child process (this assembly's Probe), since the form reads
+' the process's own command line.
+Public Class UninstallTests
+    ' Closing the key writes it out, so that the child process reads the change.
+    Private Shared Sub SetVersion(ByVal version As String)
+        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\TelmeVio\Associate")
+            If version Is Nothing Then key.DeleteValue("Version", False) Else key.SetValue("Version", version)
+        End Using
+    End Sub
+
+    Private Shared Function RunProbe(ByVal args As String) As String
+        Dim exe As String = GetType(Probe).Assembly.Location
+        Dim info As New ProcessStartInfo("mono", """" & exe & """ " & args)
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        Using p As Process = Process.Start(info)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub NameAndVersionComeFromArgumentsAndRegistry()
+        SetVersion("2.1.0")
+        Dim found As String = RunProbe("Associate {0000-TEST}")
+        Assert.Contains("Title=Uninstall Associate" & vbLf, found)
+        Assert.Contains("Label=Associate Installed Version: 2.1.0" & vbLf, found)
+        Assert.Contains("Box=" & vbLf, found)
+
+        SetVersion(Nothing)
+        Assert.Contains("Label=Associate?" & vbLf, RunProbe("Associate {0000-TEST}"))
+
+        Assert.Contains("Box=Uninstall" & vbLf, RunProbe(""))
+    End Sub
+
+    <Fact>
+    Public Sub NoConfirmFlagStartsRemovalAtLoad()
+        SetVersion("2.1.0")
+        Dim found As String = RunProbe("Associate {0000-TEST} /NC")
+        SetVersion(Nothing)
+        Assert.Contains("Version=Older version 2.1.0 ..." & vbLf, found)
+        Assert.Contains("Page=TabPage3" & vbLf, found)
+    End Sub
+End Class
+
+' The child process: creates the form as Uninstall.exe does and prints what it shows.
+Public Module Probe
+    Public Sub Main()
+        Dim box As String = String.Empty
+        Dim closer As New Timer With {.Interval = 300}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms
+                                        box = f.Text : f.Close() : Exit For
+                                    Next
+                                End Sub
+        closer.Start()
+        Dim wizard As New Global.Uninstall.Uninstall()
+        closer.Stop()
+        Console.Write("Box=" & box & vbLf & "Title=" & wizard.Text & vbLf & "Label=" & wizard.ConfirmRemoveProgNameLabel.Text & vbLf)
+        wizard.Show()
+        Dim until As Date = Now.AddSeconds(10)
+        While wizard.TabWizard.SelectedTab IsNot wizard.TabPage3 AndAlso wizard.UninstallVersionLabel.Visible AndAlso Now < until
+            Application.DoEvents()
+        End While
+        Console.Write("Version=" & wizard.UninstallVersionLabel.Text & vbLf & "Page=" & wizard.TabWizard.SelectedTab.Name & vbLf)
+    End Sub
+End Module
