@@ -390,9 +390,8 @@ Public Class FormTechSupport
   End Sub
 
   Friend Function CreateRedemptionInst(ByVal progId As String) As Object
+    ' If no loaded class has this ProgID, CreateObject throws.
     Dim o As Object = CreateObject(progId)
-    ' If the ProgID is not registered, GetTypeFromProgID returns Nothing and CreateInstance
-    ' throws.
     Return o
   End Function
 

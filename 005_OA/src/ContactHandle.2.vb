@@ -56,6 +56,8 @@ Partial Friend Class ContactHandle
                 ' The tag is the slot index, matching the button at the same position in the
                 ' buttons list. The two lists must be filled in the same order.
                 objTextBox.Tag = i
+                ' A built-in text box menu (Mono's) would hide the designer's ContextMenuStrip.
+                objTextBox.ContextMenu = Nothing
                 AddHandler objTextBox.TextChanged, AddressOf TextBox_TextChanged
                 AddHandler objTextBox.Enter, AddressOf TextBox_Enter
                 AddHandler objTextBox.Leave, AddressOf TextBox_Leave
@@ -78,7 +80,7 @@ Partial Friend Class ContactHandle
 
         Application.DoEvents()
 
-        Me.TableLayoutPanelFields.Controls.Add(myDatePicker)
+        Me.PanelContent.Controls.Add(myDatePicker)
         ' -1 marks the picker as attached to no slot. OnChangedContactField treats only 0 to
         ' buttons.Count - 1 as a real slot.
         Me.myDatePicker.Tag = -1

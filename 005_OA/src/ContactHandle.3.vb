@@ -23,8 +23,10 @@ Partial Class ContactHandle
                 textBoxes(lastIndex).Enabled = True
                 OnMouseLeaveColor(textBoxes(lastIndex))
             End If
-            myDatePicker.Top = linkTextbox.Top
-            myDatePicker.Left = linkTextbox.Left
+            ' The picker lies over the fields table (in its parent), so the box's place is offset by the table's.
+            myDatePicker.Top = linkTextbox.Top + TableLayoutPanelFields.Top
+            myDatePicker.Left = linkTextbox.Left + TableLayoutPanelFields.Left
+            myDatePicker.BringToFront()
             myDatePicker.Width = linkTextbox.Width
             myDatePicker.Height = linkTextbox.Height
             ' Remember which box the picker now covers so the next call can restore it.

@@ -628,14 +628,18 @@ Partial Friend Class ContactHandle
     End Sub
 
     Private Sub GoToURLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GoToURLToolStripMenuItem.Click
+        ' As for links in the notes: the default browser opens the URL, and a failure is not fatal.
+        On Error Resume Next
         Dim urlText As String = DirectCast(GoToURLToolStripMenuItem.Tag, String)
         ' The pattern is checked again at click time before the text is passed to Process.Start.
         If System.Text.RegularExpressions.Regex.IsMatch(urlText, My.Settings.RegExUrlPattern) Then
-            Process.Start("iexplore", urlText)
+            Process.Start(urlText)
         End If
     End Sub
 
     Private Sub TextBoxContextMenuStrip_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TextBoxContextMenuStrip.Opening
+        ' The menu works on the box it was opened on, which need not be the focused one.
+        If Not IsNothing(TextBoxContextMenuStrip.SourceControl) Then TextBoxContextMenuStrip.Tag = TextBoxContextMenuStrip.SourceControl
         Dim o As Object = TextBoxContextMenuStrip.Tag
         'Enable the URL item when the text is a link
         If Not IsNothing(o) AndAlso System.Text.RegularExpressions.Regex.IsMatch(CStr(o.Text), My.Settings.RegExUrlPattern) Then

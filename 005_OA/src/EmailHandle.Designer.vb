@@ -112,14 +112,14 @@ Partial Class EmailHandle
         '
         Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
         Me.ToolStripSeparator2.Size = New System.Drawing.Size(180, 6)
-        Me.ToolStripSeparator2.Visible = False
+        Me.ToolStripSeparator2.Visible = True
         '
         'Menu_NumEmails
         '
         Me.Menu_NumEmails.Name = "Menu_NumEmails"
         Me.Menu_NumEmails.Size = New System.Drawing.Size(183, 22)
         Me.Menu_NumEmails.Text = "See More Items ..."
-        Me.Menu_NumEmails.Visible = False
+        Me.Menu_NumEmails.Visible = True
         '
         'PanelContent
         '

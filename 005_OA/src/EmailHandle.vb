@@ -162,9 +162,9 @@ Partial Friend Class EmailHandle
             Dim myLinkCell As DataGridViewLinkCell = TryCast(ItemListView.Rows(e.RowIndex).Cells("Subject"), DataGridViewLinkCell)
 
             If Not IsNothing(myLinkCell) Then
-                ' Opens the message through the outlook: protocol with the EntryID kept in the
-                ' Subject cell Tag.
-                Diagnostics.Process.Start("outlook:" + myLinkCell.Tag)
+                ' Opens the message in Outlook by the EntryID kept in the Subject cell Tag (an
+                ' "outlook:" URL has no handler to start outside Windows).
+                MyOutlookInst.Session.GetItemFromID(myLinkCell.Tag).Display()
             End If
         End If
 
@@ -243,7 +243,7 @@ Partial Friend Class EmailHandle
                 If Not IsNothing(curEmailMsg.inFolderStr) _
                                AndAlso curEmailMsg.inFolderStr <> String.Empty Then
 
-                    Me.ItemListView.CurrentCell.ToolTipText = "In Folder: " & curEmailMsg.inFolderStr
+                    Me.ItemListView.SelectedRows(0).Cells("Subject").ToolTipText = "In Folder: " & curEmailMsg.inFolderStr
                 End If
 
                 Me.Calendar.Visible = False
@@ -416,11 +416,11 @@ Partial Friend Class EmailHandle
 
 
             If item.isSentToMe Then
-                IconCell.Value = My.Resources.mail_received
+                IconCell.Value = My.Resources.mail_received.ToBitmap()
                 Me.myActiveDates.Add(New Date(item.receivedOnDate.Ticks))
                 IconCell.Tag() = New Object() {item.isSentToMe, item.receivedOnDate}
             Else
-                IconCell.Value = My.Resources.mail_sent
+                IconCell.Value = My.Resources.mail_sent.ToBitmap()
                 Me.myActiveDates.Add(New Date(item.sentOnDate.Ticks))
                 IconCell.Tag() = New Object() {item.isSentToMe, item.sentOnDate}
             End If

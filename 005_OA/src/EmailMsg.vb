@@ -60,11 +60,11 @@ Public Class EmailMsg
         On Error Resume Next
         Dim bodyText As String = String.Empty
         Dim temp As String = String.Empty
-        Dim mailFrom As New EmailSender(mail)
-        fromStr = mailFrom.Address
+        Dim fromType As String = String.Empty, fromName As String = String.Empty
+        fromStr = GetSmtpEmailAddress(mail, fromType, fromName)
         ' When no address was resolved, the sender's display name is used, so fromStr may hold a
         ' name rather than an address.
-        If fromStr = "" Then fromStr = mailFrom.SenderName
+        If fromStr = "" Then fromStr = fromName
         toStr = mail.To
         subjectStr = mail.Subject
         isSentToMe = False
@@ -79,7 +79,7 @@ Public Class EmailMsg
         Else
             bodyStr = mail.Body.Substring(0, MaxMailTextLen)
         End If
-        inFolderStr = CObj(mail).Item.Parent.Name
+        inFolderStr = CObj(mail).Parent.Name
         bodyStr = mail.Body
         entryId = mail.EntryID
         mail = Nothing

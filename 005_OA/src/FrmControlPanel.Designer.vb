@@ -319,7 +319,6 @@ Partial Class FrmControlPanel
         'CmdOK
         '
         Me.CmdOK.BackgroundImage = My.Resources.Resources.silver
-        Me.CmdOK.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.CmdOK.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.CmdOK.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.CmdOK.Image = My.Resources.Resources.greentick

@@ -21,12 +21,16 @@ Class Log
         ' then product.
         Dim LogPath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) + "\" + My.Application.Info.CompanyName + "\" + My.Application.Info.ProductName
 
+        ' Mono's listener does not create a missing folder, so the Logs folder is made here.
+        System.IO.Directory.CreateDirectory(LogPath & "/Logs")
         logLevel = New TraceSwitch(My.Application.Info.ProductName, "Entire Application")
         logLevel.Level = My.Settings.LogLevel
         ' Append is False, so the existing log file is overwritten rather than extended. When the
         ' disk is full, messages are dropped instead of raising an error.
+        ' Location is set to Custom before CustomLocation, which Mono's listener does not do itself.
         listener = New FileLogTraceListener With {
             .Name = My.Application.Info.ProductName,
+            .Location = LogFileLocation.Custom,
             .CustomLocation = (LogPath & "/Logs"),
             .AutoFlush = True,
             .BaseFileName = My.Application.Info.ProductName,

@@ -374,7 +374,8 @@ Module ModCosmestics
                 sConfigInfo(1) = Format(Date.MinValue, My.Settings.AppInfo)
                 Return FormId
             Else
-                FormId = (dDaysLeft - tsInstalled.Days) * form.GetHashCode
+                ' Multiplied as Long: days left times a hash code can overflow Integer.
+                FormId = CLng(dDaysLeft - tsInstalled.Days) * form.GetHashCode
                 ' Only this path records the current time as the last start-up.
                 sConfigInfo(1) = Format(Date.Now, My.Settings.AppInfo)
             End If

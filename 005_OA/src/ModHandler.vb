@@ -468,7 +468,8 @@ Friend Class OutlookContactAccess
         Set(ByVal Value As Outlook.ContactItem)
             ' ReleaseComObject is called on the previous item before the new one is kept. Any
             ' other reference to that same item in this process can no longer be used afterwards.
-            If Not IsNothing(contact) Then
+            ' Only a COM item can be released; a managed item (no COM here) is just dropped.
+            If Not IsNothing(contact) AndAlso Runtime.InteropServices.Marshal.IsComObject(contact) Then
                 'Release Contact Item
                 Runtime.InteropServices.Marshal.ReleaseComObject(contact)
             End If

@@ -179,7 +179,7 @@ Namespace Interop.Outlook
             "0017=Importance,0036=Sensitivity,0C1A=SenderName,0042=SenderName,0C1F=SenderEmailAddress,0065=SenderEmailAddress,0C1E=SenderEmailType," & _
             "0064=SenderEmailType,0E04=To,0E03=CC,0E02=BCC,0040=ReceivedByName,3001=FullName,3A06=FirstName,3A11=LastName,3A44=MiddleName," & _
             "3A45=Title,3A05=Suffix,3A0A=Initials,3A17=JobTitle,3A16=CompanyName,3A18=Department,3A19=OfficeLocation,3A4E=ManagerName," & _
-            "3A30=AssistantName,3A46=Profession,3A4F=NickName,3A48=SpouseName,3A42=Birthday,3A41=Anniversary,3A00=Account,3A49=ComputerNetworkName," & _
+            "3A30=AssistantName,3A46=Profession,3A4F=NickName,3A48=Spouse,3A42=Birthday,3A41=Anniversary,3A00=Account,3A49=ComputerNetworkName," & _
             "3A58=Children,3A4A=CustomerID,3A4D=Gender,3A07=GovernmentIDNumber,3A43=Hobby,3A0C=Language,3A0D=OfficeLocation,3A10=OrganizationalIDNumber," & _
             "3A47=ReferredBy,3A51=BusinessHomePage,3A50=PersonalHomePage,3A4C=FTPSite,3A2E=AssistantTelephoneNumber,3A08=BusinessTelephoneNumber," & _
             "3A1B=Business2TelephoneNumber,3A24=BusinessFaxNumber,3A02=CallbackTelephoneNumber,3A1E=CarTelephoneNumber,3A57=CompanyMainTelephoneNumber," & _
@@ -302,7 +302,7 @@ Namespace Interop.Outlook
         Public Property ManagerName() As String
         Public Property AssistantName() As String
         Public Property Profession() As String
-        Public Property SpouseName() As String
+        Public Property Spouse() As String
         Public Property Children() As String
         Public Property Birthday() As Date = NoDate
         Public Property Anniversary() As Date = NoDate

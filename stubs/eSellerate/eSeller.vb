@@ -2,11 +2,13 @@
 ' a licence and billing service, so it refuses: no serial validates, activation fails, a purchase stays
 ' unpaid and no serial is delivered. Its update check is a real HTTP client: the answer body of the given
 ' URL is the update file's URL (empty: no update); that file is downloaded to the temp folder and launched.
-' Only loopback hosts are fetched.
+' Only http addresses on this machine (loopback) are fetched.
 Imports System.Collections.Generic
 Imports System.Diagnostics
 Imports System.IO
+Imports System.Linq
 Imports System.Net
+Imports System.Net.Sockets
 
 Namespace ESELLERATECONTROL350Lib
 
@@ -56,24 +58,31 @@ Namespace ESELLERATECONTROL350Lib
             files.Clear()
             Try
                 Dim page As New Uri(url)
-                Using client As New WebClient()
-                    Dim answer As String = client.DownloadString(Loopback(page)).Trim()
-                    If answer.Length = 0 Then Return E_NO_UPDATE
-                    Dim fileUri As New Uri(page, answer)
-                    Dim local As String = Path.Combine(Path.GetTempPath(), "eSellerate", Path.GetFileName(fileUri.LocalPath))
-                    Directory.CreateDirectory(Path.GetDirectoryName(local))
-                    client.DownloadFile(Loopback(fileUri), local)
-                    files.Add(local)
-                End Using
+                Dim answer As String = Text.Encoding.UTF8.GetString(HttpGet(page)).Trim()
+                If answer.Length = 0 Then Return E_NO_UPDATE
+                Dim fileUri As New Uri(page, answer)
+                Dim local As String = Path.Combine(Path.GetTempPath(), "eSellerate", Path.GetFileName(fileUri.LocalPath))
+                Directory.CreateDirectory(Path.GetDirectoryName(local))
+                File.WriteAllBytes(local, HttpGet(fileUri))
+                files.Add(local)
                 Return 0
-            Catch ex As Exception When TypeOf ex Is WebException OrElse TypeOf ex Is UriFormatException OrElse TypeOf ex Is IOException
+            Catch ex As Exception When TypeOf ex Is WebException OrElse TypeOf ex Is SocketException OrElse TypeOf ex Is IOException OrElse TypeOf ex Is UriFormatException
                 Return E_FETCH_FAILED
             End Try
         End Function
 
-        Private Shared Function Loopback(ByVal address As Uri) As Uri
-            If Not address.IsLoopback Then Throw New WebException("not a loopback address: " & address.Host)
-            Return address
+        ' HTTP/1.0 GET on a plain socket (Mono's HttpWebRequest now and then hangs the runtime at exit).
+        Private Shared Function HttpGet(ByVal address As Uri) As Byte()
+            If address.Scheme <> "http" OrElse Not address.IsLoopback Then Throw New WebException("not an http address on this machine: " & address.ToString())
+            Using client As New TcpClient(address.Host, address.Port), answer As New MemoryStream()
+                Dim request As Byte() = Text.Encoding.ASCII.GetBytes("GET " & address.PathAndQuery & " HTTP/1.0" & vbCrLf & "Host: " & address.Authority & vbCrLf & vbCrLf)
+                client.GetStream().Write(request, 0, request.Length)
+                client.GetStream().CopyTo(answer)
+                Dim head As String = Text.Encoding.ASCII.GetString(answer.ToArray())
+                Dim bodyAt As Integer = head.IndexOf(vbCrLf & vbCrLf)
+                If bodyAt < 0 OrElse head.Split(" "c).ElementAtOrDefault(1) <> "200" Then Throw New WebException("no answer from " & address.ToString())
+                Return answer.ToArray().Skip(bodyAt + 4).ToArray()
+            End Using
         End Function
 
         Public Function GetFileLocationCount() As Integer

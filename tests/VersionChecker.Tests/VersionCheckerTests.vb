@@ -9,27 +9,27 @@ Imports Xunit
 ' V1: VersionChecker.exe (a copy, run by Mono) asks a page served here on 127.0.0.1 for an update.
 Public Class VersionCheckerTests
 
-    ' Serves pageBody ("{0}" = this server's address) for /version.php and a script that writes the marker
-    ' for any other path; returns the paths the program requested.
+    ' Serves (HTTP/1.0) pageBody ("{0}" = this server's address) for /version.php and a script that writes the
+    ' marker for any other path; returns the paths the program requested.
     Private Shared Function RunVersionChecker(ByVal dir As String, ByVal pageBody As String) As List(Of String)
-        Dim probe As New TcpListener(IPAddress.Loopback, 0)
-        probe.Start() : Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port : probe.Stop()
-        Dim address As String = "http://127.0.0.1:" & port & "/"
-        Dim seen As New List(Of String)
-        Dim listener As New HttpListener()
-        listener.Prefixes.Add(address)
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
+        Dim address As String = "http://127.0.0.1:" & CType(listener.LocalEndpoint, IPEndPoint).Port & "/"
+        Dim seen As New List(Of String)
         Dim server As New Thread(Sub()
                                      Try
                                          Do
-                                             Dim ctx As HttpListenerContext = listener.GetContext()
-                                             seen.Add(ctx.Request.Url.PathAndQuery) : IO.File.AppendAllText("/tmp/vc_try/timing.log", Now.ToString("HH:mm:ss.fff") & " req " & ctx.Request.Url.PathAndQuery & vbLf)
-                                             Dim body As String = If(ctx.Request.Url.AbsolutePath = "/version.php", String.Format(pageBody, address), "#!/bin/sh" & vbLf & "echo launched > " & dir & "/marker" & vbLf)
-                                             Dim bytes As Byte() = Encoding.UTF8.GetBytes(body)
-                                             ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
-                                             ctx.Response.Close()
+                                             Using client As TcpClient = listener.AcceptTcpClient()
+                                                 Dim reader As New StreamReader(client.GetStream())
+                                                 Dim target As String = reader.ReadLine().Split(" "c)(1)
+                                                 Do While reader.ReadLine() <> "" : Loop
+                                                 seen.Add(target)
+                                                 Dim body As String = If(target.StartsWith("/version.php"), String.Format(pageBody, address), "#!/bin/sh" & vbLf & "echo launched > " & dir & "/marker" & vbLf)
+                                                 Dim bytes As Byte() = Encoding.UTF8.GetBytes("HTTP/1.0 200 OK" & vbCrLf & vbCrLf & body)
+                                                 client.GetStream().Write(bytes, 0, bytes.Length)
+                                             End Using
                                          Loop
-                                     Catch ex As Exception ' the listener stopped
+                                     Catch ex As SocketException ' the listener stopped
                                      End Try
                                  End Sub)
         server.Start()
@@ -50,24 +50,21 @@ Public Class VersionCheckerTests
         Dim cfg As String = Path.Combine(dir, "data/TelmeVio/VersionChecker.exe_Url_" & hash)
         Directory.CreateDirectory(cfg)
         File.WriteAllText(Path.Combine(cfg, "user.config"), "<configuration><configSections>" &
-            "<sectionGroup name=""userSettings"" type=""System.Configuration.UserSettingsGroup, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089"">" &
-            "<section name=""VersionChecker.My.MySettings"" type=""System.Configuration.ClientSettingsSection, System, Version=4.0.0.0, Culture=neutral, PublicKeyToken=b77a5c561934e089"" allowExeDefinition=""MachineToLocalUser"" />" &
+            "<sectionGroup name=""userSettings"" type=""System.Configuration.UserSettingsGroup, System"">" &
+            "<section name=""VersionChecker.My.MySettings"" type=""System.Configuration.ClientSettingsSection, System"" allowExeDefinition=""MachineToLocalUser"" />" &
             "</sectionGroup></configSections><userSettings><VersionChecker.My.MySettings><setting name=""UpdateURL"" serializeAs=""String""><value>" &
             address & "version.php</value></setting></VersionChecker.My.MySettings></userSettings></configuration>")
 
-        Dim psi As New ProcessStartInfo("sh", "-c ""exec mono " & exe & " > " & dir & ".out 2>&1""") With {.UseShellExecute = False}
+        Dim psi As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
         psi.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(dir, "reg")
         psi.EnvironmentVariables("XDG_DATA_HOME") = Path.Combine(dir, "data")
         psi.EnvironmentVariables("TMPDIR") = dir
-        IO.File.AppendAllText("/tmp/vc_try/timing.log", Now.ToString("HH:mm:ss.fff") & " start " & dir & " " & address & vbLf)
         Using p As Process = Process.Start(psi)
-            Assert.True(p.WaitForExit(30000), "VersionChecker.exe did not exit")
+            If Not p.WaitForExit(30000) Then p.Kill() : Assert.Fail("VersionChecker.exe did not exit")
             Assert.Equal(0, p.ExitCode)
         End Using
-        IO.File.AppendAllText("/tmp/vc_try/timing.log", Now.ToString("HH:mm:ss.fff") & " exited" & vbLf)
         listener.Stop()
         server.Join()
-        IO.File.AppendAllText("/tmp/vc_try/timing.log", Now.ToString("HH:mm:ss.fff") & " joined" & vbLf)
         Return seen
     End Function
 

@@ -23,6 +23,17 @@ Partial Friend NotInheritable Class MySettings
     End Property
 
     ''' <summary>
+    ''' Mono's settings provider writes every user-scoped value on Save and writes one that was never
+    ''' read, or only holds its default, as empty text. Assigning each value to itself makes it write
+    ''' the real value, so the next start reads defaults and saved values alike.
+    ''' </summary>
+    Private Sub MySettings_SettingsSaving(ByVal sender As Object, ByVal e As Global.System.ComponentModel.CancelEventArgs) Handles Me.SettingsSaving
+        For Each value As Global.System.Configuration.SettingsPropertyValue In Me.PropertyValues
+            value.PropertyValue = value.PropertyValue
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Application-scoped values are read-only at run time and shared by every user; they change
     ''' only through the configuration file.
     ''' </summary>
@@ -211,6 +222,7 @@ Partial Friend NotInheritable Class MySettings
     End Property
 
     <Global.System.Configuration.UserScopedSettingAttribute(), _
+     Global.System.Configuration.SettingsSerializeAs(Global.System.Configuration.SettingsSerializeAs.Binary), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute()> _
     Public Property ContactMostRecentlyUsedList() As Global.System.Collections.Queue
         Get
