@@ -876,7 +876,7 @@ Partial Class ContactHandle
         'ContactHandle
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.Transparent
         Me.Controls.Add(Me.PanelContent)
         Me.DoubleBuffered = True

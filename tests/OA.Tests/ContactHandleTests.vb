@@ -63,13 +63,16 @@ Public Class ContactHandleTests
         End While
     End Sub
 
-    ' A timer runs the steps in turn (each until it returns True), also inside modal dialogs.
+    ' A timer runs the steps in turn (each until it returns True), also inside modal dialogs; after
+    ' 30 seconds it gives up and closes the modal dialogs left open.
     Private Shared Sub Drive(ByVal ParamArray steps() As Func(Of Boolean))
         Dim i As Integer = 0
+        Dim until As Date = Now.AddSeconds(30)
         Dim t As New Timer With {.Interval = 150}
         AddHandler t.Tick, Sub()
                                If i < steps.Length AndAlso steps(i)() Then i += 1
-                               If i >= steps.Length Then t.Stop()
+                               If i >= steps.Length Or Now > until Then t.Stop()
+                               If Now > until Then Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
                            End Sub
         t.Start()
     End Sub
@@ -170,7 +173,9 @@ Public Class ContactHandleTests
                   Return tick("CompanyName")
               End Function,
               Function()
+                  m.CmdNext2TabPage2.PerformClick()
                   m.SaveToContextMenuStrip.Items(1).PerformClick()
+                  m.CmdNext2TabPage3.PerformClick()
                   m.CopyFileAttach2ContactRadioButton.Checked = True
                   m.CmdDoMerge.PerformClick()
                   Return True
