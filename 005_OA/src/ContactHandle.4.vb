@@ -628,12 +628,10 @@ Partial Friend Class ContactHandle
     End Sub
 
     Private Sub GoToURLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GoToURLToolStripMenuItem.Click
-        ' As for links in the notes: the default browser opens the URL, and a failure is not fatal.
-        On Error Resume Next
         Dim urlText As String = DirectCast(GoToURLToolStripMenuItem.Tag, String)
         ' The pattern is checked again at click time before the text is passed to Process.Start.
         If System.Text.RegularExpressions.Regex.IsMatch(urlText, My.Settings.RegExUrlPattern) Then
-            Process.Start(urlText)
+            Process.Start("iexplore", urlText)
         End If
     End Sub
 

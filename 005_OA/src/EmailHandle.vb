@@ -162,9 +162,9 @@ Partial Friend Class EmailHandle
             Dim myLinkCell As DataGridViewLinkCell = TryCast(ItemListView.Rows(e.RowIndex).Cells("Subject"), DataGridViewLinkCell)
 
             If Not IsNothing(myLinkCell) Then
-                ' Opens the message in Outlook by the EntryID kept in the Subject cell Tag (an
-                ' "outlook:" URL has no handler to start outside Windows).
-                MyOutlookInst.Session.GetItemFromID(myLinkCell.Tag).Display()
+                ' Opens the message through the outlook: protocol with the EntryID kept in the
+                ' Subject cell Tag.
+                Diagnostics.Process.Start("outlook:" + myLinkCell.Tag)
             End If
         End If
 

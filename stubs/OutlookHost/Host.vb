@@ -25,6 +25,8 @@ Module Host
             mails.RemoveRange(0, 2)
         End If
         Dim app As New Outlook.Application
+        ' Like Outlook, the host reports an add-in's unhandled error and goes on running.
+        AddHandler Application.ThreadException, Sub(sender, e) Console.Error.WriteLine(e.Exception.Message)
         Dim addin As ObroVik.MSO.ADXAddinModule = CType(CreateObject("OA.AddinModule"), ObroVik.MSO.ADXAddinModule)
         addin.OnConnection(app)
         ' Every inspector, also one the add-in opens, keeps the host running until the last closes.
