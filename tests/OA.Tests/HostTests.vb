@@ -2,45 +2,22 @@ Imports Outlook = Interop.Outlook
 
 ''' <summary>
 ''' A1, A2, A10 through the add-in as the Outlook host joins it: each start runs in a new AppDomain without
-''' an entry assembly (as build/OUTLOOK.exe does), creates OA.AddinModule by its ProgId, connects it and
+''' an entry assembly (AddinDomainTests), creates OA.AddinModule by its ProgId, connects it and
 ''' opens an inspector. Local data (settings, user folder, log) and the mailbox live in a temp folder.
 ''' </summary>
 Public Class HostTests
-    Implements IDisposable
+    Inherits AddinDomainTests
 
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "oa-host-" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly saved() As String = {Environment.GetEnvironmentVariable("XDG_DATA_HOME"), Environment.GetEnvironmentVariable("OUTLOOK_MAILBOX")}
     Private ReadOnly logFile As String = Path.Combine(dir, "TelmeVio/Associate/Logs/Associate.log")
 
     Public Sub New()
-        Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(dir, "mailbox.xml"),
+        MyBase.New(
             "<mailbox><folder name='Mailbox'><folder name='Inbox' default='Inbox'><item class='IPM.Note'><Subject>Figures</Subject>" &
             "<SenderName>Ann Lee</SenderName><SenderEmailAddress>ann@example.com</SenderEmailAddress><SenderEmailType>SMTP</SenderEmailType>" &
             "<Sent>true</Sent><ReceivedTime>2024-03-04T09:15:00</ReceivedTime></item></folder><folder name='Sent Mail' default='SentMail'/>" &
             "<folder name='Drafts' default='Drafts'><item class='IPM.Note'><Subject>Draft</Subject><To>ann@example.com</To></item></folder>" &
             "<folder name='Deleted Items' default='DeletedItems'/><folder name='Contacts' default='Contacts' type='olContactItem'/></folder></mailbox>")
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
-        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", Path.Combine(dir, "mailbox.xml"))
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved(0))
-        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", saved(1))
-        Directory.Delete(dir, True)
-    End Sub
-
-    ''' <summary>Runs one Outlook start (body) in its own AppDomain and returns what body reported.</summary>
-    Private Shared Function Start(ByVal body As CrossAppDomainDelegate, ByVal ParamArray args() As String) As String
-        Dim domain As AppDomain = AppDomain.CreateDomain("Outlook", Nothing, AppDomain.CurrentDomain.SetupInformation)
-        Try
-            domain.SetData("args", args)
-            domain.DoCallBack(body)
-            Return CStr(domain.GetData("seen"))
-        Finally
-            AppDomain.Unload(domain)
-        End Try
-    End Function
 
     ''' <summary>
     ''' Joins the add-in as the host does, opens the first mail of the folder and reports the docked panel
@@ -61,12 +38,6 @@ Public Class HostTests
         Return seen
     End Function
 
-    ''' <summary>Hands what a start saw to the test and closes the log, as the end of the process would.</summary>
-    Private Shared Sub Report(ByVal seen As String)
-        AppDomain.CurrentDomain.SetData("seen", seen)
-        Trace.Close()
-    End Sub
-
     ''' <summary>Writes a trial record installed args(0) days back into both copies, the way ModCosmestics.Text does.</summary>
     Private Shared Sub WriteRecord()
         Dim installed As String = Format(Date.Now.AddDays(-CInt(CType(AppDomain.CurrentDomain.GetData("args"), String())(0))), OA.My.Settings.AppInfo)
@@ -84,7 +55,7 @@ Public Class HostTests
 
     <Fact>
     Public Sub A1_PanelOnlyBesideSentMailOnTheDockStyleSide()
-        Dim seen() As String = Start(AddressOf SidesAndDraft).Split("|"c)
+        Dim seen() As String = Start(AddressOf SidesAndDraft)
         Assert.StartsWith("Left EmailHandle ContactHandle", seen(0))
         Assert.StartsWith("Right EmailHandle ContactHandle", seen(1))
         Assert.Equal("none", seen(2))
@@ -108,13 +79,13 @@ Public Class HostTests
 
     <Fact>
     Public Sub A2_FirstStartWritesTrialRecordAndExpiredOrNegativeStatusGivePlaceholders()
-        Dim seen() As String = Start(AddressOf FirstStart).Split("|"c)
+        Dim seen() As String = Start(AddressOf FirstStart)
         Assert.Equal("Right EmailHandle ContactHandle Trial expires in 14 days. Click here to buy", seen(0))
         Dim today As String = Format(Date.Now, "dd MMM yyyy zz")
         Assert.Equal({today, "14"}, {seen(1), seen(5)})
         Assert.Equal({today, "14"}, {seen(6), seen(10)})
-        Assert.Equal("Right LibHandle LibHandle {0}", Start(AddressOf ExpiredStart, "15"))
-        Assert.Equal("Right LibHandle LibHandle {0}", Start(AddressOf NegativeStatusStart, "0"))
+        Assert.Equal("Right LibHandle LibHandle {0}", Start(AddressOf ExpiredStart, "15")(0))
+        Assert.Equal("Right LibHandle LibHandle {0}", Start(AddressOf NegativeStatusStart, "0")(0))
     End Sub
 
     Private Shared Sub StartAtLevel()

@@ -6,39 +6,12 @@ Imports Outlook = Interop.Outlook
 ''' folder) and the mailbox in a temp folder.
 ''' </summary>
 Public Class PanelMenuTests
-    Implements IDisposable
-
-    Private ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "oa-menu-" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly saved() As String = {Environment.GetEnvironmentVariable("XDG_DATA_HOME"), Environment.GetEnvironmentVariable("OUTLOOK_MAILBOX")}
+    Inherits AddinDomainTests
 
     Public Sub New()
-        Directory.CreateDirectory(dir)
-        File.WriteAllText(Path.Combine(dir, "mailbox.xml"), "<mailbox><folder name='Mailbox'><folder name='Inbox' default='Inbox'/>" &
+        MyBase.New("<mailbox><folder name='Mailbox'><folder name='Inbox' default='Inbox'/>" &
             "<folder name='Sent Mail' default='SentMail'/><folder name='Drafts' default='Drafts'/><folder name='Deleted Items' default='DeletedItems'/>" &
             "<folder name='Outbox' default='Outbox'/><folder name='Contacts' default='Contacts' type='olContactItem'/></folder></mailbox>")
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
-        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", Path.Combine(dir, "mailbox.xml"))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved(0))
-        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", saved(1))
-        Directory.Delete(dir, True)
-    End Sub
-
-    Private Shared Function Start(ByVal body As CrossAppDomainDelegate) As String()
-        Dim domain As AppDomain = AppDomain.CreateDomain("Outlook", Nothing, AppDomain.CurrentDomain.SetupInformation)
-        Try
-            domain.DoCallBack(body)
-            Return CStr(domain.GetData("seen")).Split("|"c)
-        Finally
-            AppDomain.Unload(domain)
-        End Try
-    End Function
-
-    Private Shared Sub Report(ByVal ParamArray seen() As Object)
-        AppDomain.CurrentDomain.SetData("seen", String.Join("|", seen))
-        Trace.Close()
     End Sub
 
     Private Shared Sub ControlPanelOK()

@@ -1,0 +1,42 @@
+''' <summary>
+''' Base of the tests that start the add-in as the Outlook host does: each start runs in a new AppDomain without
+''' an entry assembly (as build/OUTLOOK.exe does), with local data (settings, user folder, log) and the mailbox
+''' in a temp folder.
+''' </summary>
+Public MustInherit Class AddinDomainTests
+    Implements IDisposable
+
+    Protected ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "oa-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly saved() As String = {Environment.GetEnvironmentVariable("XDG_DATA_HOME"), Environment.GetEnvironmentVariable("OUTLOOK_MAILBOX")}
+
+    Protected Sub New(ByVal mailbox As String)
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "mailbox.xml"), mailbox)
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
+        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", Path.Combine(dir, "mailbox.xml"))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved(0))
+        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", saved(1))
+        Directory.Delete(dir, True)
+    End Sub
+
+    ''' <summary>Runs one Outlook start (body) in its own AppDomain and returns what body reported.</summary>
+    Protected Shared Function Start(ByVal body As CrossAppDomainDelegate, ByVal ParamArray args() As String) As String()
+        Dim domain As AppDomain = AppDomain.CreateDomain("Outlook", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        Try
+            domain.SetData("args", args)
+            domain.DoCallBack(body)
+            Return CStr(domain.GetData("seen")).Split("|"c)
+        Finally
+            AppDomain.Unload(domain)
+        End Try
+    End Function
+
+    ''' <summary>Hands what a start saw to the test and closes the log, as the end of the process would.</summary>
+    Protected Shared Sub Report(ByVal ParamArray seen() As Object)
+        AppDomain.CurrentDomain.SetData("seen", String.Join("|", seen))
+        Trace.Close()
+    End Sub
+End Class
