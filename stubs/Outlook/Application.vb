@@ -38,7 +38,7 @@ Namespace Interop.Outlook
         End Property
         Public ReadOnly Property Session() As [NameSpace]
             Get
-                Dim r As List(Of MAPIFolder) = MailboxFile.Roots
+                Dim r As List(Of MAPIFolder) = MailboxFile.Roots ' loads the mailbox, which makes the session
                 Return MailboxFile.Session
             End Get
         End Property

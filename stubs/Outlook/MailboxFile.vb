@@ -242,39 +242,27 @@ Namespace Interop.Outlook
             Return list
         End Function
 
-        Friend Shared Function FindFolder(ByVal id As String) As MAPIFolder
+        ''' <summary>Every folder of every store, stores in order, each folder before its subfolders.</summary>
+        Private Shared Function EveryFolder() As List(Of MAPIFolder)
             SyncLock Lock
-                For Each r As MAPIFolder In Roots
-                    For Each f As MAPIFolder In AllFolders(r)
-                        If f.EntryID = id Then Return f
-                    Next
-                Next
+                Return Roots.SelectMany(Function(r) AllFolders(r)).ToList
             End SyncLock
-            Return Nothing
+        End Function
+
+        Friend Shared Function FindFolder(ByVal id As String) As MAPIFolder
+            Return EveryFolder.Find(Function(f) f.EntryID = id)
         End Function
 
         Friend Shared Function FindItem(ByVal id As String) As OutlookItem
             SyncLock Lock
-                For Each r As MAPIFolder In Roots
-                    For Each f As MAPIFolder In AllFolders(r)
-                        For Each i As OutlookItem In f.ItemList.Concat(f.HiddenItems)
-                            If i.EntryID = id Then Return i
-                        Next
-                    Next
-                Next
+                Return EveryFolder.SelectMany(Function(f) f.ItemList.Concat(f.HiddenItems)).FirstOrDefault(Function(i) i.EntryID = id)
             End SyncLock
-            Return Nothing
         End Function
 
         Friend Shared Function DefaultFolder(ByVal kind As OlDefaultFolders) As MAPIFolder
             Dim name As String = kind.ToString.Substring(8)
-            SyncLock Lock
-                For Each r As MAPIFolder In Roots
-                    For Each f As MAPIFolder In AllFolders(r)
-                        If String.Equals(f.DefaultKind, name, StringComparison.OrdinalIgnoreCase) Then Return f
-                    Next
-                Next
-            End SyncLock
+            Dim found As MAPIFolder = EveryFolder.Find(Function(f) String.Equals(f.DefaultKind, name, StringComparison.OrdinalIgnoreCase))
+            If found IsNot Nothing Then Return found
             Throw New Runtime.InteropServices.COMException("The default folder " & name & " is not in the mailbox.")
         End Function
     End Class

@@ -1,6 +1,6 @@
 ' Stand-in for Outlook's Search and Results (Interop.Outlook): AdvancedSearch's DASL filter
-' ("<schema url>" like '%v%' / = / <> / < / >, joined by AND (binding tighter), OR, NOT and
-' brackets, '' inside values) evaluated over the scope folders on a worker thread.
+' ("<schema url>" like '%v%' or ="v", joined by AND (binding tighter) and OR, '' inside values)
+' evaluated over the scope folders on a worker thread.
 Imports System.Text.RegularExpressions
 Imports System.Threading
 
@@ -111,12 +111,12 @@ Namespace Interop.Outlook
             Throw New Runtime.InteropServices.COMException("The property " & url & " is unknown to the Outlook stand-in.")
         End Function
 
-        ' A recursive descent parser making a test per item: OR of ANDs of comparisons.
+        ' A parser making a test per item: OR of ANDs of comparisons.
         Private Class FilterParser
             Private ReadOnly myTokens As New List(Of String)
             Private myPos As Integer
             Public Sub New(ByVal filter As String)
-                For Each m As Match In Regex.Matches(filter, """[^""]*""|'(?:[^']|'')*'|<>|<=|>=|[=<>()]|[^\s=<>()""']+")
+                For Each m As Match In Regex.Matches(filter, """[^""]*""|'(?:[^']|'')*'|=|[^\s=""']+")
                     myTokens.Add(m.Value)
                 Next
             End Sub
@@ -147,25 +147,16 @@ Namespace Interop.Outlook
                 Return a
             End Function
             Private Function ParseAnd() As Func(Of OutlookItem, Boolean)
-                Dim a As Func(Of OutlookItem, Boolean) = ParseUnary()
+                Dim a As Func(Of OutlookItem, Boolean) = ParseComparison()
                 While Peek().Equals("AND", StringComparison.OrdinalIgnoreCase)
                     myPos += 1
-                    Dim l As Func(Of OutlookItem, Boolean) = a, r As Func(Of OutlookItem, Boolean) = ParseUnary()
+                    Dim l As Func(Of OutlookItem, Boolean) = a, r As Func(Of OutlookItem, Boolean) = ParseComparison()
                     a = Function(i) l(i) AndAlso r(i)
                 End While
                 Return a
             End Function
-            Private Function ParseUnary() As Func(Of OutlookItem, Boolean)
+            Private Function ParseComparison() As Func(Of OutlookItem, Boolean)
                 Dim t As String = [Next]()
-                If t.Equals("NOT", StringComparison.OrdinalIgnoreCase) Then
-                    Dim n As Func(Of OutlookItem, Boolean) = ParseUnary()
-                    Return Function(i) Not n(i)
-                End If
-                If t = "(" Then
-                    Dim e As Func(Of OutlookItem, Boolean) = ParseOr()
-                    If [Next]() <> ")" Then Fail()
-                    Return e
-                End If
                 If Not t.StartsWith("""") Then Fail()
                 Dim url As String = t.Trim(""""c)
                 Dim op As String = [Next]().ToLowerInvariant
@@ -176,24 +167,13 @@ Namespace Interop.Outlook
                     Case "like"
                         Dim rx As New Regex("^" & Regex.Escape(lit).Replace("%", ".*").Replace("_", ".") & "$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
                         Return Function(i) rx.IsMatch(Text(ValueOf(i, url)))
-                    Case "=" : Return Function(i) Compare(ValueOf(i, url), lit) = 0
-                    Case "<>" : Return Function(i) Compare(ValueOf(i, url), lit) <> 0
-                    Case "<" : Return Function(i) Compare(ValueOf(i, url), lit) < 0
-                    Case ">" : Return Function(i) Compare(ValueOf(i, url), lit) > 0
-                    Case "<=" : Return Function(i) Compare(ValueOf(i, url), lit) <= 0
-                    Case ">=" : Return Function(i) Compare(ValueOf(i, url), lit) >= 0
+                    Case "=" : Return Function(i) String.Equals(Text(ValueOf(i, url)), lit, StringComparison.OrdinalIgnoreCase)
                 End Select
                 Fail()
                 Return Nothing
             End Function
             Private Shared Function Text(ByVal v As Object) As String
                 Return If(v Is Nothing, "", MailboxFile.ToText(v))
-            End Function
-            Private Shared Function Compare(ByVal v As Object, ByVal lit As String) As Integer
-                Dim d As Date, n As Double
-                If TypeOf v Is Date AndAlso Date.TryParse(lit, d) Then Return CDate(v).CompareTo(d)
-                If (TypeOf v Is Integer Or TypeOf v Is Double Or TypeOf v Is [Enum]) AndAlso Double.TryParse(lit, n) Then Return Convert.ToDouble(v).CompareTo(n)
-                Return String.Compare(Text(v), lit, StringComparison.OrdinalIgnoreCase)
             End Function
         End Class
     End Class

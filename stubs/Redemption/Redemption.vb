@@ -285,10 +285,7 @@ Namespace Redemption
         End Property
         ''' <summary>A new hidden item of a message class, written to the mailbox file when saved.</summary>
         Public Function Add(ByVal messageClass As String) As MessageItem
-            Dim i As Outlook.OutlookItem = CType(myFolder.Items.Add(), Outlook.OutlookItem)
-            i.MessageClass = messageClass
-            myFolder.HiddenItems.Add(i)
-            Return New MessageItem(i)
+            Return New MessageItem(myFolder.AddHiddenItem(messageClass))
         End Function
     End Class
 
