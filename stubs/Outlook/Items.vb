@@ -94,17 +94,7 @@ Namespace Interop.Outlook
         ''' <summary>Moves to Deleted Items; an item already there (or hidden) is removed for good.</summary>
         Public Sub Delete()
             Dim deleted As MAPIFolder = MailboxFile.DefaultFolder(OlDefaultFolders.olFolderDeletedItems)
-            SyncLock MailboxFile.Lock
-                If Folder Is Nothing OrElse Folder Is deleted OrElse Folder.HiddenItems.Contains(Me) Then
-                    If Folder IsNot Nothing Then Folder.ItemList.Remove(Me) : Folder.HiddenItems.Remove(Me)
-                    Folder = Nothing
-                Else
-                    Folder.ItemList.Remove(Me)
-                    Folder = deleted
-                    deleted.ItemList.Add(Me)
-                End If
-            End SyncLock
-            MailboxFile.Save()
+            If Folder Is Nothing OrElse Folder Is deleted OrElse Folder.HiddenItems.Contains(Me) Then DeletePermanently() Else Move(deleted)
         End Sub
         ''' <summary>Removes the item for good (not through Deleted Items).</summary>
         Public Sub DeletePermanently()
