@@ -92,6 +92,7 @@ Partial Friend Class FrmControlPanel
             ' An add-in with no progid gets no tab.
             If ans.progid = "" Then Continue For
 
+            o = Nothing
             o = CreateObject(ans.progid)
             If Not IsNothing(o) Then
                 Dim t As TabPage = New TabPage(ans.name)

@@ -402,7 +402,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("PUBLISHER_ID_PLACEHOLDER")> _
+     Global.System.Configuration.DefaultSettingValueAttribute("1000")> _
     Public ReadOnly Property PubID() As String
         Get
             Return CType(Me("PubID"), String)
