@@ -477,8 +477,8 @@ Partial Class ContactHandle
     End Function
 
     Private Sub DeleteContact()
-        ' Static, so the position keeps its value across calls for the life of the panel; the
-        ' first delete moves to result 2.
+        ' Static, so the position keeps its value across calls for the life of the panel. Outlook's
+        ' Results drops a deleted item, so the next result moves up to this position.
         Static Position As Integer = 1
         Dim vRes As DialogResult = MessageBox.Show("Are you sure you want to delete this contact?", My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         Dim AddressCounter As Integer
@@ -489,7 +489,6 @@ Partial Class ContactHandle
             ' While duplicates remain, the next search result is shown in place of the deleted
             ' one.
             If myResultCount > 0 Then
-                Position += 1
                 PopulateContactView(TryCast(myResult.Results.Item(Position), Outlook.ContactItem))
             Else
                 SaveButton.Enabled = True

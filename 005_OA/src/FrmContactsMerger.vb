@@ -663,6 +663,7 @@ Friend Class FrmContactsMerger
             Dim filename As String
             Dim fields As OutlookFields
             Dim i As Integer
+            Dim slot As Integer = 0
 
             filename = ThisAssembly.inst.userPath + "/" + My.Settings.ContactConfigFile
             fields = OutlookFields.Load(filename)
@@ -672,14 +673,15 @@ Friend Class FrmContactsMerger
                 If Not Regex.IsMatch(fields(i).MapiId, "FullName", RegexOptions.IgnoreCase) Or Not Regex.IsMatch(fields(i).MapiId, "Email1Address", RegexOptions.IgnoreCase) Then
                     item = contacts(index).ItemProperties.Item(fields(i).MapiId)
                     If Not IsNothing(item) AndAlso Not IsNothing(item.Value) Then
-                        saveContactNames(i).Text = fields(i).FriendlyName
+                        saveContactNames(slot).Text = fields(i).FriendlyName
                         If item.Name = "Email2Address" Or item.Name = "Email3Address" Then
-                            ShowContactData(saveContactValues(i), GetSmtpEmailAddress(contacts(index), item.Name))
+                            ShowContactData(saveContactValues(slot), GetSmtpEmailAddress(contacts(index), item.Name))
                         Else
-                            ShowContactData(saveContactValues(i), item.Value)
+                            ShowContactData(saveContactValues(slot), item.Value)
                         End If
                         item = Nothing
-                        If i >= saveContactNames.Length - 1 Then Exit For
+                        If slot >= saveContactNames.Length - 1 Then Exit For
+                        slot += 1
                     End If
                 End If
                 Application.DoEvents()

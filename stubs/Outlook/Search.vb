@@ -188,17 +188,22 @@ Namespace Interop.Outlook
                 myList.Add(i)
             End SyncLock
         End Sub
+        ' Outlook's Results is live: an item deleted from the store leaves it (its ItemRemove).
+        Private Function Live() As List(Of OutlookItem)
+            myList.RemoveAll(Function(i) i.Folder Is Nothing)
+            Return myList
+        End Function
         Public ReadOnly Property Count() As Integer
             Get
                 SyncLock myList
-                    Return myList.Count
+                    Return Live.Count
                 End SyncLock
             End Get
         End Property
         Default Public ReadOnly Property Item(ByVal index As Object) As Object
             Get
                 SyncLock myList
-                    Return myList(CInt(index) - 1)
+                    Return Live(CInt(index) - 1)
                 End SyncLock
             End Get
         End Property
@@ -223,7 +228,7 @@ Namespace Interop.Outlook
         End Function
         Public Function GetNext() As Object
             SyncLock myList
-                If myPosition >= myList.Count Then Return Nothing
+                If myPosition >= Live.Count Then Return Nothing
                 myPosition += 1
                 Return myList(myPosition - 1)
             End SyncLock
@@ -236,7 +241,7 @@ Namespace Interop.Outlook
         End Function
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             SyncLock myList
-                Return myList.ToArray.GetEnumerator
+                Return Live.ToArray.GetEnumerator
             End SyncLock
         End Function
     End Class
