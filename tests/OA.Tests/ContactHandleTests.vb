@@ -1,37 +1,26 @@
 Imports Outlook = Interop.Outlook
 Imports OA
-Imports Settings = OA.My.MySettings
 Imports Res = OA.My.Resources.Resources
 
-' The associated contact panel (A4) and the contacts merger (A5) as SideShowForm joins them:
-' ContactHandle beside a mail's inspector, its search events passed on, Run called once shown.
-' The user folder's ch.config, fav.config and chprops.config and the settings touched are put back.
+''' <summary>
+''' The associated contact panel (A4) and the contacts merger (A5) as the add-in shows them: OA.AddinModule joined to
+''' the Outlook stand-in, a mail's inspector opened and the Contacts section of the docked SideShowForm read once its
+''' search is handled. Dan Dup has three contacts: two in Contacts, the third in Clients without a company.
+''' </summary>
 Public Class ContactHandleTests
-    Implements IDisposable
-
-    Private Shared ReadOnly Files() As String = {"ch.config", "fav.config", "chprops.config"}
-    Private ReadOnly myBox As String = Path.GetTempFileName()
-    Private ReadOnly myFiles As New Dictionary(Of String, String)
-    Private ReadOnly myFolder As String = Settings.Default.ContactSave2Folder
-    Private ReadOnly myForms As New List(Of Form)
+    Inherits AddinDomainTests
 
     Public Sub New()
-        For Each f As String In Files
-            Dim p As String = ThisAssembly.inst.userPath & "/" & f
-            If File.Exists(p) Then myFiles(p) = File.ReadAllText(p) : File.Delete(p)
-        Next
-        Settings.Default.ContactMostRecentlyUsedList = Nothing
-        Dim dan As String = "<FullName>Dan Dup</FullName><Email1Address>dan@example.com</Email1Address>"
-        File.WriteAllText(myBox, "<mailbox><folder name=""Mailbox""><folder name=""Inbox"" default=""Inbox"">" & _
+        MyBase.New("<mailbox><folder name=""Mailbox""><folder name=""Inbox"" default=""Inbox"">" & _
             Mail("N", "Nora New", "nora@example.com") & Mail("A", "Ann Lee", "ann.lee@example.com") & Mail("D", "Dan Dup", "dan@example.com") & _
             "</folder><folder name=""Sent Mail"" default=""SentMail""/><folder name=""Deleted Items"" default=""DeletedItems""/>" & _
             "<folder name=""Contacts"" default=""Contacts"" type=""olContactItem"">" & _
             "<item id=""CA"" class=""IPM.Contact""><FullName>Ann Lee</FullName><Email1Address>ann.lee@example.com</Email1Address>" & _
             "<CompanyName>Example Ltd</CompanyName><WebPage>http://ann.example.com</WebPage><Body>Likes tea.</Body></item>" & _
-            "<item id=""C1"" class=""IPM.Contact"">" & dan & "<JobTitle>Sales</JobTitle><Body>Met at the fair.</Body><attachment name=""fair.txt"">Zg==</attachment></item>" & _
-            "</folder><folder name=""Clients"" type=""olContactItem""><item id=""C2"" class=""IPM.Contact"">" & dan & _
-            "<CompanyName>Dup &amp; Co</CompanyName><Body>Prefers calls.</Body></item></folder></folder></mailbox>")
-        Outlook.MailboxFile.Open(myBox)
+            Dan("C1", "<CompanyName>Dup Ltd</CompanyName><JobTitle>Sales</JobTitle><Body>Met at the fair.</Body><attachment name=""fair.txt"">Zg==</attachment>") & _
+            Dan("C2", "<CompanyName>Dup &amp; Co</CompanyName><Body>Prefers calls.</Body>") & _
+            "</folder><folder name=""Clients"" type=""olContactItem"">" & Dan("C3", "<BusinessTelephoneNumber>333</BusinessTelephoneNumber><Body>Old notes.</Body>") & _
+            "</folder></folder></mailbox>")
     End Sub
 
     Private Shared Function Mail(ByVal id As String, ByVal name As String, ByVal address As String) As String
@@ -39,29 +28,22 @@ Public Class ContactHandleTests
             "<SenderEmailType>SMTP</SenderEmailType><To>Me &lt;me@example.com&gt;</To><Sent>True</Sent><SentOn>2024-05-02T09:14:00</SentOn></item>", id, name, address)
     End Function
 
-    ' The panel beside the inspector of a mail, after its contact search has been handled.
-    Private Function Panel(ByVal entryId As String) As ContactHandle
-        Dim app As New Outlook.Application
-        Dim item As Object = app.Session.GetItemFromID(entryId)
-        Dim ch As New ContactHandle(item.GetInspector(), 1)
-        AddHandler app.AdvancedSearchComplete, Sub(s) If s.Tag = ch.SearchId Then ch.SearchComplete(s)
-        AddHandler app.AdvancedSearchStopped, Sub(s) If s.Tag = ch.SearchId Then ch.SearchStopped(s)
-        Dim f As New Form With {.ClientSize = New Drawing.Size(257, 505)}
-        myForms.Add(f)
-        f.Controls.Add(ch)
-        f.Show()
-        ch.Run()
+    Private Shared Function Dan(ByVal id As String, ByVal rest As String) As String
+        Return String.Format("<item id=""{0}"" class=""IPM.Contact""><FullName>Dan Dup</FullName><Email1Address>dan@example.com</Email1Address>{1}</item>", id, rest)
+    End Function
+
+    ' The Contacts section beside the inspector of the mail with this EntryID, once its search is handled.
+    Private Shared Function Section(ByVal app As Outlook.Application, ByVal entryId As String) As ContactHandle
+        Dim ch As ContactHandle = CType(Display(app, app.Session.GetItemFromID(entryId)).PanelContactContent.Controls(0), ContactHandle)
         Pump(Function() ch.PanelContent.Visible)
         Return ch
     End Function
 
-    Private Shared Sub Pump(ByVal done As Func(Of Boolean))
-        Dim until As Date = Now.AddSeconds(20)
-        While Not done() AndAlso Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
+    Private Shared Function Section(ByVal entryId As String) As ContactHandle
+        Dim app As New Outlook.Application
+        Connect(app)
+        Return Section(app, entryId)
+    End Function
 
     ' A timer runs the steps in turn (each until it returns True), also inside modal dialogs; after
     ' 30 seconds it gives up and closes the modal dialogs left open.
@@ -91,74 +73,95 @@ Public Class ContactHandleTests
                End Function
     End Function
 
-    Private Shared Function Contacts(ByVal folder As String) As String()
-        Dim app As New Outlook.Application
+    ' The contacts of a folder of the mailbox file as "address|File As|company|job title|phone".
+    Private Shared Function Contacts(ByVal folder As String) As String
         Dim items As New List(Of String)
-        For Each c As Outlook.ContactItem In app.Session.Folders("Mailbox").Folders(folder).Items
-            items.Add(c.Email1Address & "|" & c.FileAs & "|" & c.CompanyName & "|" & c.JobTitle)
+        For Each c As Outlook.ContactItem In New Outlook.Application().Session.Folders("Mailbox").Folders(folder).Items
+            items.Add(String.Join("/", c.Email1Address, c.FileAs, c.CompanyName, c.JobTitle, c.BusinessTelephoneNumber))
         Next
-        Return items.ToArray
+        Return String.Join(",", items)
     End Function
 
-    <Fact>
-    Public Sub NoContact_OffersNewContactFromSender()
-        Dim ch As ContactHandle = Panel("N")
-        Assert.Equal("nora@example.com|Nora New", ch.textBoxes(0).Text & "|" & ch.textBoxes(1).Text)
-        Assert.Equal(Res.CH_SContactAddNew, ch.ContactStatus.Text)
-        Assert.False(ch.DeleteButton.Enabled)
+    Private Shared Sub OneContact()
+        Dim ch As ContactHandle = Section("A")
+        Report(ch.ContactStatus.Text, String.Join(",", ch.buttons.Cast(Of Button).Select(Function(b) b.Text)), ch.textBoxes(0).Text, ch.textBoxes(1).Text, ch.textBoxes(2).Text,
+               ch.RichTextBoxNotes.Text.Trim, OutlookFields.Load(ThisAssembly.inst.userPath & "/ch.config").Count, ch.LastSeenDateTimePicker.Value)
     End Sub
 
     <Fact>
-    Public Sub OneContact_ShowsDefaultFieldsAndWritesChConfig()
-        Dim ch As ContactHandle = Panel("A")
-        Assert.Equal("ann.lee@example.com|Ann Lee|Example Ltd", ch.textBoxes(0).Text & "|" & ch.textBoxes(1).Text & "|" & ch.textBoxes(2).Text)
-        Assert.Equal(Res.CH_SContactSingleFound, ch.ContactStatus.Text)
-        Assert.Equal(6, OutlookFields.Load(ThisAssembly.inst.userPath & "/ch.config").Count)
-        Assert.Equal(#5/2/2024 9:14:00 AM#, ch.LastSeenDateTimePicker.Value)
+    Public Sub A4_OneContact_ShowsTheChosenFieldsNotesAndLastSeen()
+        Assert.Equal({Res.CH_SContactSingleFound, "E-mail,Full Name,Company,Business Phone,Mobile Phone,Home Phone", "ann.lee@example.com", "Ann Lee", "Example Ltd",
+                      "Likes tea.", "6", CStr(#5/2/2024 9:14:00 AM#)}, Start(AddressOf OneContact))
+    End Sub
+
+    Private Shared Sub NoneOrSeveral()
+        Dim app As New Outlook.Application
+        Connect(app)
+        Dim none As ContactHandle = Section(app, "N")
+        Dim several As ContactHandle = Section(app, "D")
+        Report(none.ContactStatus.Text, none.textBoxes(0).Text, none.textBoxes(1).Text, none.DeleteButton.Enabled,
+               several.ContactStatus.Text, several.ContactStatus.IsLink And several.MergeButton.Enabled)
     End Sub
 
     <Fact>
-    Public Sub TwoContacts_OfferTheMergeLink()
-        Dim ch As ContactHandle = Panel("D")
-        Assert.Equal(String.Format(Res.CH_SContactDuplicateFound, 2), ch.ContactStatus.Text)
-        Assert.True(ch.ContactStatus.IsLink And ch.MergeButton.Enabled)
+    Public Sub A4_NoContactOffersOneFromTheSenderAndDuplicatesOfferTheMerge()
+        Assert.Equal({Res.CH_SContactAddNew, "nora@example.com", "Nora New", "False", String.Format(Res.CH_SContactDuplicateFound, 3), "True"}, Start(AddressOf NoneOrSeveral))
     End Sub
 
-    <Fact>
-    Public Sub NewContact_IsSavedIntoTheChosenFolder()
-        Settings.Default.ContactSave2Folder = "Mailbox\Clients"
-        Dim ch As ContactHandle = Panel("N")
+    Private Shared Sub SaveNew()
+        OA.My.Settings.ContactSave2Folder = "Mailbox\Clients"
+        Dim ch As ContactHandle = Section("N")
         ch.SaveButton.PerformClick()
-        Assert.Contains("nora@example.com|Nora New||", Contacts("Clients"))
-        Assert.Equal(Res.CH_ContactSaved, ch.ContactStatus.Text)
+        Report(Contacts("Clients"), ch.ContactStatus.Text)
     End Sub
 
     <Fact>
-    Public Sub Delete_RemovesTheContactForGoodAndShowsTheNextDuplicate()
-        Dim ch As ContactHandle = Panel("D")
+    Public Sub A4_NewContact_IsSavedIntoTheChosenFolder()
+        Assert.Equal({"dan@example.com////333,nora@example.com/Nora New///", Res.CH_ContactSaved}, Start(AddressOf SaveNew))
+    End Sub
+
+    Private Shared Sub DeleteThenMerge()
+        Dim ch As ContactHandle = Section("D")
         Drive(Answer("Yes"), Answer("OK"))
         ch.DeleteButton.PerformClick()
-        Assert.Empty(Contacts("Contacts").Where(Function(c) c.StartsWith("dan@")))
-        Assert.Empty(Contacts("Deleted Items"))
-        Assert.Equal("Dup & Co", ch.textBoxes(2).Text)
+        Dim shown As String = ch.textBoxes(2).Text
+        Dim found As String = Nothing
+        Drive(Function()
+                  Dim m As FrmContactsMerger = Application.OpenForms.OfType(Of FrmContactsMerger)().FirstOrDefault
+                  If m Is Nothing Then Return False
+                  found = m.StatusToolStripLabel.Text
+                  m.Close()
+                  Return True
+              End Function)
+        ch.MergeButton.PerformClick()
+        Report(shown, Contacts("Contacts"), Contacts("Deleted Items"), found)
     End Sub
 
     <Fact>
-    Public Sub FieldChoice_IsSavedAndRecalled()
-        Dim ch As ContactHandle = Panel("A")
+    Public Sub A4_Delete_RemovesTheContactForGoodShowsTheNextAndTheMergerGetsTheRest()
+        Assert.Equal({"Dup & Co", "ann.lee@example.com//Example Ltd//,dan@example.com//Dup & Co//", "", "2 Duplicate Contacts Found"}, Start(AddressOf DeleteThenMerge))
+    End Sub
+
+    Private Shared Sub FieldChoice()
+        Dim app As New Outlook.Application
+        Connect(app)
+        Dim ch As ContactHandle = Section(app, "A")
         ch.RightClickMenu.Tag = 2
         ch.RightClickMenu.Items.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = "Web Page").PerformClick()
-        Assert.Equal("http://ann.example.com", ch.textBoxes(2).Text)
-        Dim again As ContactHandle = Panel("A")
-        Assert.Equal("Web Page|WebPage|http://ann.example.com", again.buttons(2).Text & "|" & again.buttons(2).Tag & "|" & again.textBoxes(2).Text)
-        Assert.Equal("Web Page", OutlookFields.Load(ThisAssembly.inst.userPath & "/fav.config")(0).FriendlyName)
-        Assert.Equal("Web Page", again.RightClickMenu.Items(0).Text)
+        Dim again As ContactHandle = Section(app, "A")
+        Report(ch.textBoxes(2).Text, again.buttons(2).Text, again.buttons(2).Tag, again.textBoxes(2).Text,
+               OutlookFields.Load(ThisAssembly.inst.userPath & "/fav.config")(0).FriendlyName, again.RightClickMenu.Items(0).Text)
     End Sub
 
     <Fact>
-    Public Sub Merge_KeepsThePickedContactWithTheTickedValues()
-        Dim ch As ContactHandle = Panel("D")
+    Public Sub A4_FieldChoice_IsSavedAndRecalled()
+        Assert.Equal({"http://ann.example.com", "Web Page", "WebPage", "http://ann.example.com", "Web Page", "Web Page"}, Start(AddressOf FieldChoice))
+    End Sub
+
+    Private Shared Sub Merge()
+        Dim ch As ContactHandle = Section("D")
         Dim m As FrmContactsMerger = Nothing
+        Dim picked As String = Nothing
         Dim tick = Function(name As String) As Boolean
                        m.ListViewContact.Items(name).Checked = True
                        Return True
@@ -174,7 +177,17 @@ Public Class ContactHandleTests
               End Function,
               Function()
                   m.CmdNext2TabPage2.PerformClick()
-                  m.SaveToContextMenuStrip.Items(1).PerformClick()
+                  m.MergeContactCustomPickRadioButton.Checked = True
+                  m.CmdSave.PerformClick()
+                  ' A mouse click on the open menu's third item: it raises the menu's ItemClicked (the preview), then the item's Click (the pick).
+                  Dim at As Drawing.Point = m.SaveToContextMenuStrip.Items(2).Bounds.Location + New Drawing.Size(5, 5)
+                  For Each name As String In {"OnMouseMove", "OnMouseUp"}
+                      GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(m.SaveToContextMenuStrip, {New MouseEventArgs(MouseButtons.Left, 1, at.X, at.Y, 0)})
+                  Next
+                  Return True
+              End Function,
+              Function()
+                  picked = m.SaveContactCustom3NameLabel.Text & "=" & m.SaveContactCustom3Label.Text
                   m.CmdNext2TabPage3.PerformClick()
                   m.CopyFileAttach2ContactRadioButton.Checked = True
                   m.CmdDoMerge.PerformClick()
@@ -186,27 +199,13 @@ Public Class ContactHandleTests
                   Return True
               End Function)
         ch.MergeButton.PerformClick()
-        Assert.Equal({"dan@example.com|Dup, Dan|Dup & Co|Sales"}, Contacts("Clients"))
-        Assert.Empty(Contacts("Contacts").Where(Function(c) c.StartsWith("dan@")))
-        Dim kept As Outlook.ContactItem = CType(New Outlook.Application().Session.GetItemFromID("C2"), Outlook.ContactItem)
-        Assert.Contains("Met at the fair.", kept.Body)
-        Assert.Equal(1, kept.Attachments.Count)
-        Assert.Equal(Res.CH_SContactDuplicateDeleted, ch.ContactStatus.Text)
+        Dim kept As Outlook.ContactItem = CType(New Outlook.Application().Session.GetItemFromID("C3"), Outlook.ContactItem)
+        Report(picked, Contacts("Clients"), Contacts("Contacts"), kept.Body.Contains("Met at the fair.") And kept.Body.Contains("Prefers calls."), kept.Attachments.Count, ch.ContactStatus.Text)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In myForms
-            f.Dispose()
-        Next
-        For Each f As String In Files
-            File.Delete(ThisAssembly.inst.userPath & "/" & f)
-        Next
-        For Each p As KeyValuePair(Of String, String) In myFiles
-            File.WriteAllText(p.Key, p.Value)
-        Next
-        Settings.Default.ContactSave2Folder = myFolder
-        Settings.Default.ContactMostRecentlyUsedList = Nothing
-        Settings.Default.Save()
-        File.Delete(myBox)
+    <Fact>
+    Public Sub A5_Merge_KeepsThePickedContactWithTheTickedValues()
+        Assert.Equal({"Business Phone=333", "dan@example.com/Dup, Dan/Dup & Co/Sales/333", "ann.lee@example.com//Example Ltd//", "True", "1",
+                      Res.CH_SContactDuplicateDeleted}, Start(AddressOf Merge))
     End Sub
 End Class

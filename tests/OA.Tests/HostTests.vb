@@ -25,13 +25,10 @@ Public Class HostTests
     ''' </summary>
     Private Shared Function Show(ByVal folder As Outlook.OlDefaultFolders) As String
         Dim app As New Outlook.Application
-        Dim addin As ObroVik.MSO.ADXAddinModule = CType(CreateObject("OA.AddinModule"), ObroVik.MSO.ADXAddinModule)
-        addin.OnConnection(app)
-        CType(app.Session.GetDefaultFolder(folder).Items(1), Outlook.MailItem).Display()
+        Dim addin As ObroVik.MSO.ADXAddinModule = Connect(app)
+        Dim form As OA.SideShowForm = Display(app, app.Session.GetDefaultFolder(folder).Items(1))
         Dim seen As String = "none"
-        For Each form As OA.SideShowForm In app.ActiveInspector.Window.Controls.OfType(Of OA.SideShowForm)()
-            seen = String.Join(" ", form.Dock, form.PanelEmailContent.Controls(0).GetType.Name, form.PanelContactContent.Controls(0).GetType.Name, form.FooterLinkLabel.Text.Trim)
-        Next
+        If form IsNot Nothing Then seen = String.Join(" ", form.Dock, form.PanelEmailContent.Controls(0).GetType.Name, form.PanelContactContent.Controls(0).GetType.Name, form.FooterLinkLabel.Text.Trim)
         app.ActiveInspector.Close(Outlook.OlInspectorClose.olDiscard)
         addin.OnBeginShutdown()
         addin.OnDisconnection()
