@@ -2,25 +2,29 @@ Imports Outlook = Interop.Outlook
 
 ''' <summary>
 ''' Base of the tests that start the add-in as the Outlook host does: each start runs in a new AppDomain without
-''' an entry assembly (as build/OUTLOOK.exe does), with local data (settings, user folder, log) and the mailbox
-''' in a temp folder.
+''' an entry assembly (as build/OUTLOOK.exe does), with local data (settings, user folder, log), HKLM
+''' (MONO_REGISTRY_PATH) and the mailbox in a temp folder.
 ''' </summary>
 Public MustInherit Class AddinDomainTests
     Implements IDisposable
 
     Protected ReadOnly dir As String = Path.Combine(Path.GetTempPath(), "oa-" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly saved() As String = {Environment.GetEnvironmentVariable("XDG_DATA_HOME"), Environment.GetEnvironmentVariable("OUTLOOK_MAILBOX")}
+    Private Shared ReadOnly Names() As String = {"XDG_DATA_HOME", "OUTLOOK_MAILBOX", "MONO_REGISTRY_PATH"}
+    Private ReadOnly saved() As String = Names.Select(AddressOf Environment.GetEnvironmentVariable).ToArray
 
     Protected Sub New(ByVal mailbox As String)
         Directory.CreateDirectory(dir)
         File.WriteAllText(Path.Combine(dir, "mailbox.xml"), mailbox)
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", dir)
-        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", Path.Combine(dir, "mailbox.xml"))
+        Dim values() As String = {dir, Path.Combine(dir, "mailbox.xml"), Path.Combine(dir, "registry")}
+        For i As Integer = 0 To Names.Length - 1
+            Environment.SetEnvironmentVariable(Names(i), values(i))
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", saved(0))
-        Environment.SetEnvironmentVariable("OUTLOOK_MAILBOX", saved(1))
+        For i As Integer = 0 To Names.Length - 1
+            Environment.SetEnvironmentVariable(Names(i), saved(i))
+        Next
         Directory.Delete(dir, True)
     End Sub
 
