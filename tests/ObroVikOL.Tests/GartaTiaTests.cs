@@ -1,4 +1,5 @@
 using System;
+using System.IO;
 using System.Runtime.InteropServices;
 using Microsoft.Win32;
 using ObroVik.OL;
@@ -8,6 +9,15 @@ public class GartaTiaTests
 {
   [Guid("5F0C2B8E-3C1A-4D7E-9B21-0A1B2C3D4E5F")]
   class Registered { }
+
+  // Mono keeps HKCR in its machine store, so these tests get a registry folder of their own (Mono reads
+  // MONO_REGISTRY_PATH once, when the registry is first used in the AppDomain); it goes when the domain unloads.
+  static GartaTiaTests()
+  {
+    string reg = Path.Combine(Path.GetTempPath(), "gt-reg-" + Guid.NewGuid().ToString("N"));
+    Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", reg);
+    AppDomain.CurrentDomain.DomainUnload += delegate { Directory.Delete(reg, true); };
+  }
 
   static bool Exists(string path)
   {

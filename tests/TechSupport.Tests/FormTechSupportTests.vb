@@ -12,6 +12,14 @@ Public Class FormTechSupportTests
     Private ReadOnly mySaved As New List(Of Object())
     Private ReadOnly myUser As String
 
+    ' HKLM (FN, SN) goes to a registry folder of these tests' own: Mono reads MONO_REGISTRY_PATH once, when the
+    ' registry is first used in the AppDomain, so it is set before any test runs and removed when the domain unloads.
+    Shared Sub New()
+        Dim reg As String = Path.Combine(Path.GetTempPath(), "ts-reg-" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", reg)
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Directory.Delete(reg, True)
+    End Sub
+
     Public Sub New()
         Directory.CreateDirectory(myDir)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", myDir)

@@ -1,20 +1,30 @@
+Imports System.IO
 Imports Xunit
 
 ' Runs the Uninstall form in a child process (this assembly's Probe), since the form reads
-' the process's own command line.
+' the process's own command line. The child's machine registry is this test's own folder.
 Public Class UninstallTests
-    ' Closing the key writes it out, so that the child process reads the change.
-    Private Shared Sub SetVersion(ByVal version As String)
-        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\TelmeVio\Associate")
-            If version Is Nothing Then key.DeleteValue("Version", False) Else key.SetValue("Version", version)
-        End Using
+    Implements IDisposable
+
+    Private ReadOnly myDir As String = Path.Combine(Path.GetTempPath(), "un-" & Guid.NewGuid.ToString("N"))
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(myDir) Then Directory.Delete(myDir, True)
     End Sub
 
-    Private Shared Function RunProbe(ByVal args As String) As String
+    ' Writes HKLM "Version" as Mono keeps it under MONO_REGISTRY_PATH.
+    Private Sub SetVersion(ByVal version As String)
+        Dim key As String = Path.Combine(myDir, "reg/LocalMachine/software/telmevio/associate")
+        Directory.CreateDirectory(key)
+        File.WriteAllText(Path.Combine(key, "values.xml"), "<values>" & If(version Is Nothing, "", "<value name=""Version"" type=""string"">" & version & "</value>") & "</values>")
+    End Sub
+
+    Private Function RunProbe(ByVal args As String) As String
         Dim exe As String = GetType(Probe).Assembly.Location
         Dim info As New ProcessStartInfo("mono", """" & exe & """ " & args)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
+        info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(myDir, "reg")
         Using p As Process = Process.Start(info)
             Dim output As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
@@ -40,7 +50,6 @@ Public Class UninstallTests
     Public Sub NoConfirmFlagStartsRemovalAtLoad()
         SetVersion("2.1.0")
         Dim found As String = RunProbe("Associate {0000-TEST} /NC")
-        SetVersion(Nothing)
         Assert.Contains("Version=Older version 2.1.0 ..." & vbLf, found)
         Assert.Contains("Page=TabPage3" & vbLf, found)
     End Sub
