@@ -1,6 +1,9 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
+using System.Linq;
 using System.Runtime.InteropServices;
+using System.Windows.Forms;
 using Microsoft.Win32;
 using ObroVik.OL;
 using Xunit;
@@ -48,6 +51,33 @@ public class GartaTiaTests
     finally
     {
       Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
+    }
+  }
+
+  // G2: loaded in a form, GartaTia finds no Outlook here and shows the error dialog once; Cancel rethrows what it showed.
+  [Fact]
+  public void LoadWithoutOutlookShowsErrorDialogAndCancelRethrows()
+  {
+    List<string> shown = new List<string>();
+    using (Form form = new Form())
+    using (Timer timer = new Timer { Interval = 200 })
+    {
+      form.Controls.Add(new GartaTia());
+      timer.Tick += delegate
+      {
+        Form dialog = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form);
+        if (dialog == null) return;
+        shown.Add(dialog.Controls.OfType<TextBox>().Single().Text);
+        dialog.Controls.OfType<Button>().Single(b => b.Text == "Cancel").PerformClick();
+      };
+      // The rethrown exception leaves the window procedure, so it reaches Application.ThreadException.
+      Exception e = null;
+      System.Threading.ThreadExceptionEventHandler caught = (s, a) => e = a.Exception;
+      Application.ThreadException += caught;
+      timer.Start();
+      try { form.Show(); } finally { Application.ThreadException -= caught; }
+      Assert.NotNull(e);
+      Assert.Equal(new[] { e.GetType().FullName + ": " + e.Message }, shown);
     }
   }
 }
