@@ -19,12 +19,13 @@ Public Class UninstallTests
         File.WriteAllText(Path.Combine(key, "values.xml"), "<values>" & If(version Is Nothing, "", "<value name=""Version"" type=""string"">" & version & "</value>") & "</values>")
     End Sub
 
-    Private Function RunProbe(ByVal args As String) As String
+    Private Function RunProbe(ByVal args As String, Optional ByVal clickYes As Boolean = False) As String
         Dim exe As String = GetType(Probe).Assembly.Location
         Dim info As New ProcessStartInfo("mono", """" & exe & """ " & args)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
         info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(myDir, "reg")
+        If clickYes Then info.EnvironmentVariables("PROBE_CLICK_YES") = "1"
         Using p As Process = Process.Start(info)
             Dim output As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
@@ -44,6 +45,20 @@ Public Class UninstallTests
         Assert.Contains("Label=Associate?" & vbLf, RunProbe("Associate {0000-TEST}"))
 
         Assert.Contains("Box=Uninstall" & vbLf, RunProbe(""))
+    End Sub
+
+    ' U2: Yes closes a running OUTLOOK (a copy of a native program) and reaches the success page.
+    <Fact>
+    Public Sub YesClosesOutlookAndShowsSuccess()
+        Directory.CreateDirectory(myDir)
+        Dim copy As String = Path.Combine(myDir, "OUTLOOK")
+        File.Copy("/bin/sleep", copy)
+        Dim outlook As Process = Process.Start(copy, "60")
+        Dim found As String = RunProbe("Associate {0000-TEST}", True)
+        Dim closed As Boolean = outlook.WaitForExit(5000)
+        If Not closed Then outlook.Kill()
+        Assert.True(closed, "OUTLOOK still runs")
+        Assert.Contains("Page=TabPage3" & vbLf, found)
     End Sub
 
     <Fact>
@@ -70,8 +85,9 @@ Public Module Probe
         closer.Stop()
         Console.Write("Box=" & box & vbLf & "Title=" & wizard.Text & vbLf & "Label=" & wizard.ConfirmRemoveProgNameLabel.Text & vbLf)
         wizard.Show()
+        If Environment.GetEnvironmentVariable("PROBE_CLICK_YES") IsNot Nothing Then wizard.YesUninstallButton.PerformClick()
         Dim until As Date = Now.AddSeconds(10)
-        While wizard.TabWizard.SelectedTab IsNot wizard.TabPage3 AndAlso wizard.UninstallVersionLabel.Visible AndAlso Now < until
+        While wizard.TabWizard.SelectedTab IsNot wizard.TabPage3 AndAlso wizard.TabWizard.SelectedTab IsNot wizard.TabPage1 AndAlso Now < until
             Application.DoEvents()
         End While
         Console.Write("Version=" & wizard.UninstallVersionLabel.Text & vbLf & "Page=" & wizard.TabWizard.SelectedTab.Name & vbLf)
