@@ -121,7 +121,8 @@ Public Class FormTechSupportTests
         Assert.Equal("support@helpdesk.example", mail.To)
         Assert.Equal("Need Help OutlookAssociate", mail.Subject)
         Assert.StartsWith("It hangs." & Environment.NewLine & Environment.NewLine & "***System Information***", mail.Body)
-        Assert.Matches("EC: (True|False)EE: (True|False)$", mail.Body)
+        ' Mono has no system folder, so the check looks for /eSellerateControl350.dll and /eSellerateEngine.dll: none here.
+        Assert.EndsWith("EC: FalseEE: False", mail.Body)
         Assert.Equal(New String() {"settings.xml", "Associate.log"}, mail.Attachments.Cast(Of Outlook.Attachment).Select(Function(a) a.FileName).ToArray)
     End Sub
 End Class
