@@ -1,5 +1,9 @@
 using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
 using System.Runtime.InteropServices;
+using System.Windows.Forms;
 using Microsoft.Win32;
 using ObroVik.OL;
 using Xunit;
@@ -8,6 +12,15 @@ public class GartaTiaTests
 {
   [Guid("5F0C2B8E-3C1A-4D7E-9B21-0A1B2C3D4E5F")]
   class Registered { }
+
+  // Mono keeps HKCR in its machine store, so these tests get a registry folder of their own (Mono reads
+  // MONO_REGISTRY_PATH once, when the registry is first used in the AppDomain); it goes when the domain unloads.
+  static GartaTiaTests()
+  {
+    string reg = Path.Combine(Path.GetTempPath(), "gt-reg-" + Guid.NewGuid().ToString("N"));
+    Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", reg);
+    AppDomain.CurrentDomain.DomainUnload += delegate { Directory.Delete(reg, true); };
+  }
 
   static bool Exists(string path)
   {
@@ -38,6 +51,33 @@ public class GartaTiaTests
     finally
     {
       Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
+    }
+  }
+
+  // G2: loaded in a form, GartaTia finds no Outlook here and shows the error dialog once; Cancel rethrows what it showed.
+  [Fact]
+  public void LoadWithoutOutlookShowsErrorDialogAndCancelRethrows()
+  {
+    List<string> shown = new List<string>();
+    using (Form form = new Form())
+    using (Timer timer = new Timer { Interval = 200 })
+    {
+      form.Controls.Add(new GartaTia());
+      timer.Tick += delegate
+      {
+        Form dialog = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form);
+        if (dialog == null) return;
+        shown.Add(dialog.Controls.OfType<TextBox>().Single().Text);
+        dialog.Controls.OfType<Button>().Single(b => b.Text == "Cancel").PerformClick();
+      };
+      // The rethrown exception leaves the window procedure, so it reaches Application.ThreadException.
+      Exception e = null;
+      System.Threading.ThreadExceptionEventHandler caught = (s, a) => e = a.Exception;
+      Application.ThreadException += caught;
+      timer.Start();
+      try { form.Show(); } finally { Application.ThreadException -= caught; }
+      Assert.NotNull(e);
+      Assert.Equal(new[] { e.GetType().FullName + ": " + e.Message }, shown);
     }
   }
 }

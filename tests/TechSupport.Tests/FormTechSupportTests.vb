@@ -12,6 +12,14 @@ Public Class FormTechSupportTests
     Private ReadOnly mySaved As New List(Of Object())
     Private ReadOnly myUser As String
 
+    ' HKLM (FN, SN) goes to a registry folder of these tests' own: Mono reads MONO_REGISTRY_PATH once, when the
+    ' registry is first used in the AppDomain, so it is set before any test runs and removed when the domain unloads.
+    Shared Sub New()
+        Dim reg As String = Path.Combine(Path.GetTempPath(), "ts-reg-" & Guid.NewGuid.ToString("N"))
+        Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", reg)
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Directory.Delete(reg, True)
+    End Sub
+
     Public Sub New()
         Directory.CreateDirectory(myDir)
         Environment.SetEnvironmentVariable("XDG_DATA_HOME", myDir)
@@ -113,7 +121,8 @@ Public Class FormTechSupportTests
         Assert.Equal("support@helpdesk.example", mail.To)
         Assert.Equal("Need Help OutlookAssociate", mail.Subject)
         Assert.StartsWith("It hangs." & Environment.NewLine & Environment.NewLine & "***System Information***", mail.Body)
-        Assert.Matches("EC: (True|False)EE: (True|False)$", mail.Body)
+        ' Mono has no system folder, so the check looks for /eSellerateControl350.dll and /eSellerateEngine.dll: none here.
+        Assert.EndsWith("EC: FalseEE: False", mail.Body)
         Assert.Equal(New String() {"settings.xml", "Associate.log"}, mail.Attachments.Cast(Of Outlook.Attachment).Select(Function(a) a.FileName).ToArray)
     End Sub
 End Class

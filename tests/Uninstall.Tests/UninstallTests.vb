@@ -1,20 +1,31 @@
+Imports System.IO
 Imports Xunit
 
 ' Runs the Uninstall form in a child process (this assembly's Probe), since the form reads
-' the process's own command line.
+' the process's own command line. The child's machine registry is this test's own folder.
 Public Class UninstallTests
-    ' Closing the key writes it out, so that the child process reads the change.
-    Private Shared Sub SetVersion(ByVal version As String)
-        Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\TelmeVio\Associate")
-            If version Is Nothing Then key.DeleteValue("Version", False) Else key.SetValue("Version", version)
-        End Using
+    Implements IDisposable
+
+    Private ReadOnly myDir As String = Path.Combine(Path.GetTempPath(), "un-" & Guid.NewGuid.ToString("N"))
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Directory.Exists(myDir) Then Directory.Delete(myDir, True)
     End Sub
 
-    Private Shared Function RunProbe(ByVal args As String) As String
+    ' Writes HKLM "Version" as Mono keeps it under MONO_REGISTRY_PATH.
+    Private Sub SetVersion(ByVal version As String)
+        Dim key As String = Path.Combine(myDir, "reg/LocalMachine/software/telmevio/associate")
+        Directory.CreateDirectory(key)
+        File.WriteAllText(Path.Combine(key, "values.xml"), "<values>" & If(version Is Nothing, "", "<value name=""Version"" type=""string"">" & version & "</value>") & "</values>")
+    End Sub
+
+    Private Function RunProbe(ByVal args As String, Optional ByVal clickYes As Boolean = False) As String
         Dim exe As String = GetType(Probe).Assembly.Location
         Dim info As New ProcessStartInfo("mono", """" & exe & """ " & args)
         info.UseShellExecute = False
         info.RedirectStandardOutput = True
+        info.EnvironmentVariables("MONO_REGISTRY_PATH") = Path.Combine(myDir, "reg")
+        If clickYes Then info.EnvironmentVariables("PROBE_CLICK_YES") = "1"
         Using p As Process = Process.Start(info)
             Dim output As String = p.StandardOutput.ReadToEnd()
             p.WaitForExit()
@@ -36,11 +47,24 @@ Public Class UninstallTests
         Assert.Contains("Box=Uninstall" & vbLf, RunProbe(""))
     End Sub
 
+    ' U2: Yes closes a running OUTLOOK (a copy of a native program) and reaches the success page.
+    <Fact>
+    Public Sub YesClosesOutlookAndShowsSuccess()
+        Directory.CreateDirectory(myDir)
+        Dim copy As String = Path.Combine(myDir, "OUTLOOK")
+        File.Copy("/bin/sleep", copy)
+        Dim outlook As Process = Process.Start(copy, "60")
+        Dim found As String = RunProbe("Associate {0000-TEST}", True)
+        Dim closed As Boolean = outlook.WaitForExit(5000)
+        If Not closed Then outlook.Kill()
+        Assert.True(closed, "OUTLOOK still runs")
+        Assert.Contains("Page=TabPage3" & vbLf, found)
+    End Sub
+
     <Fact>
     Public Sub NoConfirmFlagStartsRemovalAtLoad()
         SetVersion("2.1.0")
         Dim found As String = RunProbe("Associate {0000-TEST} /NC")
-        SetVersion(Nothing)
         Assert.Contains("Version=Older version 2.1.0 ..." & vbLf, found)
         Assert.Contains("Page=TabPage3" & vbLf, found)
     End Sub
@@ -61,8 +85,9 @@ Public Module Probe
         closer.Stop()
         Console.Write("Box=" & box & vbLf & "Title=" & wizard.Text & vbLf & "Label=" & wizard.ConfirmRemoveProgNameLabel.Text & vbLf)
         wizard.Show()
+        If Environment.GetEnvironmentVariable("PROBE_CLICK_YES") IsNot Nothing Then wizard.YesUninstallButton.PerformClick()
         Dim until As Date = Now.AddSeconds(10)
-        While wizard.TabWizard.SelectedTab IsNot wizard.TabPage3 AndAlso wizard.UninstallVersionLabel.Visible AndAlso Now < until
+        While wizard.TabWizard.SelectedTab IsNot wizard.TabPage3 AndAlso wizard.TabWizard.SelectedTab IsNot wizard.TabPage1 AndAlso Now < until
             Application.DoEvents()
         End While
         Console.Write("Version=" & wizard.UninstallVersionLabel.Text & vbLf & "Page=" & wizard.TabWizard.SelectedTab.Name & vbLf)
