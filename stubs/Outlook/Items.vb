@@ -100,6 +100,7 @@ Namespace Interop.Outlook
         Public Sub DeletePermanently()
             SyncLock MailboxFile.Lock
                 If Folder IsNot Nothing Then Folder.ItemList.Remove(Me) : Folder.HiddenItems.Remove(Me)
+                MailboxFile.Deleted.Add(EntryID)
                 Folder = Nothing
             End SyncLock
             MailboxFile.Save()

@@ -1,7 +1,8 @@
 ' Stand-in for Outlook's message store: the mailbox lives in an XML file (not part of Outlook's
 ' object model). Path: environment variable OUTLOOK_MAILBOX, else <local data>/Outlook/mailbox.xml
 ' (created with one store "Mailbox" and its default folders when missing). Every Save, Move,
-' Delete, Send and hidden-item or property change writes the whole file back.
+' Delete, Send and hidden-item or property change writes the whole file back, keeping the folders and
+' items another process wrote to it since this one last read or wrote it (unless deleted here).
 '
 ' <mailbox named="A000=guid|name;...">            named-property ids given out by GetIDFromName
 '   <folder name="Mailbox" id=".." store="..">   a root folder = a store (Session.Folders)
@@ -24,6 +25,8 @@ Namespace Interop.Outlook
         Private Shared myRoots As List(Of MAPIFolder)
         Private Shared myPath As String
         Private Shared myNamed As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+        Private Shared myStamp As Date
+        Friend Shared ReadOnly Deleted As New HashSet(Of String)
         Friend Shared Session As [NameSpace]
 
         Private Sub New()
@@ -55,11 +58,13 @@ Namespace Interop.Outlook
                 myPath = file
                 myRoots = New List(Of MAPIFolder)
                 myNamed.Clear()
+                Deleted.Clear()
                 If Session Is Nothing Then Session = New [NameSpace]
                 Dim changed As Boolean = True
                 If IO.File.Exists(file) Then
                     changed = False
                     Dim doc As XDocument = XDocument.Load(file)
+                    myStamp = IO.File.GetLastWriteTimeUtc(file)
                     Dim named As String = CStr(doc.Root.Attribute("named"))
                     If Not String.IsNullOrEmpty(named) Then
                         For Each pair As String In named.Split(";"c)
@@ -153,6 +158,7 @@ Namespace Interop.Outlook
         Public Shared Sub Save()
             SyncLock Lock
                 If myRoots Is Nothing Then Return
+                If File.Exists(Path) AndAlso File.GetLastWriteTimeUtc(Path) <> myStamp Then Merge(XDocument.Load(Path).Root, Nothing)
                 Dim doc As New XElement("mailbox")
                 If myNamed.Count > 0 Then doc.SetAttributeValue("named", String.Join(";", myNamed.Select(Function(k) k.Value.ToString("X4") & "=" & k.Key).ToArray))
                 For Each f As MAPIFolder In myRoots
@@ -164,7 +170,24 @@ Namespace Interop.Outlook
                 doc.Save(tmp)
                 If File.Exists(Path) Then File.Delete(Path)
                 File.Move(tmp, Path)
+                myStamp = File.GetLastWriteTimeUtc(Path)
             End SyncLock
+        End Sub
+
+        ' Adds the folders and items of the file (x: the mailbox or a folder) that this process neither holds nor deleted.
+        Private Shared Sub Merge(ByVal x As XElement, ByVal parent As MAPIFolder)
+            Dim changed As Boolean
+            For Each e As XElement In x.Elements
+                Dim id As String = CStr(e.Attribute("id"))
+                If e.Name = "folder" Then
+                    Dim f As MAPIFolder = FindFolder(id)
+                    If f IsNot Nothing Then Merge(e, f) : Continue For
+                    f = ReadFolder(e, parent, If(parent Is Nothing, Nothing, parent.StoreID), changed)
+                    If parent Is Nothing Then myRoots.Add(f) Else parent.FolderList.Add(f)
+                ElseIf (e.Name = "item" Or e.Name = "hidden") AndAlso Not Deleted.Contains(id) AndAlso FindItem(id) Is Nothing Then
+                    If e.Name = "item" Then parent.ItemList.Add(ReadItem(e, parent, changed)) Else parent.HiddenItems.Add(ReadItem(e, parent, changed))
+                End If
+            Next
         End Sub
 
         Private Shared Function WriteFolder(ByVal f As MAPIFolder) As XElement

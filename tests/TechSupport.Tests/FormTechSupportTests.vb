@@ -116,4 +116,27 @@ Public Class FormTechSupportTests
         Assert.Matches("EC: (True|False)EE: (True|False)$", mail.Body)
         Assert.Equal(New String() {"settings.xml", "Associate.log"}, mail.Attachments.Cast(Of Outlook.Attachment).Select(Function(a) a.FileName).ToArray)
     End Sub
+
+    ' Send For Help in an AppDomain of its own, as TechSupport.exe beside a running Outlook: its own copy of the mailbox.
+    Private Shared Sub SendBesideOutlook()
+        Outlook.MailboxFile.Open(CStr(AppDomain.CurrentDomain.GetData("box")))
+        Using form As New BelriNor.FormTechSupport
+            AppDomain.CurrentDomain.SetData("shown", SendAndAnswer(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub T2_TheMailStaysWhenOutlookWritesTheMailboxAfterwards()
+        Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
+        Dim domain As AppDomain = AppDomain.CreateDomain("TechSupport", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        domain.SetData("box", Outlook.MailboxFile.Path)
+        domain.DoCallBack(AddressOf SendBesideOutlook)
+        Assert.Equal("Message Sent", CStr(domain.GetData("shown")))
+        AppDomain.Unload(domain)
+        Dim draft As Outlook.MailItem = CType(New Outlook.Application().CreateItem(Outlook.OlItemType.olMailItem), Outlook.MailItem)
+        draft.To = "ann@example.com"
+        draft.Send()
+        Outlook.MailboxFile.Open(Outlook.MailboxFile.Path)
+        Assert.Equal(2, SentMail.Count)
+    End Sub
 End Class
