@@ -20,11 +20,6 @@ Namespace Redemption
                 myItem = CType(value, Outlook.OutlookItem)
             End Set
         End Property
-        Public ReadOnly Property MAPIOBJECT() As Object
-            Get
-                Return myItem
-            End Get
-        End Property
         ''' <summary>A MAPI property by tag (Nothing when the item does not have it).</summary>
         Public Overridable Property Fields(ByVal tag As Integer) As Object
             Get
@@ -76,9 +71,7 @@ Namespace Redemption
             myItem = item
         End Sub
         Public Sub Delete()
-            myItem.Delete()
-            ' The Outlook item goes to Deleted Items first; the second Delete removes it from there.
-            If myItem.Parent IsNot Nothing Then myItem.Delete()
+            myItem.DeletePermanently()
         End Sub
     End Class
 
@@ -194,11 +187,6 @@ Namespace Redemption
         Friend Sub New(ByVal r As Outlook.Recipient)
             myRecipient = r
         End Sub
-        Public ReadOnly Property Name() As String
-            Get
-                Return myRecipient.Name
-            End Get
-        End Property
         Public ReadOnly Property Address() As String
             Get
                 Return myRecipient.Address
@@ -208,7 +196,7 @@ Namespace Redemption
         Public ReadOnly Property AddressEntry() As AddressEntry
             Get
                 Dim smtp As Boolean = myRecipient.Address.Contains("@")
-                Return New AddressEntry(Name, Address, If(smtp, "SMTP", "EX"), If(smtp, Address, Nothing))
+                Return New AddressEntry(myRecipient.Name, Address, If(smtp, "SMTP", "EX"), If(smtp, Address, Nothing))
             End Get
         End Property
     End Class
@@ -219,7 +207,6 @@ Namespace Redemption
         Private ReadOnly myProps As New Dictionary(Of Integer, Object)
         Friend Sub New(ByVal name As String, ByVal address As String, ByVal type As String, ByVal smtpAddress As String)
             Me.Name = name
-            Me.Address = address
             Me.Type = type
             If String.IsNullOrEmpty(smtpAddress) And address.Contains("@") Then smtpAddress = address
             myProps(&H3001001E) = name
@@ -228,7 +215,6 @@ Namespace Redemption
             If Not String.IsNullOrEmpty(smtpAddress) Then myProps(PR_SMTP_ADDRESS) = smtpAddress
         End Sub
         Public ReadOnly Property Name() As String
-        Public ReadOnly Property Address() As String
         Public ReadOnly Property Type() As String
         Public ReadOnly Property MAPIOBJECT() As Object
             Get
@@ -268,19 +254,11 @@ Namespace Redemption
         Friend Sub New(ByVal folder As Outlook.MAPIFolder)
             myFolder = folder
         End Sub
-        Public ReadOnly Property Count() As Integer
+        ''' <summary>By subject (Nothing when none has it).</summary>
+        Default Public ReadOnly Property Item(ByVal subject As String) As MessageItem
             Get
-                Return myFolder.HiddenItems.Count
-            End Get
-        End Property
-        ''' <summary>By subject (Nothing when none has it) or by 1-based index.</summary>
-        Default Public ReadOnly Property Item(ByVal index As Object) As MessageItem
-            Get
-                If TypeOf index Is String Then
-                    Dim found As Outlook.OutlookItem = myFolder.HiddenItems.Find(Function(i) i.Subject = CStr(index))
-                    Return If(found Is Nothing, Nothing, New MessageItem(found))
-                End If
-                Return New MessageItem(myFolder.HiddenItems(CInt(index) - 1))
+                Dim found As Outlook.OutlookItem = myFolder.HiddenItems.Find(Function(i) i.Subject = subject)
+                Return If(found Is Nothing, Nothing, New MessageItem(found))
             End Get
         End Property
         ''' <summary>A new hidden item of a message class, written to the mailbox file when saved.</summary>
@@ -289,7 +267,7 @@ Namespace Redemption
         End Function
     End Class
 
-    ''' <summary>Property access on an Outlook item's or folder's MAPIOBJECT, and items by entry id.</summary>
+    ''' <summary>Property access on an Outlook item's (or address entry's) MAPIOBJECT, and items by entry id.</summary>
     <ProgId("gm.GMMAPIUtils")> _
     Public Class MAPIUtils
         Public Function GetIDsFromNames(ByVal mapiObject As Object, ByVal propertySet As String, ByVal name As Object, Optional ByVal create As Boolean = False) As Integer
@@ -297,21 +275,10 @@ Namespace Redemption
         End Function
         Public Function HrGetOneProp(ByVal mapiObject As Object, ByVal tag As Integer) As Object
             If TypeOf mapiObject Is AddressEntry Then Return CType(mapiObject, AddressEntry).Fields(tag)
-            If TypeOf mapiObject Is Outlook.MAPIFolder Then
-                Dim v As Object = Nothing
-                CType(mapiObject, Outlook.MAPIFolder).MapiProps.TryGetValue(tag.ToString("X8"), v)
-                Return v
-            End If
             Return CType(mapiObject, Outlook.OutlookItem).GetProperty(tag)
         End Function
-        ''' <summary>Sets a property; with save, the item or folder is written to the mailbox file.</summary>
+        ''' <summary>Sets a property; with save, the item is written to the mailbox file.</summary>
         Public Sub HrSetOneProp(ByVal mapiObject As Object, ByVal tag As Integer, ByVal value As Object, Optional ByVal save As Boolean = False)
-            If TypeOf mapiObject Is Outlook.MAPIFolder Then
-                Dim f As Outlook.MAPIFolder = CType(mapiObject, Outlook.MAPIFolder)
-                f.MapiProps(tag.ToString("X8")) = value
-                If save Then f.Save()
-                Return
-            End If
             Dim i As Outlook.OutlookItem = CType(mapiObject, Outlook.OutlookItem)
             i.SetProperty(tag, value)
             If save Then i.Save()
