@@ -31,23 +31,10 @@ Namespace Interop.Outlook
                 Return "12.0.0.6000"
             End Get
         End Property
-        Public ReadOnly Property Name() As String
-            Get
-                Return "Outlook"
-            End Get
-        End Property
         Public ReadOnly Property Session() As [NameSpace]
             Get
                 Dim r As List(Of MAPIFolder) = MailboxFile.Roots ' loads the mailbox, which makes the session
                 Return MailboxFile.Session
-            End Get
-        End Property
-        Public Function GetNamespace(ByVal type As String) As [NameSpace]
-            Return Session
-        End Function
-        Public ReadOnly Property Application() As Application
-            Get
-                Return CType(Me, Application)
             End Get
         End Property
         Public ReadOnly Property Inspectors() As Inspectors
@@ -76,11 +63,6 @@ Namespace Interop.Outlook
             s.Start()
             Return s
         End Function
-        Public Sub Quit()
-            For Each i As Inspector In Outlook.Inspectors.Open.ToArray
-                i.Close(OlInspectorClose.olDiscard)
-            Next
-        End Sub
 
         Private Shared Function AllLive() As _Application()
             SyncLock Live
@@ -118,7 +100,6 @@ Namespace Interop.Outlook
     End Class
 
     Public Class Inspectors
-        Implements IEnumerable
         Friend Shared ReadOnly Instance As New Inspectors
         Friend Shared ReadOnly Open As New List(Of Inspector)
         Public Event NewInspector(ByVal Inspector As Inspector)
@@ -130,25 +111,12 @@ Namespace Interop.Outlook
                 Return Open.Count
             End Get
         End Property
-        ''' <summary>1-based index.</summary>
-        Default Public ReadOnly Property Item(ByVal index As Object) As Inspector
-            Get
-                Return Open(CInt(index) - 1)
-            End Get
-        End Property
-        Public Function Add(ByVal item As Object) As Inspector
-            Return New Inspector(CType(item, OutlookItem))
-        End Function
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return Open.ToArray.GetEnumerator
-        End Function
     End Class
 
     ''' <summary>An item's window. Window is the plain form showing it (the add-in docks into it).</summary>
     Public Class Inspector
         Private ReadOnly myItem As OutlookItem
         Private myForm As InspectorForm
-        Public Event Activate()
 
         Friend Sub New(ByVal item As OutlookItem)
             myItem = item
@@ -163,25 +131,12 @@ Namespace Interop.Outlook
                 Return Outlook.Application.Primary
             End Get
         End Property
-        Public ReadOnly Property Session() As [NameSpace]
-            Get
-                Return MailboxFile.Session
-            End Get
-        End Property
-        Public ReadOnly Property Caption() As String
-            Get
-                Return Window.Text
-            End Get
-        End Property
         Public ReadOnly Property Window() As Form
             Get
                 If myForm Is Nothing Then myForm = New InspectorForm(Me, myItem)
                 Return myForm
             End Get
         End Property
-        Public Sub Display(Optional ByVal modal As Object = False)
-            Show(CBool(modal))
-        End Sub
         Friend Sub Show(ByVal modal As Boolean)
             Dim f As Form = Window
             SyncLock Inspectors.Open
@@ -192,7 +147,6 @@ Namespace Interop.Outlook
                                         SyncLock Inspectors.Open
                                             If Inspectors.Open.Remove(Me) Then Inspectors.Open.Add(Me)
                                         End SyncLock
-                                        RaiseEvent Activate()
                                     End Sub
             AddHandler f.FormClosed, Sub()
                                          SyncLock Inspectors.Open

@@ -5,11 +5,7 @@ Namespace Interop.Outlook
         olFolderOutbox = 4
         olFolderSentMail = 5
         olFolderInbox = 6
-        olFolderCalendar = 9
         olFolderContacts = 10
-        olFolderJournal = 11
-        olFolderNotes = 12
-        olFolderTasks = 13
         olFolderDrafts = 16
     End Enum
     Public Enum OlItemType
@@ -55,9 +51,5 @@ Namespace Interop.Outlook
     Public Enum OlInspectorClose
         olSave = 0
         olDiscard = 1
-        olPromptForSave = 2
-    End Enum
-    Public Enum OlAttachmentType
-        olByValue = 1
     End Enum
 End Namespace

@@ -1,25 +1,10 @@
 ' Stand-in for Outlook's [NameSpace], MAPIFolder, Folders and Items (Interop.Outlook).
 Namespace Interop.Outlook
     Public Class [NameSpace]
-        Public ReadOnly Property Application() As Application
-            Get
-                Return Outlook.Application.Primary
-            End Get
-        End Property
-        Public ReadOnly Property Session() As [NameSpace]
-            Get
-                Return Me
-            End Get
-        End Property
         ''' <summary>The root folder of every store.</summary>
         Public ReadOnly Property Folders() As Folders
             Get
-                Return New Folders(MailboxFile.Roots, Nothing)
-            End Get
-        End Property
-        Public ReadOnly Property CurrentUser() As Recipient
-            Get
-                Return New Recipient(Environment.UserName)
+                Return New Folders(MailboxFile.Roots)
             End Get
         End Property
         Public Function GetDefaultFolder(ByVal folderType As OlDefaultFolders) As MAPIFolder
@@ -35,22 +20,14 @@ Namespace Interop.Outlook
             If i Is Nothing Then Throw New Runtime.InteropServices.COMException("The item " & entryIDItem & " is not in the mailbox.")
             Return i
         End Function
-        Public Sub Logon(Optional ByVal profile As Object = Nothing, Optional ByVal password As Object = Nothing, Optional ByVal showDialog As Object = Nothing, Optional ByVal newSession As Object = Nothing)
-        End Sub
-        Public Sub Logoff()
-        End Sub
     End Class
 
-    ''' <summary>
-    ''' A folder. MapiProps is its property bag (keyed by tag as 8 hex digits, or any name) and
-    ''' HiddenItems its hidden (associated) items; both are kept in the mailbox file.
-    ''' </summary>
+    ''' <summary>A folder. HiddenItems are its hidden (associated) items, kept in the mailbox file.</summary>
     Public Class MAPIFolder
         Private myParent As MAPIFolder
         Friend ReadOnly FolderList As New List(Of MAPIFolder)
         Friend ReadOnly ItemList As New List(Of OutlookItem)
         Public ReadOnly HiddenItems As New List(Of OutlookItem)
-        Public ReadOnly MapiProps As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         Friend DefaultKind As String
 
         Friend Sub New(ByVal name As String, ByVal parent As MAPIFolder)
@@ -64,7 +41,6 @@ Namespace Interop.Outlook
         Public Property EntryID() As String
         Public Property StoreID() As String
         Public Property DefaultItemType() As OlItemType
-        Public Property Description() As String
         ''' <summary>The parent folder; for a store's root folder, the session ([NameSpace]).</summary>
         Public ReadOnly Property Parent() As Object
             Get
@@ -74,32 +50,12 @@ Namespace Interop.Outlook
         End Property
         Public ReadOnly Property Folders() As Folders
             Get
-                Return New Folders(FolderList, Me)
+                Return New Folders(FolderList)
             End Get
         End Property
         Public ReadOnly Property Items() As Items
             Get
                 Return New Items(Me)
-            End Get
-        End Property
-        Public ReadOnly Property FolderPath() As String
-            Get
-                Return If(myParent Is Nothing, "\\", myParent.FolderPath & "\") & Name
-            End Get
-        End Property
-        Public ReadOnly Property Application() As Application
-            Get
-                Return Outlook.Application.Primary
-            End Get
-        End Property
-        Public ReadOnly Property Session() As [NameSpace]
-            Get
-                Return MailboxFile.Session
-            End Get
-        End Property
-        Public ReadOnly Property MAPIOBJECT() As Object
-            Get
-                Return Me
             End Get
         End Property
         Friend ReadOnly Property Root() As MAPIFolder
@@ -116,19 +72,13 @@ Namespace Interop.Outlook
             End SyncLock
             Return i
         End Function
-        ''' <summary>Writes the mailbox file (after changes to MapiProps or HiddenItems).</summary>
-        Public Sub Save()
-            MailboxFile.Save()
-        End Sub
     End Class
 
     Public Class Folders
         Implements IEnumerable
         Private ReadOnly myList As List(Of MAPIFolder)
-        Private ReadOnly myParent As MAPIFolder
-        Friend Sub New(ByVal list As List(Of MAPIFolder), ByVal parent As MAPIFolder)
+        Friend Sub New(ByVal list As List(Of MAPIFolder))
             myList = list
-            myParent = parent
         End Sub
         Public ReadOnly Property Count() As Integer
             Get
@@ -146,21 +96,6 @@ Namespace Interop.Outlook
                 Return myList(CInt(index) - 1)
             End Get
         End Property
-        Public ReadOnly Property Parent() As Object
-            Get
-                Return If(myParent, CObj(MailboxFile.Session))
-            End Get
-        End Property
-        Public Function Add(ByVal name As String, Optional ByVal type As Object = Nothing) As MAPIFolder
-            If myParent Is Nothing Then Throw New NotSupportedException("A store is added in the mailbox file.")
-            Dim f As New MAPIFolder(name, myParent)
-            If type IsNot Nothing Then f.DefaultItemType = If(CInt(type) = OlDefaultFolders.olFolderContacts, OlItemType.olContactItem, OlItemType.olMailItem)
-            SyncLock MailboxFile.Lock
-                myList.Add(f)
-            End SyncLock
-            MailboxFile.Save()
-            Return f
-        End Function
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             SyncLock MailboxFile.Lock
                 Return myList.ToArray.GetEnumerator
@@ -171,7 +106,6 @@ Namespace Interop.Outlook
     Public Class Items
         Implements IEnumerable
         Private ReadOnly myFolder As MAPIFolder
-        Private myPosition As Integer
         Friend Sub New(ByVal folder As MAPIFolder)
             myFolder = folder
         End Sub
@@ -186,32 +120,6 @@ Namespace Interop.Outlook
                 Return myFolder.ItemList(CInt(index) - 1)
             End Get
         End Property
-        Public ReadOnly Property Parent() As Object
-            Get
-                Return myFolder
-            End Get
-        End Property
-        Public Function GetFirst() As Object
-            myPosition = 0
-            Return GetNext()
-        End Function
-        Public Function GetNext() As Object
-            myPosition += 1
-            If myPosition > Count Then Return Nothing
-            Return Item(myPosition)
-        End Function
-        ''' <summary>Creates a new unsaved item of the folder's type, filed here when saved.</summary>
-        Public Function Add(Optional ByVal type As Object = Nothing) As Object
-            Dim i As OutlookItem = OutlookItem.Create(If(myFolder.DefaultItemType = OlItemType.olContactItem, "IPM.Contact", "IPM.Note"))
-            i.Folder = myFolder
-            Return i
-        End Function
-        Public Sub Remove(ByVal index As Integer)
-            SyncLock MailboxFile.Lock
-                myFolder.ItemList.RemoveAt(index - 1)
-            End SyncLock
-            MailboxFile.Save()
-        End Sub
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             SyncLock MailboxFile.Lock
                 Return myFolder.ItemList.ToArray.GetEnumerator

@@ -51,11 +51,6 @@ Namespace Interop.Outlook
                 Return Outlook.Application.Primary
             End Get
         End Property
-        Public ReadOnly Property Session() As [NameSpace]
-            Get
-                Return MailboxFile.Session
-            End Get
-        End Property
         Public ReadOnly Property MAPIOBJECT() As Object
             Get
                 Return Me
@@ -115,22 +110,6 @@ Namespace Interop.Outlook
             MailboxFile.Save()
             Return Me
         End Function
-        ''' <summary>A copy with a new EntryID, filed in the same folder.</summary>
-        Public Function Copy() As Object
-            Dim c As OutlookItem = CType(MemberwiseClone(), OutlookItem)
-            c.EntryID = MailboxFile.NewId()
-            c.GetType.GetField("MapiProps").SetValue(c, New Dictionary(Of String, Object)(MapiProps, StringComparer.OrdinalIgnoreCase))
-            c.myUser = Nothing
-            c.myAttachments = Nothing
-            For Each u As UserProperty In UserProperties
-                c.UserProperties.Add(u.Name, u.Type).Value = u.Value
-            Next
-            For Each a As Attachment In Attachments.List
-                c.Attachments.List.Add(New Attachment(c, a.FileName, a.Data))
-            Next
-            If Folder IsNot Nothing Then c.Save()
-            Return c
-        End Function
         ''' <summary>Opens an inspector window on the item and raises NewInspector.</summary>
         Public Sub Display(Optional ByVal modal As Object = False)
             Dim insp As New Inspector(Me)
@@ -168,7 +147,7 @@ Namespace Interop.Outlook
         Private Shared ReadOnly TagNames As Dictionary(Of Integer, String) = MakeTagNames( _
             "001A=MessageClass,0037=Subject,0E1D=Subject,1000=Body,0E06=ReceivedTime,3007=CreationTime,3008=LastModificationTime,0039=SentOn," & _
             "0017=Importance,0036=Sensitivity,0C1A=SenderName,0042=SenderName,0C1F=SenderEmailAddress,0065=SenderEmailAddress,0C1E=SenderEmailType," & _
-            "0064=SenderEmailType,0E04=To,0E03=CC,0E02=BCC,0040=ReceivedByName,3001=FullName,3A06=FirstName,3A11=LastName,3A44=MiddleName," & _
+            "0064=SenderEmailType,0E04=To,0E03=CC,0E02=BCC,3001=FullName,3A06=FirstName,3A11=LastName,3A44=MiddleName," & _
             "3A45=Title,3A05=Suffix,3A0A=Initials,3A17=JobTitle,3A16=CompanyName,3A18=Department,3A19=OfficeLocation,3A4E=ManagerName," & _
             "3A30=AssistantName,3A46=Profession,3A4F=NickName,3A48=Spouse,3A42=Birthday,3A41=Anniversary,3A00=Account,3A49=ComputerNetworkName," & _
             "3A58=Children,3A4A=CustomerID,3A4D=Gender,3A07=GovernmentIDNumber,3A43=Hobby,3A0C=Language,3A0D=OfficeLocation,3A10=OrganizationalIDNumber," & _
@@ -184,8 +163,8 @@ Namespace Interop.Outlook
             "8082=Email1AddressType,8094=Email2DisplayName,8093=Email2Address,8092=Email2AddressType,80A4=Email3DisplayName,80A3=Email3Address," & _
             "80A2=Email3AddressType,8062=IMAddress,8022=SelectedMailingAddress,801A=HomeAddress,801B=BusinessAddress,801C=OtherAddress," & _
             "8046=BusinessAddressCity,8045=BusinessAddressStreet,8047=BusinessAddressState,8049=BusinessAddressCountry,8048=BusinessAddressPostalCode," & _
-            "804A=BusinessAddressPostOfficeBox,8535=BillingInformation,80D8=InternetFreeBusyAddress,8534=Mileage,804F=User1,8050=User2,8051=User3," & _
-            "8052=User4,802E=YomiCompanyName,802C=YomiFirstName,802D=YomiLastName")
+            "804A=BusinessAddressPostOfficeBox,8535=BillingInformation,80D8=InternetFreeBusyAddress,8534=Mileage," & _
+            "802E=YomiCompanyName,802C=YomiFirstName,802D=YomiLastName")
 
         Private Shared Function MakeTagNames(ByVal s As String) As Dictionary(Of Integer, String)
             Dim d As New Dictionary(Of Integer, String)
@@ -223,12 +202,10 @@ Namespace Interop.Outlook
         Public Property SenderName() As String
         Public Property SenderEmailAddress() As String
         Public Property SenderEmailType() As String
-        Public Property ReceivedByName() As String
         Public Property ReceivedTime() As Date = NoDate
         Public Property SentOn() As Date = NoDate
         Public Property Sent() As Boolean
         Public Property UnRead() As Boolean
-        Public Property HTMLBody() As String
         Public ReadOnly Property Recipients() As Recipients
             Get
                 Return New Recipients(Me)
@@ -361,10 +338,6 @@ Namespace Interop.Outlook
         Public Property OrganizationalIDNumber() As String
         Public Property ReferredBy() As String
         Public Property InternetFreeBusyAddress() As String
-        Public Property User1() As String
-        Public Property User2() As String
-        Public Property User3() As String
-        Public Property User4() As String
         Public Property YomiCompanyName() As String
         Public Property YomiFirstName() As String
         Public Property YomiLastName() As String
@@ -540,18 +513,6 @@ Namespace Interop.Outlook
     Public Class UserProperties
         Implements IEnumerable
         Private ReadOnly myList As New List(Of UserProperty)
-        Public ReadOnly Property Count() As Integer
-            Get
-                Return myList.Count
-            End Get
-        End Property
-        ''' <summary>1-based index or name.</summary>
-        Default Public ReadOnly Property Item(ByVal index As Object) As UserProperty
-            Get
-                If TypeOf index Is String Then Return Find(CStr(index))
-                Return myList(CInt(index) - 1)
-            End Get
-        End Property
         Public Function Find(ByVal name As String, Optional ByVal custom As Object = Nothing) As UserProperty
             Return myList.Find(Function(p) String.Equals(p.Name, name, StringComparison.OrdinalIgnoreCase))
         End Function
@@ -560,9 +521,6 @@ Namespace Interop.Outlook
             If p Is Nothing Then p = New UserProperty(name, type) : myList.Add(p)
             Return p
         End Function
-        Public Sub Remove(ByVal index As Integer)
-            myList.RemoveAt(index - 1)
-        End Sub
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return myList.GetEnumerator
         End Function
@@ -616,60 +574,30 @@ Namespace Interop.Outlook
         End Property
         ''' <summary>Attaches a copy of a file (Source is its path).</summary>
         Public Function Add(ByVal source As Object, Optional ByVal type As Object = Nothing, Optional ByVal position As Object = Nothing, Optional ByVal displayName As Object = Nothing) As Attachment
-            Dim a As New Attachment(myItem, IO.Path.GetFileName(CStr(source)), IO.File.ReadAllBytes(CStr(source)))
+            Dim a As New Attachment(IO.Path.GetFileName(CStr(source)), IO.File.ReadAllBytes(CStr(source)))
             List.Add(a)
             myItem.Saved = False
             Return a
         End Function
-        Public Sub Remove(ByVal index As Integer)
-            List.RemoveAt(index - 1)
-            myItem.Saved = False
-        End Sub
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return List.GetEnumerator
         End Function
     End Class
 
     Public Class Attachment
-        Private ReadOnly myItem As OutlookItem
         Friend ReadOnly Data As Byte()
-        Friend Sub New(ByVal item As OutlookItem, ByVal name As String, ByVal data As Byte())
-            myItem = item
+        Friend Sub New(ByVal name As String, ByVal data As Byte())
             FileName = name
             Me.Data = data
         End Sub
         Public ReadOnly Property FileName() As String
-        Public ReadOnly Property DisplayName() As String
-            Get
-                Return FileName
-            End Get
-        End Property
         Public ReadOnly Property Size() As Integer
             Get
                 Return Data.Length
             End Get
         End Property
-        Public ReadOnly Property Index() As Integer
-            Get
-                Return myItem.Attachments.List.IndexOf(Me) + 1
-            End Get
-        End Property
-        Public ReadOnly Property Parent() As Object
-            Get
-                Return myItem
-            End Get
-        End Property
-        Public ReadOnly Property Type() As OlAttachmentType
-            Get
-                Return OlAttachmentType.olByValue
-            End Get
-        End Property
         Public Sub SaveAsFile(ByVal path As String)
             IO.File.WriteAllBytes(path, Data)
-        End Sub
-        Public Sub Delete()
-            myItem.Attachments.List.Remove(Me)
-            myItem.Saved = False
         End Sub
     End Class
 
@@ -678,22 +606,15 @@ Namespace Interop.Outlook
         Implements IEnumerable
         Private ReadOnly myList As New List(Of Recipient)
         Friend Sub New(ByVal mail As MailItem)
-            For Each kind As Integer In New Integer() {1, 2, 3}
-                Dim line As String = If(kind = 1, mail.To, If(kind = 2, mail.CC, mail.BCC))
+            For Each line As String In New String() {mail.To, mail.CC, mail.BCC}
                 For Each r As String In If(line, "").Split(New Char() {";"c, ","c}, StringSplitOptions.RemoveEmptyEntries)
-                    If r.Trim.Length > 0 Then myList.Add(New Recipient(r.Trim) With {.Type = kind})
+                    If r.Trim.Length > 0 Then myList.Add(New Recipient(r.Trim))
                 Next
             Next
         End Sub
         Public ReadOnly Property Count() As Integer
             Get
                 Return myList.Count
-            End Get
-        End Property
-        ''' <summary>1-based index.</summary>
-        Default Public ReadOnly Property Item(ByVal index As Object) As Recipient
-            Get
-                Return myList(CInt(index) - 1)
             End Get
         End Property
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
@@ -715,7 +636,5 @@ Namespace Interop.Outlook
         End Sub
         Public ReadOnly Property Name() As String
         Public ReadOnly Property Address() As String
-        ''' <summary>1 = To, 2 = CC, 3 = BCC.</summary>
-        Public Property Type() As Integer
     End Class
 End Namespace

@@ -8,7 +8,6 @@
 '   <folder name="Mailbox" id=".." store="..">   a root folder = a store (Session.Folders)
 '     <folder name="Inbox" default="Inbox" type="olMailItem">   default = Inbox, SentMail,
 '                                     DeletedItems, Drafts, Outbox, Contacts (first store holding it)
-'       <prop tag="8001001E" type="String">v</prop>   folder property bag (MapiProps)
 '       <item id=".." class="IPM.Note">               a visible item; <hidden ..> a hidden item
 '         <Subject>..</Subject>     any item property by its Outlook name (dates ISO 8601)
 '         <user name="X" type="olText">v</user>       a user property
@@ -98,7 +97,6 @@ Namespace Interop.Outlook
             Dim t As String = CStr(x.Attribute("type"))
             If t Is Nothing And String.Equals(f.DefaultKind, "Contacts", StringComparison.OrdinalIgnoreCase) Then t = "olContactItem"
             If t IsNot Nothing Then f.DefaultItemType = CType([Enum].Parse(GetType(OlItemType), t, True), OlItemType)
-            ReadBag(x, f.MapiProps)
             For Each e As XElement In x.Elements
                 Select Case e.Name.LocalName
                     Case "folder" : f.FolderList.Add(ReadFolder(e, f, f.StoreID, changed))
@@ -122,7 +120,7 @@ Namespace Interop.Outlook
                         Dim t As OlUserPropertyType = CType([Enum].Parse(GetType(OlUserPropertyType), If(CStr(e.Attribute("type")), "olText"), True), OlUserPropertyType)
                         item.UserProperties.Add(CStr(e.Attribute("name")), t).Value = ToValue(e.Value, UserProperty.ClrType(t))
                     Case "attachment"
-                        item.Attachments.List.Add(New Attachment(item, CStr(e.Attribute("name")), Convert.FromBase64String(e.Value)))
+                        item.Attachments.List.Add(New Attachment(CStr(e.Attribute("name")), Convert.FromBase64String(e.Value)))
                     Case "prop"
                     Case Else
                         Dim pi As Reflection.PropertyInfo = item.GetType.GetProperty(e.Name.LocalName)
@@ -195,7 +193,6 @@ Namespace Interop.Outlook
             If f.Parent Is Session Then x.SetAttributeValue("store", f.StoreID)
             If Not String.IsNullOrEmpty(f.DefaultKind) Then x.SetAttributeValue("default", f.DefaultKind)
             If f.DefaultItemType <> OlItemType.olMailItem Then x.SetAttributeValue("type", f.DefaultItemType.ToString)
-            WriteBag(x, f.MapiProps)
             For Each s As MAPIFolder In f.FolderList
                 x.Add(WriteFolder(s))
             Next

@@ -8,12 +8,11 @@ Namespace Interop.Outlook
     Public Class Search
         Private ReadOnly myFolders As New List(Of MAPIFolder)
         Private ReadOnly myTest As Func(Of OutlookItem, Boolean)
+        Private ReadOnly mySubFolders As Boolean
         Private myStopped, myDone As Boolean
 
         Friend Sub New(ByVal scope As String, ByVal filter As String, ByVal subFolders As Boolean, ByVal tag As String)
-            Me.Scope = scope
-            Me.Filter = filter
-            Me.SearchSubFolders = subFolders
+            mySubFolders = subFolders
             Me.Tag = tag
             Results = New Results
             For Each m As Match In Regex.Matches(scope, "'((?:[^']|'')*)'|([^,']+)")
@@ -24,15 +23,7 @@ Namespace Interop.Outlook
         End Sub
 
         Public ReadOnly Property Tag() As String
-        Public ReadOnly Property Filter() As String
-        Public ReadOnly Property Scope() As String
-        Public ReadOnly Property SearchSubFolders() As Boolean
         Public ReadOnly Property Results() As Results
-        Public ReadOnly Property Application() As Application
-            Get
-                Return Outlook.Application.Primary
-            End Get
-        End Property
 
         ''' <summary>Stops an unfinished search and raises AdvancedSearchStopped.</summary>
         Public Sub [Stop]()
@@ -67,7 +58,7 @@ Namespace Interop.Outlook
             Dim folders As New List(Of MAPIFolder)
             SyncLock MailboxFile.Lock
                 For Each f As MAPIFolder In myFolders
-                    If SearchSubFolders Then folders.AddRange(MailboxFile.AllFolders(f)) Else folders.Add(f)
+                    If mySubFolders Then folders.AddRange(MailboxFile.AllFolders(f)) Else folders.Add(f)
                 Next
             End SyncLock
             For Each f As MAPIFolder In folders.Distinct
@@ -180,7 +171,6 @@ Namespace Interop.Outlook
 
     ''' <summary>Search results: 1-based Item, Sort, GetFirst/GetNext.</summary>
     Public Class Results
-        Implements IEnumerable
         Private ReadOnly myList As New List(Of OutlookItem)
         Private myPosition As Integer
         Friend Sub Add(ByVal i As OutlookItem)
@@ -226,17 +216,6 @@ Namespace Interop.Outlook
                 If myPosition >= myList.Count Then Return Nothing
                 myPosition += 1
                 Return myList(myPosition - 1)
-            End SyncLock
-        End Function
-        Public Function GetLast() As Object
-            SyncLock myList
-                myPosition = myList.Count
-                Return If(myPosition = 0, Nothing, myList(myPosition - 1))
-            End SyncLock
-        End Function
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            SyncLock myList
-                Return myList.ToArray.GetEnumerator
             End SyncLock
         End Function
     End Class
