@@ -102,11 +102,6 @@ Namespace ObroVik.MSO
 
     Public Class ADXOlItemSendEventArgs
         Inherits EventArgs
-        Public ReadOnly Property Item As Object
-        Public Property Cancel As Boolean
-        Public Sub New(ByVal item As Object)
-            Me.Item = item
-        End Sub
     End Class
 
     ''' <summary>Outlook's application events for the connected host; ItemSend is raised when it sends a mail.</summary>
@@ -133,9 +128,7 @@ Namespace ObroVik.MSO
         End Sub
 
         Private Sub OnItemSend(ByVal item As Object, ByRef cancel As Boolean)
-            Dim e As New ADXOlItemSendEventArgs(item) With {.Cancel = cancel}
-            RaiseEvent ItemSend(Me, e)
-            cancel = e.Cancel
+            RaiseEvent ItemSend(Me, New ADXOlItemSendEventArgs)
         End Sub
     End Class
 

@@ -4,25 +4,16 @@ Namespace ObroVik.OL
     Public Class OBDELIXExceptionManager
 
         Public Enum UserErrorDefaultButton
-            Button1 = 0
-            Button2 = 1
             Button3 = 2
         End Enum
 
-        ' Shows the title, the detail and the exception's message with the given buttons and icon;
-        ' returns the button pressed. A default button beyond the buttons shown falls back to the first.
+        ' Shows the title, the detail and the exception's message with OK and Cancel (else OK alone) and
+        ' the error icon when asked for; returns the button pressed. A default button beyond the buttons
+        ' shown falls back to the first.
         Public Shared Function ShowDialog(ByVal title As String, ByVal detail As String, ByVal exception As Exception,
                                           ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon,
                                           ByVal defaultButton As UserErrorDefaultButton) As DialogResult
-            Dim results As DialogResult()
-            Select Case buttons
-                Case MessageBoxButtons.OKCancel : results = {DialogResult.OK, DialogResult.Cancel}
-                Case MessageBoxButtons.AbortRetryIgnore : results = {DialogResult.Abort, DialogResult.Retry, DialogResult.Ignore}
-                Case MessageBoxButtons.YesNoCancel : results = {DialogResult.Yes, DialogResult.No, DialogResult.Cancel}
-                Case MessageBoxButtons.YesNo : results = {DialogResult.Yes, DialogResult.No}
-                Case MessageBoxButtons.RetryCancel : results = {DialogResult.Retry, DialogResult.Cancel}
-                Case Else : results = {DialogResult.OK}
-            End Select
+            Dim results As DialogResult() = If(buttons = MessageBoxButtons.OKCancel, {DialogResult.OK, DialogResult.Cancel}, {DialogResult.OK})
 
             Using form As New Form()
                 form.Text = "Error"
@@ -31,15 +22,8 @@ Namespace ObroVik.OL
                 form.StartPosition = FormStartPosition.CenterScreen
                 form.ClientSize = New Size(460, 260)
 
-                Dim sysIcon As Icon = Nothing
-                Select Case icon
-                    Case MessageBoxIcon.Error : sysIcon = SystemIcons.Error
-                    Case MessageBoxIcon.Warning : sysIcon = SystemIcons.Warning
-                    Case MessageBoxIcon.Question : sysIcon = SystemIcons.Question
-                    Case MessageBoxIcon.Information : sysIcon = SystemIcons.Information
-                End Select
-                If sysIcon IsNot Nothing Then
-                    form.Controls.Add(New PictureBox() With {.Image = sysIcon.ToBitmap(), .Bounds = New Rectangle(12, 12, 32, 32)})
+                If icon = MessageBoxIcon.Error Then
+                    form.Controls.Add(New PictureBox() With {.Image = SystemIcons.Error.ToBitmap(), .Bounds = New Rectangle(12, 12, 32, 32)})
                 End If
                 form.Controls.Add(New Label() With {.Text = title, .Font = New Font(form.Font, FontStyle.Bold), .Bounds = New Rectangle(54, 12, 394, 34)})
                 form.Controls.Add(New Label() With {.Text = detail, .Bounds = New Rectangle(54, 50, 394, 34)})
