@@ -9,8 +9,6 @@ Namespace UIComponents
 
     ''' <summary>Which top corners of a caption are rounded.</summary>
     Public Enum CornerType
-        None = 0
-        TopLeftCurved = 1
         TopRightCurved = 2
         TopCurved = 3
     End Enum

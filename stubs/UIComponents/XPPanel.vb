@@ -1,5 +1,5 @@
 ' Stands in for the UIComponents XP panel library: XPPanel, a caption (gradient, image from an ImageSet, text, an
-' expand/collapse arrow) over a content area. Clicking the caption collapses or expands it at once (no animation).
+' arrow) over a content area, always expanded (no animation).
 Namespace UIComponents
 
     Public Class XPPanel
@@ -8,7 +8,6 @@ Namespace UIComponents
         Private _caption As String = String.Empty
         Private _captionHeight As Integer = 33
         Private _panelHeight As Integer
-        Private _expanded As Boolean = True
         Private _hot As Boolean
         Private _pressed As Boolean
 
@@ -29,32 +28,14 @@ Namespace UIComponents
             End Set
         End Property
 
-        ''' <summary>Height of the content area when expanded (the panel is CaptionHeight taller).</summary>
+        ''' <summary>Height of the content area (the panel is the caption's height taller).</summary>
         Public Property PanelHeight As Integer
             Get
                 Return _panelHeight
             End Get
             Set(ByVal value As Integer)
                 _panelHeight = Math.Max(0, value)
-                If _expanded Then Height = _captionHeight + _panelHeight
-            End Set
-        End Property
-
-        Public ReadOnly Property CaptionHeight As Integer
-            Get
-                Return _captionHeight
-            End Get
-        End Property
-
-        Public Property Expanded As Boolean
-            Get
-                Return _expanded
-            End Get
-            Set(ByVal value As Boolean)
-                If value = _expanded Then Return
-                _expanded = value
-                Height = If(value, _captionHeight + _panelHeight, _captionHeight)
-                Invalidate()
+                Height = _captionHeight + _panelHeight
             End Set
         End Property
 
@@ -103,9 +84,7 @@ Namespace UIComponents
 
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
             MyBase.OnMouseUp(e)
-            Dim wasPressed As Boolean = _pressed
             _pressed = False
-            If wasPressed AndAlso CaptionRect.Contains(e.Location) Then Expanded = Not Expanded
             Invalidate(CaptionRect)
         End Sub
 
@@ -120,7 +99,7 @@ Namespace UIComponents
             Dim g As Graphics = e.Graphics
             g.SmoothingMode = SmoothingMode.AntiAlias
             Dim cap As Rectangle = CaptionRect
-            If _expanded AndAlso Height > _captionHeight Then
+            If Height > _captionHeight Then
                 Dim body As New Rectangle(0, _captionHeight, Width - 1, Height - _captionHeight - 1)
                 Using b As Brush = PanelGradient.CreateBrush(body, PanelGradientMode), p As New Pen(CaptionGradient.End)
                     g.FillRectangle(b, body)
@@ -168,23 +147,21 @@ Namespace UIComponents
         Private Function CaptionPath(ByVal r As Rectangle) As GraphicsPath
             Dim path As New GraphicsPath()
             Dim d As Integer = Math.Min(12, r.Height)
-            Dim left As Boolean = CaptionCornerType = CornerType.TopLeftCurved OrElse CaptionCornerType = CornerType.TopCurved
-            Dim right As Boolean = CaptionCornerType = CornerType.TopRightCurved OrElse CaptionCornerType = CornerType.TopCurved
-            If left Then path.AddArc(r.X, r.Y, d, d, 180, 90) Else path.AddLine(r.X, r.Y, r.X, r.Y)
-            If right Then path.AddArc(r.Right - d - 1, r.Y, d, d, 270, 90) Else path.AddLine(r.Right, r.Y, r.Right, r.Y)
+            If CaptionCornerType = CornerType.TopCurved Then path.AddArc(r.X, r.Y, d, d, 180, 90) Else path.AddLine(r.X, r.Y, r.X, r.Y)
+            path.AddArc(r.Right - d - 1, r.Y, d, d, 270, 90) ' both corner types round the top right corner
             path.AddLine(r.Right, r.Bottom, r.X, r.Bottom)
             path.CloseFigure()
             Return path
         End Function
 
-        ''' <summary>A chevron at the caption's right end (up when expanded), in a circle for the XP style.</summary>
+        ''' <summary>A chevron (up) at the caption's right end, in a circle for the XP style.</summary>
         Private Sub DrawArrow(ByVal g As Graphics, ByVal color As Color)
             Dim size As Integer = 16
             Dim cx As Integer = Width - size \ 2 - 8
             Dim cy As Integer = _captionHeight \ 2
             Using p As New Pen(color, 2)
                 If XPPanelStyle = XPPanelStyle.WindowsXP Then g.DrawEllipse(Pens.White, cx - size \ 2, cy - size \ 2, size, size)
-                Dim dy As Integer = If(_expanded, -2, 2)
+                Dim dy As Integer = -2
                 g.DrawLines(p, {New Point(cx - 4, cy - dy), New Point(cx, cy + dy), New Point(cx + 4, cy - dy)})
             End Using
         End Sub
