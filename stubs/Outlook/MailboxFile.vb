@@ -1,13 +1,13 @@
 ' Stand-in for Outlook's message store: the mailbox lives in an XML file (not part of Outlook's
 ' object model). Path: environment variable OUTLOOK_MAILBOX, else <local data>/Outlook/mailbox.xml
 ' (created with one store "Mailbox" and its default folders when missing). Every Save, Move,
-' Delete, Send and hidden-item or property change writes the whole file back.
+' Delete, Send and hidden-item or property change writes the whole file back, keeping the folders and
+' items another process wrote to it since this one last read or wrote it (unless deleted here).
 '
 ' <mailbox named="A000=guid|name;...">            named-property ids given out by GetIDFromName
 '   <folder name="Mailbox" id=".." store="..">   a root folder = a store (Session.Folders)
 '     <folder name="Inbox" default="Inbox" type="olMailItem">   default = Inbox, SentMail,
 '                                     DeletedItems, Drafts, Outbox, Contacts (first store holding it)
-'       <prop tag="8001001E" type="String">v</prop>   folder property bag (MapiProps)
 '       <item id=".." class="IPM.Note">               a visible item; <hidden ..> a hidden item
 '         <Subject>..</Subject>     any item property by its Outlook name (dates ISO 8601)
 '         <user name="X" type="olText">v</user>       a user property
@@ -24,6 +24,8 @@ Namespace Interop.Outlook
         Private Shared myRoots As List(Of MAPIFolder)
         Private Shared myPath As String
         Private Shared myNamed As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+        Private Shared myStamp As Date
+        Friend Shared ReadOnly Deleted As New HashSet(Of String)
         Friend Shared Session As [NameSpace]
 
         Private Sub New()
@@ -55,11 +57,13 @@ Namespace Interop.Outlook
                 myPath = file
                 myRoots = New List(Of MAPIFolder)
                 myNamed.Clear()
+                Deleted.Clear()
                 If Session Is Nothing Then Session = New [NameSpace]
                 Dim changed As Boolean = True
                 If IO.File.Exists(file) Then
                     changed = False
                     Dim doc As XDocument = XDocument.Load(file)
+                    myStamp = IO.File.GetLastWriteTimeUtc(file)
                     Dim named As String = CStr(doc.Root.Attribute("named"))
                     If Not String.IsNullOrEmpty(named) Then
                         For Each pair As String In named.Split(";"c)
@@ -93,7 +97,6 @@ Namespace Interop.Outlook
             Dim t As String = CStr(x.Attribute("type"))
             If t Is Nothing And String.Equals(f.DefaultKind, "Contacts", StringComparison.OrdinalIgnoreCase) Then t = "olContactItem"
             If t IsNot Nothing Then f.DefaultItemType = CType([Enum].Parse(GetType(OlItemType), t, True), OlItemType)
-            ReadBag(x, f.MapiProps)
             For Each e As XElement In x.Elements
                 Select Case e.Name.LocalName
                     Case "folder" : f.FolderList.Add(ReadFolder(e, f, f.StoreID, changed))
@@ -117,7 +120,7 @@ Namespace Interop.Outlook
                         Dim t As OlUserPropertyType = CType([Enum].Parse(GetType(OlUserPropertyType), If(CStr(e.Attribute("type")), "olText"), True), OlUserPropertyType)
                         item.UserProperties.Add(CStr(e.Attribute("name")), t).Value = ToValue(e.Value, UserProperty.ClrType(t))
                     Case "attachment"
-                        item.Attachments.List.Add(New Attachment(item, CStr(e.Attribute("name")), Convert.FromBase64String(e.Value)))
+                        item.Attachments.List.Add(New Attachment(CStr(e.Attribute("name")), Convert.FromBase64String(e.Value)))
                     Case "prop"
                     Case Else
                         Dim pi As Reflection.PropertyInfo = item.GetType.GetProperty(e.Name.LocalName)
@@ -153,6 +156,7 @@ Namespace Interop.Outlook
         Public Shared Sub Save()
             SyncLock Lock
                 If myRoots Is Nothing Then Return
+                If File.Exists(Path) AndAlso File.GetLastWriteTimeUtc(Path) <> myStamp Then Merge(XDocument.Load(Path).Root, Nothing)
                 Dim doc As New XElement("mailbox")
                 If myNamed.Count > 0 Then doc.SetAttributeValue("named", String.Join(";", myNamed.Select(Function(k) k.Value.ToString("X4") & "=" & k.Key).ToArray))
                 For Each f As MAPIFolder In myRoots
@@ -164,7 +168,24 @@ Namespace Interop.Outlook
                 doc.Save(tmp)
                 If File.Exists(Path) Then File.Delete(Path)
                 File.Move(tmp, Path)
+                myStamp = File.GetLastWriteTimeUtc(Path)
             End SyncLock
+        End Sub
+
+        ' Adds the folders and items of the file (x: the mailbox or a folder) that this process neither holds nor deleted.
+        Private Shared Sub Merge(ByVal x As XElement, ByVal parent As MAPIFolder)
+            Dim changed As Boolean
+            For Each e As XElement In x.Elements
+                Dim id As String = CStr(e.Attribute("id"))
+                If e.Name = "folder" Then
+                    Dim f As MAPIFolder = FindFolder(id)
+                    If f IsNot Nothing Then Merge(e, f) : Continue For
+                    f = ReadFolder(e, parent, If(parent Is Nothing, Nothing, parent.StoreID), changed)
+                    If parent Is Nothing Then myRoots.Add(f) Else parent.FolderList.Add(f)
+                ElseIf (e.Name = "item" Or e.Name = "hidden") AndAlso Not Deleted.Contains(id) AndAlso FindItem(id) Is Nothing Then
+                    If e.Name = "item" Then parent.ItemList.Add(ReadItem(e, parent, changed)) Else parent.HiddenItems.Add(ReadItem(e, parent, changed))
+                End If
+            Next
         End Sub
 
         Private Shared Function WriteFolder(ByVal f As MAPIFolder) As XElement
@@ -172,7 +193,6 @@ Namespace Interop.Outlook
             If f.Parent Is Session Then x.SetAttributeValue("store", f.StoreID)
             If Not String.IsNullOrEmpty(f.DefaultKind) Then x.SetAttributeValue("default", f.DefaultKind)
             If f.DefaultItemType <> OlItemType.olMailItem Then x.SetAttributeValue("type", f.DefaultItemType.ToString)
-            WriteBag(x, f.MapiProps)
             For Each s As MAPIFolder In f.FolderList
                 x.Add(WriteFolder(s))
             Next

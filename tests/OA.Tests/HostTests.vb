@@ -26,7 +26,7 @@ Public Class HostTests
     Private Shared Function Show(ByVal folder As Outlook.OlDefaultFolders) As String
         Dim app As New Outlook.Application
         Dim addin As ObroVik.MSO.ADXAddinModule = Connect(app)
-        Dim form As OA.SideShowForm = Display(app, app.Session.GetDefaultFolder(folder).Items(1))
+        Dim form As OA.SideShowForm = Display(app, app.Session.GetDefaultFolder(folder).Items.Cast(Of Object).First)
         Dim seen As String = "none"
         If form IsNot Nothing Then seen = String.Join(" ", form.Dock, form.PanelEmailContent.Controls(0).GetType.Name, form.PanelContactContent.Controls(0).GetType.Name, form.FooterLinkLabel.Text.Trim)
         app.ActiveInspector.Close(Outlook.OlInspectorClose.olDiscard)

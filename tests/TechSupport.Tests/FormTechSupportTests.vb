@@ -80,8 +80,8 @@ Public Class FormTechSupportTests
         Return shown
     End Function
 
-    Private Function SentMail() As Outlook.Items
-        Return New Outlook.Application().Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderSentMail).Items
+    Private Function SentMail() As Outlook.MailItem()
+        Return New Outlook.Application().Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderSentMail).Items.Cast(Of Outlook.MailItem).ToArray
     End Function
 
     <Fact>
@@ -107,7 +107,7 @@ Public Class FormTechSupportTests
             Assert.Equal("Abort sending message", SendAndAnswer(form))
             Assert.True(form.IsDisposed)
         End Using
-        Assert.Equal(0, SentMail.Count)
+        Assert.Equal(0, SentMail.Length)
 
         Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
         File.WriteAllText(Path.Combine(myUser, "settings.xml"), "<s/>")
@@ -117,12 +117,37 @@ Public Class FormTechSupportTests
             Assert.Equal("Message Sent", SendAndAnswer(form))
         End Using
         Outlook.MailboxFile.Open(Outlook.MailboxFile.Path)
-        Dim mail As Outlook.MailItem = CType(SentMail.Item(1), Outlook.MailItem)
+        Dim mail As Outlook.MailItem = SentMail(0)
         Assert.Equal("support@helpdesk.example", mail.To)
         Assert.Equal("Need Help OutlookAssociate", mail.Subject)
         Assert.StartsWith("It hangs." & Environment.NewLine & Environment.NewLine & "***System Information***", mail.Body)
         ' Mono has no system folder, so the check looks for /eSellerateControl350.dll and /eSellerateEngine.dll: none here.
         Assert.EndsWith("EC: FalseEE: False", mail.Body)
         Assert.Equal(New String() {"settings.xml", "Associate.log"}, mail.Attachments.Cast(Of Outlook.Attachment).Select(Function(a) a.FileName).ToArray)
+    End Sub
+
+    ' Send For Help in an AppDomain of its own, as TechSupport.exe beside a running Outlook: its own copy of the mailbox.
+    Private Shared Sub SendBesideOutlook()
+        Outlook.MailboxFile.Open(CStr(AppDomain.CurrentDomain.GetData("box")))
+        Using form As New BelriNor.FormTechSupport
+            AppDomain.CurrentDomain.SetData("shown", SendAndAnswer(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub T2_TheMailStaysWhenOutlookWritesTheMailboxAfterwards()
+        Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
+        ' Mono writes registry changes to its files later; the other AppDomain reads "Path" from there.
+        Registry.CurrentUser.OpenSubKey("Software\TelmeVio\Associate").Flush()
+        Dim domain As AppDomain = AppDomain.CreateDomain("TechSupport", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        domain.SetData("box", Outlook.MailboxFile.Path)
+        domain.DoCallBack(AddressOf SendBesideOutlook)
+        Assert.Equal("Message Sent", CStr(domain.GetData("shown")))
+        AppDomain.Unload(domain)
+        Dim draft As Outlook.MailItem = CType(New Outlook.Application().CreateItem(Outlook.OlItemType.olMailItem), Outlook.MailItem)
+        draft.To = "ann@example.com"
+        draft.Send()
+        Outlook.MailboxFile.Open(Outlook.MailboxFile.Path)
+        Assert.Equal(2, SentMail.Length)
     End Sub
 End Class
