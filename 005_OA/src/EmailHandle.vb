@@ -247,6 +247,7 @@ Partial Friend Class EmailHandle
                 End If
 
                 Me.Calendar.Visible = False
+                Me.myEmailViewer.Height = Me.ItemListView.Top - Me.Calendar.Top
                 Me.myEmailViewer.Visible = True
                 Me.myEmailViewer.BringToFront()
             Catch ex As Exception

@@ -106,4 +106,19 @@ Public Class EmailHandleTests
         Assert.Contains(Res.EH_SInvalidSenderAddress, seen(4))
         Assert.Equal({"False", "0"}, {seen(5), seen(7)})
     End Sub
+
+    Private Shared Sub Preview()
+        Dim app As New Outlook.Application
+        Connect(app)
+        Dim eh As EmailHandle = Section(app, "OPEN")
+        Dim enter As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellMouseEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        enter.Invoke(eh.ItemListView, {New DataGridViewCellEventArgs(eh.ItemListView.Columns("Subject").Index, 0)})
+        Dim viewer As FrmMail = eh.PanelContent.Controls.OfType(Of FrmMail)().Single
+        Report(viewer.Visible, viewer.llbSubject.Text, viewer.Bottom <= eh.ItemListView.Top)
+    End Sub
+
+    <Fact>
+    Public Sub A3_HoveringTheFirstRowPreviewsItsMailAboveTheList()
+        Assert.Equal({"True", "Today's", "True"}, Start(AddressOf Preview))
+    End Sub
 End Class
