@@ -307,7 +307,10 @@ namespace ObroVik.OL
             objCollection = this.outlookApplication.GetType().InvokeMember("COMAddIns",
               System.Reflection.BindingFlags.GetProperty, null, this.outlookApplication, new object[0]);
             if (objCollection == null)
+            {
               DoError(this, new System.Exception("COM AddIns have not been determined."));
+              return;
+            }
             object objCount = objCollection.GetType().InvokeMember("Count",
               System.Reflection.BindingFlags.GetProperty, null, objCollection, new object[0]);
             // The COMAddIns collection is indexed from 1 to Count. An exception from any add-in
@@ -397,7 +400,7 @@ namespace ObroVik.OL
     {
       /// <summary>
       /// These are the standard component category IDs for safe for scripting and safe for
-      /// initializing. They are written under this class's CLSID key.
+      /// initializing. RegisterSafeForScripting writes them under a class's CLSID key.
       /// </summary>
       private static string CATID_SafeForScripting   = "7DD95801-9882-11CF-9FA9-00AA006C42C4";
       private static string CATID_SafeForInitializing = "7DD95802-9882-11CF-9FA9-00AA006C42C4";
@@ -407,8 +410,8 @@ namespace ObroVik.OL
         try
         {
           // Failures are swallowed. If the first key fails, the second is not attempted.
-          Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\\{" + t.GUID.ToString() + "}\\Implemented Categories\\{" + CATID_SafeForScripting + "}");
-          Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\\{" + t.GUID.ToString() + "}\\Implemented Categories\\{" + CATID_SafeForInitializing + "}");
+          Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\\{" + t.GUID.ToString() + "}\\Implemented Categories\\{" + CATID_SafeForScripting + "}").Close();
+          Microsoft.Win32.Registry.ClassesRoot.CreateSubKey("CLSID\\{" + t.GUID.ToString() + "}\\Implemented Categories\\{" + CATID_SafeForInitializing + "}").Close();
         }
         catch (Exception)
         {
@@ -480,10 +483,10 @@ namespace ObroVik.OL
     [ComRegisterFunction()]
     public static void RegisterFunction(Type t)
     {
-      // The Control key is written before the categories, and the unregister function removes them
-      // in the same order.
+      // Only the Control key is written: the control is not marked safe for scripting or
+      // initializing, so no web page can drive it. The unregister function still removes both
+      // category keys that an earlier registration may have left.
       GartaTia.ComHelper.ControlRegister(t);
-      GartaTia.ComHelper.RegisterSafeForScripting(t);
     }
 
     [ComUnregisterFunction()]

@@ -29,7 +29,7 @@ static class Program
     string clsid = "CLSID\\{" + t.GUID + "}";
     Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
 
-    // Without a CLSID key RegisterFunction writes no "Control" key (only the categories).
+    // Without a CLSID key RegisterFunction writes no "Control" key.
     GartaTia.RegisterFunction(t);
     Print("RegisterFunction with no CLSID key:", clsid);
     GartaTia.UnregisterFunction(t);

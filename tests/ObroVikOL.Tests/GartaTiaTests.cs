@@ -27,9 +27,10 @@ public class GartaTiaTests
     using (RegistryKey key = Registry.ClassesRoot.OpenSubKey(path)) return key != null;
   }
 
-  // G1: the Control key needs the CLSID key; both category keys are written; unregister removes all three.
+  // G1: the Control key needs the CLSID key; the control is not marked safe for scripting or initializing;
+  // unregister removes the Control key and the category keys an earlier registration left.
   [Fact]
-  public void RegisterAndUnregisterWriteAndRemoveControlAndCategories()
+  public void RegisterWritesOnlyControlAndUnregisterRemovesControlAndCategories()
   {
     Type t = typeof(Registered);
     string clsid = "CLSID\\{" + t.GUID + "}", cats = clsid + "\\Implemented Categories\\{";
@@ -43,7 +44,9 @@ public class GartaTiaTests
 
       Registry.ClassesRoot.CreateSubKey(clsid).Close();
       GartaTia.RegisterFunction(t);
-      Assert.All(keys, k => Assert.True(Exists(k), k));
+      Assert.Equal(new[] { true, false, false }, keys.Select(Exists));
+      Registry.ClassesRoot.CreateSubKey(keys[1]).Close();
+      Registry.ClassesRoot.CreateSubKey(keys[2]).Close();
       GartaTia.UnregisterFunction(t);
       Assert.All(keys, k => Assert.False(Exists(k), k));
       Assert.True(Exists(clsid));
