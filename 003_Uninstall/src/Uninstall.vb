@@ -107,21 +107,33 @@ Public Class Uninstall
         While p.WaitForExit(My.Settings.Wait4Exit_TimeoutInterval) = False
             If p.HasExited Then Exit While
             ' Cancelling only stops this wait. The msiexec process started above is left running.
-            If Worker.CancellationPending Then Exit While
+            If Worker.CancellationPending Then e.Cancel = True : Return
         End While
+        e.Result = p.ExitCode
 
     End Sub
 
     ''' <summary>
-    ''' Runs on the UI thread. Outlook is closed again on TabPage4 before the success page is shown.
+    ''' Runs on the UI thread. Outlook is closed again on TabPage4 before the last page is shown. It
+    ''' reports success only when msiexec ran to the end with a success code (0, or 1641 and 3010
+    ''' when a restart is needed).
     ''' </summary>
     Private Sub Worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles Worker.RunWorkerCompleted
         TabWizard.SelectedTab = TabPage4
         KillOutlook()
+        If e.Error IsNot Nothing Then
+            UninstallSuccessLabel.Text = "The program has not been uninstalled:" & vbCrLf & e.Error.Message
+        ElseIf e.Cancelled Then
+            UninstallSuccessLabel.Text = "The uninstall has been cancelled"
+        ElseIf Array.IndexOf(New Integer() {0, 1641, 3010}, CInt(e.Result)) < 0 Then
+            UninstallSuccessLabel.Text = "The program has not been uninstalled:" & vbCrLf & "msiexec error " & CStr(e.Result)
+        End If
         TabWizard.SelectedTab = TabPage3
     End Sub
 
     Private Sub Uninstall_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Without a product code (the usage box was shown) the wizard closes.
+        If msiProductCode = String.Empty Then Me.Close() : Return
         ' With /nc, the confirmation page is skipped and removal starts while the form loads.
         If skipConfirm = True Then
             UninstallVersionLabel.Text = "Older version " & version & " ..."

@@ -47,9 +47,10 @@ Public Class UninstallTests
         Assert.Contains("Box=Uninstall" & vbLf, RunProbe(""))
     End Sub
 
-    ' U2: Yes closes a running OUTLOOK (a copy of a native program) and reaches the success page.
+    ' U2: Yes closes a running OUTLOOK (a copy of a native program) and reaches the last page; msiexec cannot
+    ' start here, so that page says the program has not been uninstalled.
     <Fact>
-    Public Sub YesClosesOutlookAndShowsSuccess()
+    Public Sub YesClosesOutlookAndReportsTheResult()
         Directory.CreateDirectory(myDir)
         Dim copy As String = Path.Combine(myDir, "OUTLOOK")
         File.Copy("/bin/sleep", copy)
@@ -58,7 +59,7 @@ Public Class UninstallTests
         Dim closed As Boolean = outlook.WaitForExit(5000)
         If Not closed Then outlook.Kill()
         Assert.True(closed, "OUTLOOK still runs")
-        Assert.Contains("Page=TabPage3" & vbLf, found)
+        Assert.Contains("Page=TabPage3" & vbLf & "Result=The program has not been uninstalled:" & vbCrLf, found)
     End Sub
 
     <Fact>
@@ -85,11 +86,13 @@ Public Module Probe
         closer.Stop()
         Console.Write("Box=" & box & vbLf & "Title=" & wizard.Text & vbLf & "Label=" & wizard.ConfirmRemoveProgNameLabel.Text & vbLf)
         wizard.Show()
+        If wizard.IsDisposed Then Return
         If Environment.GetEnvironmentVariable("PROBE_CLICK_YES") IsNot Nothing Then wizard.YesUninstallButton.PerformClick()
         Dim until As Date = Now.AddSeconds(10)
         While wizard.TabWizard.SelectedTab IsNot wizard.TabPage3 AndAlso wizard.TabWizard.SelectedTab IsNot wizard.TabPage1 AndAlso Now < until
             Application.DoEvents()
         End While
         Console.Write("Version=" & wizard.UninstallVersionLabel.Text & vbLf & "Page=" & wizard.TabWizard.SelectedTab.Name & vbLf)
+        Console.Write("Result=" & wizard.UninstallSuccessLabel.Text & vbLf)
     End Sub
 End Module
