@@ -368,7 +368,7 @@ Public Class OutlookFolderTree
         'exit if there is an issue with the data
 
         If Not IsNothing(o) Then
-            If o.folders.Length = 0 Then
+            If IsNothing(o.folders) OrElse o.folders.Length = 0 Then
                 Exit Sub
             End If
         End If
@@ -484,8 +484,12 @@ Public Class OutlookFolderTreeArray
         ' while reading.
         settings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
         settings.XmlResolver = Nothing
-        Dim ofta As OutlookFolderTreeArray = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
-        sr.Close()
+        Dim ofta As OutlookFolderTreeArray = Nothing
+        Try
+            ofta = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
+        Finally
+            sr.Close()
+        End Try
         sr = Nothing
         Return ofta
     End Function
@@ -499,9 +503,12 @@ Public Class OutlookFolderTreeArray
         Dim settings As New System.Xml.XmlReaderSettings()
         settings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
         settings.XmlResolver = Nothing
-        Dim ofta As OutlookFolderTreeArray = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
-        ofta.LoadTreeView(tree)
-        sr.Close()
+        Try
+            Dim ofta As OutlookFolderTreeArray = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
+            ofta.LoadTreeView(tree)
+        Finally
+            sr.Close()
+        End Try
         sr = Nothing
     End Sub
 
@@ -510,12 +517,17 @@ Public Class OutlookFolderTreeArray
         Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         ' The constructor resolves every node through Outlook. The StreamWriter has already
         ' created or truncated the file, so an exception here leaves it empty or partial.
-        x.Serialize(sw, New OutlookFolderTreeArray(tree))
-        sw.Close()
+        Try
+            x.Serialize(sw, New OutlookFolderTreeArray(tree))
+        Finally
+            sw.Close()
+        End Try
         sw = Nothing
     End Sub
 
     Private Sub LoadTreeView(ByVal tree As TreeView)
+        ' A file saved from an empty tree holds no folders and adds no nodes.
+        If IsNothing(Me.folders) Then Exit Sub
         ' Suppresses repainting while the nodes are added.
         tree.BeginUpdate()
         For counter As Integer = 0 To Me.folders.Length - 1
@@ -598,6 +610,7 @@ Public Class OutlookFolderTreeData
     Public Function GetTreeNode() As TreeNode
         Dim node As New TreeNode
         node.Tag = Me.entryId
+        node.Text = Me.name
         node.Name = Me.name
         node.Checked = Me.checked
         node.Expand()

@@ -77,6 +77,23 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
+    Public Sub H2_EmptyTreeFileLoadsAndSharedLoadTreeLabelsTheNodes()
+        Dim dir As String = OpenMailbox()
+        Dim emptyFile As String = Path.Combine(dir, "empty.xml"), file As String = Path.Combine(dir, "ticks.xml")
+        Dim empty As New OutlookFolderTree
+        empty.SaveTree(emptyFile)
+        NewTree().LoadTree(emptyFile)
+        Dim view As New TreeView
+        OutlookFolderTreeArray.LoadTree(view, emptyFile)
+        Assert.Equal(0, view.Nodes.Count)
+
+        NewTree().SaveTree(file)
+        OutlookFolderTreeArray.LoadTree(view, file)
+        Assert.Equal({"Archive", "Mailbox"}, view.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
+        Assert.Equal("Mailbox\Inbox\Sub", view.Nodes("Mailbox").Nodes("Inbox").Nodes("Sub").FullPath)
+    End Sub
+
+    <Fact>
     Public Sub H3_FullPathEntryIdsAndSchemaNames()
         OpenMailbox()
         Dim app As New Outlook.Application
