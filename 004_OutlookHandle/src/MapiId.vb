@@ -4,7 +4,7 @@ Public Class MapiId
     ''' example, 0040 is time, 0003 is a 32-bit integer, 0102 is binary, 001E is an 8-bit string and
     ''' 001F is a Unicode string.
     ''' </summary>
-    Public Const CreationTime As String = "0E060040"
+    Public Const CreationTime As String = "30070040"
     Public Const Size As String = "0E080003"
 
     Public Const Sensitivity As String = "00360003"
@@ -64,7 +64,7 @@ Public Class MapiId
     Public Const OtherAddressPostOfficeBox As String = "3A64001E"
     Public Const Department As String = "3A18001F"
     Public Const ManagerName As String = "3A4E001F"
-    Public Const Location As String = "3A19001F"
+    Public Const Location As String = "3A0D001F"
     Public Const AssistantName As String = "3A30001F"
     Public Const Profession As String = "3A46001F"
     Public Const NickName As String = "3A4F001F"
@@ -86,7 +86,7 @@ Public Class MapiId
     Public Const GovernmentIDNumber As String = "3A07001E"
     Public Const Hobby As String = "3A43001E"
     Public Const Language As String = "3A0C001E"
-    Public Const OfficeLocation As String = "3A0D001E"
+    Public Const OfficeLocation As String = "3A19001E"
     Public Const OrganizationalIDNumber As String = "3A10001E"
     Public Const ReferredBy As String = "3A47001E"
     ''' <summary>
@@ -208,7 +208,7 @@ Public Class MapiId
             Case MAPIProp.PR_DISPLAY_TO
                 result = String.Format("urn:schemas:httpmail:{0}", "displayto")
             Case MAPIProp.PR_DISPLAY_NAME
-                result = String.Format("urn:schemas:httpmail:{0}", "to")
+                result = String.Format("http://schemas.microsoft.com/mapi/proptag/0x{0:X}", MAPIProp.PR_DISPLAY_NAME)
             Case MAPIProp.PR_MESSAGE_CLASS
                 result = String.Format("http://schemas.microsoft.com/mapi/proptag/0x{0:X}", MAPIProp.PR_MESSAGE_CLASS)
             ' Any property not listed, such as PR_SUBJECT, maps to an empty string, so callers

@@ -86,8 +86,8 @@ Public Class OutlookCommon
         Dim oFolder As Outlook.MAPIFolder
         Dim separator As String = "/\"
         ' Both "/" and "\" split segments, so "Mailbox\Inbox" and "Mailbox/Inbox" give the same
-        ' result.
-        Dim thePath As String() = fullpath.Split(separator.ToCharArray)
+        ' result; a leading separator, as GetFullPath gives, makes no empty segment.
+        Dim thePath As String() = fullpath.Split(separator.ToCharArray, StringSplitOptions.RemoveEmptyEntries)
         oFolderName = String.Empty
 
         While (True)
@@ -100,9 +100,9 @@ Public Class OutlookCommon
 
                     i = i + 1
 
-                    ' A match on the last segment's name ends the search; that folder's EntryID
-                    ' and StoreID go to the ByRef outputs.
-                    If oFolder.Name = thePath(thePath.Length - 1) Then
+                    ' A match on the last segment ends the search; that folder's EntryID and
+                    ' StoreID go to the ByRef outputs.
+                    If i = thePath.Length Then
                         folderEntryId = oFolder.EntryID
                         folderStoreId = oFolder.StoreID
                         Exit While
@@ -112,6 +112,8 @@ Public Class OutlookCommon
                         ' Descend one level: restarting the While reruns the For Each over this
                         ' folder's children, and i now points at the next path segment.
                         Continue While
+                    Else
+                        Exit While ' Not Found, no level left for the next segment
                     End If
                 End If
 

@@ -5,14 +5,14 @@ Imports Xunit
 Imports Outlook = Interop.Outlook
 
 Public Class OutlookHandleTests
-    ' A mailbox of two stores: Mailbox (default folders, Inbox\Sub) and Archive.
+    ' A mailbox of two stores: Mailbox (default folders, Inbox\Sub, Contacts\Contacts) and Archive.
     Private Shared Function OpenMailbox() As String
         Dim dir As String = Path.Combine(Path.GetTempPath(), "oh-tests-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(dir)
         Dim file As String = Path.Combine(dir, "mailbox.xml")
         IO.File.WriteAllText(file, "<mailbox><folder name=""Mailbox""><folder name=""Inbox"" default=""Inbox""><folder name=""Sub""/></folder>" &
             "<folder name=""Sent Mail"" default=""SentMail""/><folder name=""Deleted Items"" default=""DeletedItems""/><folder name=""Drafts"" default=""Drafts""/>" &
-            "<folder name=""Outbox"" default=""Outbox""/><folder name=""Contacts"" default=""Contacts""/></folder>" &
+            "<folder name=""Outbox"" default=""Outbox""/><folder name=""Contacts"" default=""Contacts""><folder name=""Contacts""/></folder></folder>" &
             "<folder name=""Archive""><folder name=""2023""/></folder></mailbox>")
         Outlook.MailboxFile.Open(file)
         Return dir
@@ -115,5 +115,32 @@ Public Class OutlookHandleTests
         Assert.Equal(Outlook.OlItemType.olMailItem, OutlookCommon.GetMessageType("IPM.Note"))
         Assert.Equal("http://schemas.microsoft.com/mapi/id/{00062004-0000-0000-C000-000000000046}/8083001F", MapiId.E2K(MapiId.IPM_CONTACT_GUID, "8083"))
         Assert.Equal("http://schemas.microsoft.com/mapi/proptag/0x001A001E", MapiId.E2K(MapiId.MAPIProp.PR_MESSAGE_CLASS))
+    End Sub
+
+    <Fact>
+    Public Sub H3_EntryIdOfFullPathsAndRepeatedNames()
+        OpenMailbox()
+        Dim app As New Outlook.Application
+        Dim contacts As Outlook.MAPIFolder = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts)
+        Dim inner As Outlook.MAPIFolder = contacts.Folders("Contacts")
+        Dim id As String = "none", store As String = "none"
+        OutlookCommon.GetFolderEntryId(OutlookCommon.GetFullPath(inner), id, store)
+        Assert.Equal(inner.EntryID, id)
+        Assert.Equal(inner.StoreID, store)
+        OutlookCommon.GetFolderEntryId("Mailbox/Contacts", id, store)
+        Assert.Equal(contacts.EntryID, id)
+        id = "none" : store = "none"
+        OutlookCommon.GetFolderEntryId("Mailbox/Drafts/Outbox", id, store)
+        Assert.Equal("none", id)
+    End Sub
+
+    <Fact>
+    Public Sub H3_TagsOfCreationTimeOfficeLocationAndDisplayName()
+        OpenMailbox()
+        Dim mail As Outlook.OutlookItem = Outlook.OutlookItem.Create("IPM.Note")
+        CType(mail, Outlook.MailItem).ReceivedTime = #1/2/2020#
+        Assert.Equal(mail.CreationTime, mail.GetProperty(Integer.Parse(MapiId.CreationTime, Globalization.NumberStyles.HexNumber)))
+        Assert.Equal(&H3A19, Integer.Parse(MapiId.OfficeLocation, Globalization.NumberStyles.HexNumber) >> 16)
+        Assert.Equal("http://schemas.microsoft.com/mapi/proptag/0x3001001E", MapiId.E2K(MapiId.MAPIProp.PR_DISPLAY_NAME))
     End Sub
 End Class
