@@ -221,7 +221,7 @@ Class PanelHandle
             Return Me.MySearchFolders.Count
         End If
         Dim sfolders As OutlookHandle.OutlookFolderTreeArray = OutlookHandle.OutlookFolderTreeArray.Load(AutoConfigFile)
-        If IsNothing(sfolders) OrElse sfolders.folders.Length = 0 Then
+        If IsNothing(sfolders) OrElse IsNothing(sfolders.folders) OrElse sfolders.folders.Length = 0 Then
             AddPersonalFolder2SearchFolders()
             Return Me.MySearchFolders.Count
         End If
