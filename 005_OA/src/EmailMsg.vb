@@ -36,7 +36,7 @@ Public Class EmailMsg
     Public Overrides Function ToString() As String
         Dim mailDetails As String
         mailDetails = "thread id: " + Threading.Thread.CurrentThread.ManagedThreadId.ToString
-        mailDetails &= "To: " & toStr
+        mailDetails &= "\nTo: " & toStr
         ' VB strings have no escape sequences, so "\n" is two literal characters. The Replace
         ' below turns each one into Environment.NewLine.
         mailDetails &= "\nFrom: " & fromStr
@@ -80,7 +80,6 @@ Public Class EmailMsg
             bodyStr = mail.Body.Substring(0, MaxMailTextLen)
         End If
         inFolderStr = CObj(mail).Parent.Name
-        bodyStr = mail.Body
         entryId = mail.EntryID
         mail = Nothing
         GC.Collect()
@@ -109,7 +108,7 @@ End Class
 ''' <summary>
 ''' Unsynchronized list of EmailMsg; SyncRoot is the collection itself.
 ''' </summary>
-Class EmailCollection
+Public Class EmailCollection
     Implements ICollection
 
     Private iArray As New ArrayList()
@@ -163,10 +162,10 @@ Class EmailCollection
 
     Public Sub SaveToFile(ByVal filename As String)
         ' Creates or overwrites the file. The Finally closes it even when serialization throws.
-        Dim s As StreamWriter = New StreamWriter(filename)
         Dim xs As System.Xml.Serialization.XmlSerializer
 
         xs = New System.Xml.Serialization.XmlSerializer(GetType(EmailCollection))
+        Dim s As StreamWriter = New StreamWriter(filename)
 
         Try
             xs.Serialize(s, Me)
@@ -180,14 +179,15 @@ Class EmailCollection
     Public Sub LoadFromFile(ByVal filename As String)
         ' FileMode.Open throws before the Try when the file is missing, so that case reaches the
         ' caller.
-        Dim s As FileStream = New FileStream(filename, FileMode.Open)
         Dim xs As System.Xml.Serialization.XmlSerializer
         xs = New System.Xml.Serialization.XmlSerializer(GetType(EmailCollection))
+        Dim s As FileStream = New FileStream(filename, FileMode.Open)
 
-        ' Any failure while reading is swallowed, and the current list is left as it was.
+        ' A failure while reading reaches the caller, and the current list is left as it was.
         Try
-            Me.iArray = CType(xs.Deserialize(s), ArrayList)
+            Me.iArray = CType(xs.Deserialize(s), EmailCollection).iArray
         Catch ex As Exception
+            Throw New System.Runtime.Serialization.SerializationException(ex.ToString())
         Finally
             s.Close()
         End Try
@@ -229,7 +229,7 @@ Class EmailCollection
     End Function
 End Class
 
-Class EmailId
+Public Class EmailId
 
     Public id As String
     Public Sub New()
@@ -249,7 +249,7 @@ End Class
 ''' Ids keyed by their string and compared case-sensitively. Add ignores an id already present and
 ''' returns the count.
 ''' </summary>
-Class EmailIds
+Public Class EmailIds
     Implements ICollection
 
     Private ids As Specialized.HybridDictionary

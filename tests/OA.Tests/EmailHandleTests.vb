@@ -20,7 +20,7 @@ Public Class EmailHandleTests
         Dim toAnn As String = "<SenderName>Me</SenderName><SenderEmailAddress>me@example.com</SenderEmailAddress><To>Ann Lee &lt;ann.lee@example.com&gt;</To>"
         Return "<mailbox><folder name=""Mailbox""><folder name=""Inbox"" default=""Inbox""><folder name=""Projects"">" & _
             Mail("P", "Project plan", ann, Date.Today.AddMonths(-3)) & "</folder>" & _
-            Mail("OPEN", "Open one", ann, Date.Today.AddHours(1)) & Mail("T", "Today's", ann, Date.Today) & _
+            Mail("OPEN", "Open one", ann, Date.Today.AddHours(1)) & Mail("T", "Today's", ann, Date.Today, String.Concat(Enumerable.Repeat("0123456789", 15))) & _
             Mail("L", "Last month's", ann, LastMonth) & Mail("B", "Bob's", "<SenderName>Bob</SenderName><SenderEmailAddress>bob@example.net</SenderEmailAddress>", Date.Today.AddHours(2)) & _
             Mail("X", "Nameless", "<SenderName>Nameless</SenderName><SenderEmailAddress>nameless</SenderEmailAddress>", Date.Today) & _
             "</folder><folder name=""Sent Mail"" default=""SentMail"">" & Mail("S", "Sent to Ann", toAnn, LastMonth.AddDays(1)) & _
@@ -28,9 +28,9 @@ Public Class EmailHandleTests
             "<Email1Address>ann.lee@example.com</Email1Address></item></folder></folder></mailbox>"
     End Function
 
-    Private Shared Function Mail(ByVal id As String, ByVal subject As String, ByVal from As String, ByVal d As Date) As String
+    Private Shared Function Mail(ByVal id As String, ByVal subject As String, ByVal from As String, ByVal d As Date, Optional ByVal body As String = "b") As String
         Return String.Format("<item id=""{0}"" class=""IPM.Note""><Subject>{1}</Subject><To>Me &lt;me@example.com&gt;</To>{2}<SenderEmailType>SMTP</SenderEmailType>" & _
-            "<Sent>True</Sent><SentOn>{3:s}</SentOn><ReceivedTime>{3:s}</ReceivedTime><CreationTime>{3:s}</CreationTime><Body>b</Body></item>", id, subject, from, d)
+            "<Sent>True</Sent><SentOn>{3:s}</SentOn><ReceivedTime>{3:s}</ReceivedTime><CreationTime>{3:s}</CreationTime><Body>{4}</Body></item>", id, subject, from, d, body)
     End Function
 
     ' The Emails section beside the inspector of the mail with this EntryID; waits for its search when one starts.
@@ -60,6 +60,23 @@ Public Class EmailHandleTests
     <Fact>
     Public Sub A3_ListsTheSendersOtherMailNewestFirstUpToTheChosenCount()
         Assert.Equal({"Today's,Sent to Ann,Last month's", "True,False,True", "In Folder: Sent Mail", "3"}, Start(AddressOf NewestFirst))
+    End Sub
+
+    Private Shared Sub SavedList()
+        Dim app As New Outlook.Application
+        Dim list As New EmailCollection, loaded As New EmailCollection
+        For Each id As String In {"T", "S"}
+            list.Add(New EmailMsg(app.Session.GetItemFromID(id), "Ann Lee", "ann.lee@example.com"))
+        Next
+        Dim file As String = CType(AppDomain.CurrentDomain.GetData("args"), String())(0)
+        list.SaveToFile(file)
+        loaded.LoadFromFile(file)
+        Report(loaded.Cast(Of EmailMsg).Select(Function(m) m.subjectStr & " " & m.isSentToMe).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub A3_MailListSavedToAFileLoadsBack()
+        Assert.Equal({"Today's True", "Sent to Ann False"}, Start(AddressOf SavedList, Path.Combine(dir, "list.xml")))
     End Sub
 
     Private Shared Sub Filters()
@@ -114,11 +131,11 @@ Public Class EmailHandleTests
         Dim enter As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellMouseEnter", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         enter.Invoke(eh.ItemListView, {New DataGridViewCellEventArgs(eh.ItemListView.Columns("Subject").Index, 0)})
         Dim viewer As FrmMail = eh.PanelContent.Controls.OfType(Of FrmMail)().Single
-        Report(viewer.Visible, viewer.llbSubject.Text, viewer.Bottom <= eh.ItemListView.Top)
+        Report(viewer.Visible, viewer.llbSubject.Text, viewer.Bottom <= eh.ItemListView.Top, viewer.txtMailBody.Text)
     End Sub
 
     <Fact>
     Public Sub A3_HoveringTheFirstRowPreviewsItsMailAboveTheList()
-        Assert.Equal({"True", "Today's", "True"}, Start(AddressOf Preview))
+        Assert.Equal({"True", "Today's", "True", String.Concat(Enumerable.Repeat("0123456789", 10))}, Start(AddressOf Preview))
     End Sub
 End Class
