@@ -371,7 +371,7 @@ Partial Friend Class EmailHandle
                 End If
 
                 If curEmail.subjectStr = String.Empty Then
-                    curEmail.subjectStr = "(no subject)"
+                    SubjectCell.Value = "(no subject)"
                 Else
                     SubjectCell.Value = curEmail.subjectStr
                 End If
@@ -427,7 +427,7 @@ Partial Friend Class EmailHandle
             End If
 
             If item.subjectStr = String.Empty Then
-                item.subjectStr = "(no subject)"
+                SubjectCell.Value = "(no subject)"
             Else
                 SubjectCell.Value = item.subjectStr
             End If
@@ -806,9 +806,9 @@ Partial Friend Class EmailHandle
         ' ending the walk.
         On Error Resume Next
 
-        ' Static keeps itemIndex for the life of this panel, so each call resumes with GetNext
-        ' where the last call stopped. It is never reset, even when a different Results object is
-        ' passed in after the search completes.
+        ' Static keeps itemIndex for the life of this panel. Each call may pass a different Results
+        ' object (the completed one after the partial ones), so the walk starts at GetFirst and
+        ' steps past the items earlier calls already read.
         Static itemIndex As Integer = 0
 
         If results.Count > 0 AndAlso itemIndex < results.Count Then
@@ -822,10 +822,11 @@ Partial Friend Class EmailHandle
             ' appears as soon as results arrive.
             If itemIndex = 0 Then
                 Me.SafeSetWaitState(False)
-                item = results.GetFirst()
-            Else
-                item = results.GetNext()
             End If
+            item = results.GetFirst()
+            For walked As Integer = 1 To itemIndex
+                item = results.GetNext()
+            Next
 
             Do Until (Me.Searcher.CancellationPending) OrElse _
                     IsNothing(item) Or itemIndex >= maxItems
@@ -838,9 +839,9 @@ Partial Friend Class EmailHandle
                 ' effect.
                 Select Case CType(item, Object).MessageClass
                     Case OutlookCommon.GetMessageClass(Outlook.OlItemType.olMailItem)
-                        ' The message open in the active inspector is left out so it is not listed
+                        ' The message open in this panel's inspector is left out so it is not listed
                         ' against itself.
-                        If CType(item, Object).EntryID <> CType(MyOutlookInst.ActiveInspector.CurrentItem(), Object).EntryID Then
+                        If CType(item, Object).EntryID <> CType(MyOutlookInspector.CurrentItem(), Object).EntryID Then
                             Dim EmailItem As New EmailMsg(item, MySenderInfo.SenderName, MySenderInfo.Address)
                             Me.SafePopulateItem(EmailItem)
                             Application.DoEvents()

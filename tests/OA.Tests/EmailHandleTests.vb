@@ -62,6 +62,28 @@ Public Class EmailHandleTests
         Assert.Equal({"Today's,Sent to Ann,Last month's", "True,False,True", "In Folder: Sent Mail", "3"}, Start(AddressOf NewestFirst))
     End Sub
 
+    ' Results read while the search runs, then the completed Results (another object, as Outlook hands it over).
+    Private Shared Sub PartThenWhole()
+        OA.My.Settings.NumItemsShowOnSidePanel = 20
+        Dim app As New Outlook.Application
+        Connect(app)
+        Dim eh As EmailHandle = Section(app, "X", False)
+        Dim subject As String = """urn:schemas:httpmail:subject"" = "
+        Dim part As Outlook.Search = app.AdvancedSearch("\Mailbox", subject & "'Open one' OR " & subject & "'Today''s'", True, "test")
+        Dim whole As Outlook.Search = app.AdvancedSearch("\Mailbox", """urn:schemas:httpmail:senderemail"" like '%ann.lee%' OR ""urn:schemas:httpmail:displayto"" like '%ann.lee%'", True, "test")
+        Pump(Function() part.Results.Count = 2 AndAlso whole.Results.Count = 5)
+        Dim walk As Reflection.MethodInfo = GetType(EmailHandle).GetMethod("ProcessSearchedItems", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each s As Outlook.Search In {part, whole}
+            walk.Invoke(eh, {s.Results, 20})
+        Next
+        Report(Shown(eh))
+    End Sub
+
+    <Fact>
+    Public Sub A3_CompletedResultsTopUpAfterThePartialOnesWithoutRepeats()
+        Assert.Equal({"Open one,Today's,Sent to Ann,Last month's,Project plan"}, Start(AddressOf PartThenWhole))
+    End Sub
+
     Private Shared Sub SavedList()
         Dim app As New Outlook.Application
         Dim list As New EmailCollection, loaded As New EmailCollection
