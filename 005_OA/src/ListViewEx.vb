@@ -121,8 +121,8 @@ Class ListViewEx
                     .Top = lvi.SubItems(1).Bounds.Top
                     .Width = lvi.SubItems(1).Bounds.Width
                     .Height = lvi.SubItems(1).Bounds.Height
-                    ' If this differs from the picker's previous value it raises ValueChanged,
-                    ' which rewrites the cell in the picker's own format before any user change.
+                    ' Set while the picker is hidden, so its ValueChanged leaves the cell as it is
+                    ' until the user picks a date.
                     .Value = myDate
                     .Show()
                     .Select()
@@ -179,7 +179,7 @@ Class ListViewEx
 
     Private Sub datePicker_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles datePicker.ValueChanged
         Dim lvi As ListViewItem = Me.SelectedItems(0)
-        If Not IsNothing(lvi) Then
+        If Not IsNothing(lvi) AndAlso datePicker.Visible Then
             ' The picker's Text follows its Format, so the cell can take a different date layout
             ' than it had.
             lvi.SubItems(1).Text = datePicker.Text
