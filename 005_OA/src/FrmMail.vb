@@ -63,7 +63,9 @@ Friend Class FrmMail
             ' All three date setters write the same label, so the last one called sets both text
             ' and icon.
             FooterStatus.Text = " " & dateSent.ToString
+            Dim oldImage As Image = FooterStatus.Image
             FooterStatus.Image = My.Resources.mail_sent.ToBitmap()
+            If Not IsNothing(oldImage) Then oldImage.Dispose()
         End Set
     End Property
 
@@ -71,7 +73,9 @@ Friend Class FrmMail
     Public WriteOnly Property SetReceiveOn() As Date
         Set(ByVal dateRec As Date)
             FooterStatus.Text = " " & dateRec.ToString
+            Dim oldImage As Image = FooterStatus.Image
             FooterStatus.Image = My.Resources.mail_received.ToBitmap()
+            If Not IsNothing(oldImage) Then oldImage.Dispose()
         End Set
     End Property
 
@@ -79,7 +83,9 @@ Friend Class FrmMail
     Public WriteOnly Property SetDate() As Date
         Set(ByVal val As Date)
             FooterStatus.Text = " " & val.ToString
+            Dim oldImage As Image = FooterStatus.Image
             FooterStatus.Image = My.Resources.mail_unread.ToBitmap()
+            If Not IsNothing(oldImage) Then oldImage.Dispose()
         End Set
     End Property
 

@@ -117,6 +117,7 @@ Partial Friend Class SideShowForm
         Dim CurrentPanelName As String = String.Empty 'REturn Value
         Dim ScreenHeight As Integer = Height
         Dim tempPanel As UIComponents.XPPanel = Nothing
+        Dim PanelTop As Integer = 0 'Top of the panel found
 
         'Loop Thru each Panel Control in SubPanels
         For intSubPanels As Integer = 0 To XpPanels.Controls.Count - 1
@@ -126,7 +127,7 @@ Partial Friend Class SideShowForm
                 tempPanel = DirectCast(XpPanels.Controls(intSubPanels), UIComponents.XPPanel)
 
                 If tempPanel.Top < ScreenHeight Then
-                    Top = tempPanel.Top
+                    PanelTop = tempPanel.Top
                     CurrentPanelName = tempPanel.Name
                 End If
 
@@ -301,8 +302,9 @@ Partial Friend Class SideShowForm
 
     Private Sub ToolStripButton_ControlPanel_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim CPForm As New FrmControlPanel(OutlookAppObj)
-            CPForm.ShowDialog()
+            Using CPForm As New FrmControlPanel(OutlookAppObj)
+                CPForm.ShowDialog()
+            End Using
         Catch ex As Exception
             ' Failures opening the control panel are logged only at Verbose level, so they are
             ' silent unless verbose tracing is on.
@@ -371,8 +373,9 @@ Partial Friend Class SideShowForm
     End Sub
 
     Private Sub ControlPanelButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ControlPanelButton.Click
-        Dim ctrlPanel As New FrmControlPanel(OutlookAppObj)
-        ctrlPanel.ShowDialog()
+        Using ctrlPanel As New FrmControlPanel(OutlookAppObj)
+            ctrlPanel.ShowDialog()
+        End Using
     End Sub
 
     Private Sub HomeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HomeButton.Click
