@@ -371,7 +371,8 @@ Partial Friend Class EmailHandle
                 End If
 
                 If curEmail.subjectStr = String.Empty Then
-                    SubjectCell.Value = "(no subject)"
+                    curEmail.subjectStr = "(no subject)"
+                    SubjectCell.Value = curEmail.subjectStr
                 Else
                     SubjectCell.Value = curEmail.subjectStr
                 End If
@@ -427,7 +428,8 @@ Partial Friend Class EmailHandle
             End If
 
             If item.subjectStr = String.Empty Then
-                SubjectCell.Value = "(no subject)"
+                item.subjectStr = "(no subject)"
+                SubjectCell.Value = item.subjectStr
             Else
                 SubjectCell.Value = item.subjectStr
             End If
