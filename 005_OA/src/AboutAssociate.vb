@@ -44,6 +44,7 @@ Friend Class AboutAssociate
         MyBase.OnPaint(e)
         Dim br As New System.Drawing.Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.CornflowerBlue, Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(br, e.ClipRectangle)
+        br.Dispose()
     End Sub
 
 End Class

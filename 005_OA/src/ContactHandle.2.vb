@@ -370,7 +370,7 @@ Partial Friend Class ContactHandle
                                         OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8005"), Replace(MySenderInfo.SenderName, "'", "''"))
         End If
 
-        queryStr &= " AND " & String.Format("""{0}"" ='{1}'", OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.MAPIProp.PR_MESSAGE_CLASS), OutlookHandle.OutlookCommon.GetMessageClass(Outlook.OlItemType.olContactItem))
+        queryStr = "(" & queryStr & ") AND " & String.Format("""{0}"" ='{1}'", OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.MAPIProp.PR_MESSAGE_CLASS), OutlookHandle.OutlookCommon.GetMessageClass(Outlook.OlItemType.olContactItem))
 
         Return queryStr
     End Function
@@ -396,7 +396,7 @@ Partial Friend Class ContactHandle
 
         Next
 
-        queryStr &= " AND " & String.Format("""{0}"" ='{1}'", OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.MAPIProp.PR_MESSAGE_CLASS), OutlookHandle.OutlookCommon.GetMessageClass(Outlook.OlItemType.olContactItem))
+        queryStr = "(" & queryStr & ") AND " & String.Format("""{0}"" ='{1}'", OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.MAPIProp.PR_MESSAGE_CLASS), OutlookHandle.OutlookCommon.GetMessageClass(Outlook.OlItemType.olContactItem))
 
         Return queryStr
     End Function
@@ -499,8 +499,8 @@ Partial Friend Class ContactHandle
                             ' A Tag of -1 means the picker is not attached to any slot, so it is
                             ' only hidden when it is visible and sits over a valid slot index.
                             If myDatePicker.Visible AndAlso (myDatePicker.Tag >= 0 And myDatePicker.Tag < buttons.Count) Then
-                                textBoxes(ButtonCount).Visible = True
-                                textBoxes(ButtonCount).Enabled = True
+                                textBoxes(myDatePicker.Tag).Visible = True
+                                textBoxes(myDatePicker.Tag).Enabled = True
 
                                 myDatePicker.Visible = False
                                 myDatePicker.Enabled = False

@@ -274,8 +274,9 @@ Partial Class ContactHandle
             textBoxes.Item(AddressCounter).Text = myContact(buttons.Item(AddressCounter).Tag)
         Next
         RichTextBoxNotes.Rtf = CStr(myContact("RTFBody"))
-        ' RTF notes are preferred; plain Body is the fallback when the RTF is empty.
-        If RichTextBoxNotes.Rtf = String.Empty Then
+        ' RTF notes are preferred; plain Body is the fallback when the RTF holds no text (Rtf
+        ' itself is never empty, as the box always returns at least an RTF header).
+        If RichTextBoxNotes.Text = String.Empty Then
             RichTextBoxNotes.Text = CStr(myContact("Body"))
         End If
         PopulateLastSeenDate()

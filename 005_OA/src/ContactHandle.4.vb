@@ -58,7 +58,7 @@ Partial Friend Class ContactHandle
             ' An empty or missing entry ID falls back to the default Contacts folder, so a save
             ' always has a target folder.
             If Not IsNothing(ID) AndAlso ID.Length > 0 Then
-                MAPIFolder = MyOutlookInst.Session.GetFolderFromID(ID) 'Changing from GetDefaultFolder to GetFolderFromID
+                MAPIFolder = MyOutlookInst.Session.GetFolderFromID(ID, storeID) 'Changing from GetDefaultFolder to GetFolderFromID
                 folderPath = My.Settings.ContactSave2Folder
             Else
                 MAPIFolder = MyOutlookInst.Session.GetDefaultFolder(OlDefaultFolders.olFolderContacts)
@@ -446,6 +446,8 @@ Partial Friend Class ContactHandle
         ' Paste only runs when the clipboard holds plain-text data the box can accept.
         If (e.Control And e.KeyCode = Keys.V) AndAlso Me.RichTextBoxNotes.CanPaste(myFormat) Then
             RichTextBoxNotes.Paste()
+            ' Handled, so the box's own Ctrl+V does not paste the text a second time.
+            e.Handled = True
         End If
     End Sub
 

@@ -62,9 +62,12 @@ Partial Class Frm3StateButton
     ''' Draws straight to the window instead of invalidating, so the pressed frame shows at once.
     ''' </summary>
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
+        MyBase.OnMouseDown(e)
         If Me.closeButtonRect.Contains(e.X, e.Y) Then
             Me.closeButtonMouseClick = True
-            Me.DrawCloseButton(System.Drawing.Graphics.FromHwnd(Me.Handle))
+            Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
+                Me.DrawCloseButton(g)
+            End Using
         Else
             Me.closeButtonMouseClick = False
         End If
@@ -76,14 +79,19 @@ Partial Class Frm3StateButton
     ''' Outside the button, redraws only on the move that leaves it.
     ''' </summary>
     Protected Overrides Sub OnMouseMove(ByVal e As System.Windows.Forms.MouseEventArgs)
+        MyBase.OnMouseMove(e)
         If Me.closeButtonRect.Contains(e.X, e.Y) Then
             Me.closeButtonMouseOver = True
-            Me.DrawCloseButton(System.Drawing.Graphics.FromHwnd(Me.Handle))
+            Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
+                Me.DrawCloseButton(g)
+            End Using
         Else
             Dim oldMouseOver As Boolean = Me.closeButtonMouseOver
             Me.closeButtonMouseOver = False
             If oldMouseOver Then
-                Me.DrawCloseButton(System.Drawing.Graphics.FromHwnd(Me.Handle))
+                Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
+                    Me.DrawCloseButton(g)
+                End Using
             End If
         End If
 
@@ -94,6 +102,7 @@ Partial Class Frm3StateButton
     ''' keeps the form for reuse.
     ''' </summary>
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
+        MyBase.OnMouseUp(e)
         If Me.closeButtonMouseClick Then
             Me.Hide()
             Me.closeButtonMouseClick = False
@@ -102,13 +111,18 @@ Partial Class Frm3StateButton
     End Sub
 
     ''' <summary>
-    ''' The brush is built once for the current client size; later resizing does not rebuild it.
+    ''' The brush is built once for the current client size, in client coordinates as the painting
+    ''' uses; later resizing does not rebuild it. A brush set before is disposed.
     ''' </summary>
     Public Sub SetBackgroundGradient(ByVal color1 As Color, _
         ByVal color2 As Color, ByVal angle As Integer)
-        Dim drawRect As New Rectangle(Me.Location, Me.ClientSize)
+        Dim drawRect As New Rectangle(Point.Empty, Me.ClientSize)
+        If Not IsNothing(gradientBackground) Then gradientBackground.Dispose()
         gradientBackground = New System.Drawing.Drawing2D.LinearGradientBrush(drawRect, _
             color1, color2, angle)
+    End Sub
+    Private Sub Frm3StateButton_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If Not IsNothing(gradientBackground) Then gradientBackground.Dispose()
     End Sub
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim g As System.Drawing.Graphics = e.Graphics
@@ -116,7 +130,7 @@ Partial Class Frm3StateButton
             g.FillRectangle(gradientBackground, e.ClipRectangle)
         End If
         Me.DrawCloseButton(g)
-
+        MyBase.OnPaint(e)
     End Sub
 
 

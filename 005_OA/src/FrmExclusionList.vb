@@ -115,6 +115,7 @@ Class FrmExclusionList
         If Not e.ClipRectangle.IsEmpty Then
             Dim br As New Drawing2D.LinearGradientBrush(e.ClipRectangle, Color.White, Color.CornflowerBlue, Drawing2D.LinearGradientMode.Vertical)
             e.Graphics.FillRectangle(br, e.ClipRectangle)
+            br.Dispose()
         End If
     End Sub
 End Class

@@ -26,7 +26,8 @@ Class Log
         logLevel = New TraceSwitch(My.Application.Info.ProductName, "Entire Application")
         logLevel.Level = My.Settings.LogLevel
         ' Append is False, so the existing log file is overwritten rather than extended. When the
-        ' disk is full, messages are dropped instead of raising an error.
+        ' file reaches MaxLogFileSize bytes or the disk is full, messages are dropped instead of
+        ' raising an error.
         ' Location is set to Custom before CustomLocation, which Mono's listener does not do itself.
         listener = New FileLogTraceListener With {
             .Name = My.Application.Info.ProductName,
@@ -37,7 +38,7 @@ Class Log
             .Append = False,
             .DiskSpaceExhaustedBehavior = DiskSpaceExhaustedOption.DiscardMessages,
             .TraceOutputOptions = TraceOptions.ThreadId Or TraceOptions.DateTime,
-            .ReserveDiskSpace = My.Settings.MaxLogFileSize
+            .MaxFileSize = My.Settings.MaxLogFileSize
         }
         Trace.Listeners.Add(listener)
         ' Header row with the same four tab-separated columns that formatStr fills.

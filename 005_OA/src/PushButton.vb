@@ -41,7 +41,7 @@ Friend Class PushButton
             picList = Value
             ' The image is applied only once both the list and the key are set, so the two can be
             ' assigned in either order.
-            If Not IsNothing(picKey) AndAlso picKey IsNot String.Empty Then
+            If Not IsNothing(picList) AndAlso Not IsNothing(picKey) AndAlso picKey IsNot String.Empty Then
                 Me.Image = picList.Images.Item(picKey)
             End If
         End Set

@@ -60,6 +60,7 @@ Friend Class SaveContact
              ClientRectangle, Color.White, Color.CornflowerBlue, _
              Drawing2D.LinearGradientMode.Vertical)
         e.Graphics.FillRectangle(gradientBrush, ClientRectangle)
+        gradientBrush.Dispose()
     End Sub
     Private Function ValidateSelectedNode(ByRef errorMsg As String) As Boolean
         Dim isValid As Boolean = True

@@ -137,8 +137,8 @@ Friend Class ThisAssembly
             s = _
                 CStr(My.Computer.Registry.GetValue(regSubKey, "Path", String.Empty))
             ' Backslashes become forward slashes to match the "/" joins used elsewhere, so
-            ' "C:\X\Y" gives "C:/X/Y".
-            Return s.Replace("\", "/")
+            ' "C:\X\Y" gives "C:/X/Y". A missing key reads as Nothing, not the default.
+            Return If(s, String.Empty).Replace("\", "/")
         End Get
     End Property
     Public ReadOnly Property tempDir() As String

@@ -1,5 +1,5 @@
 ' Stand-in for Outlook's Search and Results (Interop.Outlook): AdvancedSearch's DASL filter
-' ("<schema url>" like '%v%' or ="v", joined by AND (binding tighter) and OR, '' inside values)
+' ("<schema url>" like '%v%' or ="v", joined by AND (binding tighter) and OR, parentheses grouping, '' inside values)
 ' evaluated over the scope folders on a worker thread.
 Imports System.Text.RegularExpressions
 Imports System.Threading
@@ -102,12 +102,12 @@ Namespace Interop.Outlook
             Throw New Runtime.InteropServices.COMException("The property " & url & " is unknown to the Outlook stand-in.")
         End Function
 
-        ' A parser making a test per item: OR of ANDs of comparisons.
+        ' A parser making a test per item: OR of ANDs of comparisons or parenthesized ORs.
         Private Class FilterParser
             Private ReadOnly myTokens As New List(Of String)
             Private myPos As Integer
             Public Sub New(ByVal filter As String)
-                For Each m As Match In Regex.Matches(filter, """[^""]*""|'(?:[^']|'')*'|=|[^\s=""']+")
+                For Each m As Match In Regex.Matches(filter, """[^""]*""|'(?:[^']|'')*'|[=()]|[^\s=""'()]+")
                     myTokens.Add(m.Value)
                 Next
             End Sub
@@ -148,6 +148,12 @@ Namespace Interop.Outlook
             End Function
             Private Function ParseComparison() As Func(Of OutlookItem, Boolean)
                 Dim t As String = [Next]()
+                If t = "(" Then
+                    Dim inner As Func(Of OutlookItem, Boolean) = ParseOr()
+                    If Peek() <> ")" Then Fail()
+                    myPos += 1
+                    Return inner
+                End If
                 If Not t.StartsWith("""") Then Fail()
                 Dim url As String = t.Trim(""""c)
                 Dim op As String = [Next]().ToLowerInvariant
