@@ -94,6 +94,28 @@ Public Class ContactHandleTests
                       "Likes tea.", "6", CStr(#5/2/2024 9:14:00 AM#)}, Start(AddressOf OneContact))
     End Sub
 
+    <Fact>
+    Public Sub A4_OneContact_ShowsTheBodyWhenTheStoredRtfHoldsNoText()
+        Dim file As String = Path.Combine(dir, "mailbox.xml")
+        IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("<Body>Likes tea.</Body>", "<Body>Likes tea.</Body><prop tag=""10090102""/>"))
+        Assert.Equal("Likes tea.", Start(AddressOf OneContact)(5))
+    End Sub
+
+    ' Ctrl+V in the notes as the box's KeyDown gets it; Handled keeps the box's own paste from running too.
+    Private Shared Sub PasteIntoNotes()
+        Dim ch As ContactHandle = Section("A")
+        Clipboard.SetText("Call back. ")
+        ch.RichTextBoxNotes.Select(0, 0)
+        Dim key As New KeyEventArgs(Keys.Control Or Keys.V)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(ch.RichTextBoxNotes, {key})
+        Report(ch.RichTextBoxNotes.Text.Trim, key.Handled)
+    End Sub
+
+    <Fact>
+    Public Sub A4_CtrlVInTheNotes_PastesOnce()
+        Assert.Equal({"Call back. Likes tea.", "True"}, Start(AddressOf PasteIntoNotes))
+    End Sub
+
     Private Shared Sub NoneOrSeveral()
         Dim app As New Outlook.Application
         Connect(app)
@@ -156,6 +178,24 @@ Public Class ContactHandleTests
     <Fact>
     Public Sub A4_FieldChoice_IsSavedAndRecalled()
         Assert.Equal({"http://ann.example.com", "Web Page", "WebPage", "http://ann.example.com", "Web Page", "Web Page"}, Start(AddressOf FieldChoice))
+    End Sub
+
+    ' A date field in slot 2 puts the picker over its box; a plain field then chosen for slot 3 hides the picker.
+    Private Shared Sub DateThenPlainField()
+        Dim ch As ContactHandle = Section("A")
+        Dim choose = Sub(slot As Integer, name As String)
+                         ch.RightClickMenu.Tag = slot
+                         ch.RightClickMenu.Items.OfType(Of ToolStripMenuItem)().First(Function(i) i.Text = name).PerformClick()
+                     End Sub
+        choose(2, "Birthday")
+        Dim covered As Boolean = Not ch.textBoxes(2).Visible
+        choose(3, "Web Page")
+        Report(covered, ch.textBoxes(2).Visible, ch.textBoxes(3).Visible)
+    End Sub
+
+    <Fact>
+    Public Sub A4_DateFieldThenPlainFieldElsewhere_ShowsBothBoxesAgain()
+        Assert.Equal({"True", "True", "True"}, Start(AddressOf DateThenPlainField))
     End Sub
 
     Private Shared Sub Merge()
