@@ -2,7 +2,8 @@ Imports Microsoft.Win32
 
 Public Class WinRegistry
     ''' <summary>
-    ''' Returns Nothing when the key or the value is missing, or when opening or reading fails.
+    ''' Returns Nothing when the key or the value is missing, or when opening or reading fails; a
+    ''' failure is handed back in err.
     ''' </summary>
     Public Shared Function GetValue(ByVal root As RegistryKey, ByVal keyName As String, ByVal valueName As String, Optional ByRef err As Exception = Nothing) As Object
         Dim sub_key As RegistryKey
@@ -15,7 +16,7 @@ Public Class WinRegistry
                 val_value = sub_key.GetValue(valueName)
             End If
         Catch ex As Exception
-            If Not IsNothing(err) Then err = ex
+            err = ex
         Finally
             ' The key is closed on every path, including after an exception, so no registry handle
             ' stays open.
@@ -45,7 +46,7 @@ Public Class WinRegistry
             'Then set value
             sub_key.SetValue(ValueName, ValueSetting)
         Catch ex As Exception
-            If Not IsNothing(err) Then err = ex
+            err = ex
         Finally
             If Not IsNothing(sub_key) Then
                 sub_key.Close()
@@ -70,7 +71,7 @@ Public Class WinRegistry
                 sub_key.DeleteValue(valueName)
             End If
         Catch ex As Exception
-            If Not IsNothing(err) Then err = ex
+            err = ex
             Success = False
         Finally
             If Not IsNothing(sub_key) Then

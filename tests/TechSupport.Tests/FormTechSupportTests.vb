@@ -101,6 +101,19 @@ Public Class FormTechSupportTests
         End Using
     End Sub
 
+    ' A failed read or write hands its exception back in err, which the callers pass in as Nothing.
+    <Fact>
+    Public Sub T1_WinRegistryReportsFailures()
+        Dim err As Exception = Nothing
+        Assert.Null(BelriNor.WinRegistry.GetValue(Registry.LocalMachine, New String("k"c, 300), "FN", err))
+        Assert.IsType(Of ArgumentException)(err)
+        err = Nothing
+        Using root As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
+            BelriNor.WinRegistry.SetValue(root, "TelmeVio\Associate\New", "FN", "x", err)
+        End Using
+        Assert.IsType(Of UnauthorizedAccessException)(err)
+    End Sub
+
     <Fact>
     Public Sub T2_SendFilesTheMailOrAborts()
         Using form As New BelriNor.FormTechSupport
