@@ -38,7 +38,8 @@ Public Class FormTechSupport
     Get
       Dim val As String
       Dim key As String = "HKEY_CURRENT_USER\Software\TelmeVio\Associate"
-      val = CStr(My.Computer.Registry.GetValue(key, "Path", String.Empty))
+      ' A missing key gives Nothing instead of the default, so it counts as an empty path.
+      val = CStr(If(My.Computer.Registry.GetValue(key, "Path", String.Empty), String.Empty))
       ' Backslashes become forward slashes to match the "/OA.dll" appended in CollectSystemInfo.
       Return val.Replace("\", "/")
     End Get
@@ -298,9 +299,10 @@ Public Class FormTechSupport
   End Function
 
   Private Function GetMyProgramVersion(ByVal filename As String) As String
-    ' GetVersionInfo throws when the file is missing. CollectSystemInfo has no handler, so a
-    ' missing OA.dll leaves the system information box blank and shows the exception from the
-    ' constructor.
+    ' GetVersionInfo throws when the file is missing, so a missing OA.dll gives an empty version.
+    If Not File.Exists(filename) Then
+      Return String.Empty
+    End If
     Dim myFileVersionInfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(filename)
     Return myFileVersionInfo.FileVersion
   End Function

@@ -101,6 +101,26 @@ Public Class FormTechSupportTests
         End Using
     End Sub
 
+    ' Without OA.dll the rest of the system information is still collected; a timer closes any message box the
+    ' form shows.
+    <Fact>
+    Public Sub T1_NoAddinFile()
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   f.Close()
+                                   Exit For
+                               Next
+                           End Sub
+        t.Start()
+        File.Delete(Path.Combine(myDir, "install", "OA.dll"))
+        Using form As New BelriNor.FormTechSupport
+            Assert.Equal(New String() {"Outlook " & New Outlook.Application().Version, "Outlook Associate ", "Ada Lovelace", "SN-1234"}, _
+                         Text(form, "SystemInfoRichTextBox").Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None).Take(4).ToArray)
+        End Using
+        t.Dispose()
+    End Sub
+
     ' A failed read or write hands its exception back in err, which the callers pass in as Nothing.
     <Fact>
     Public Sub T1_WinRegistryReportsFailures()
