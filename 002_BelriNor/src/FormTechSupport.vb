@@ -186,34 +186,38 @@ Public Class FormTechSupport
     Dim i As Integer
     Try
       Dim Processes() As Process
-      ' Any exception, for example when the modules of a process cannot be read, jumps to the
-      ' outer Catch. The listing then stops at that process and returns only what was gathered so
-      ' far.
+      ' A process that cannot be read, for example one whose modules are protected or one that
+      ' has just exited, is left at the inner Catch and the listing goes on with the next process.
       Processes = Process.GetProcesses
       For i = 0 To Processes.Length - 1
         ProcessRunning = Processes(i)
-        ' The name header is written even if no modules follow.
-        SB.AppendLine("--" + ProcessRunning.ProcessName.ToUpper + "--")
-        If Not IsNothing(ProcessRunning) Then
-          If ProcessRunning.HasExited = False Then
-            For Each MM In ProcessRunning.Modules
-              If Not IsNothing(MM) Then
-                If Not ProcessRunning.HasExited = True Then
-                  If Not IsNothing(ProcessRunning.Modules) Then
-                    If ProcessRunning.Modules.Count > 0 Then
-                      SB.Append(ControlChars.NewLine + MM.FileName)
-                      If File.Exists(MM.FileName) = True Then
-                        SB.Append(", " + MM.FileVersionInfo.ProductVersion)
+        Try
+          ' The name header is written even if no modules follow.
+          SB.AppendLine("--" + ProcessRunning.ProcessName.ToUpper + "--")
+          If Not IsNothing(ProcessRunning) Then
+            If ProcessRunning.HasExited = False Then
+              For Each MM In ProcessRunning.Modules
+                If Not IsNothing(MM) Then
+                  If Not ProcessRunning.HasExited = True Then
+                    If Not IsNothing(ProcessRunning.Modules) Then
+                      If ProcessRunning.Modules.Count > 0 Then
+                        SB.Append(ControlChars.NewLine + MM.FileName)
+                        If File.Exists(MM.FileName) = True Then
+                          SB.Append(", " + MM.FileVersionInfo.ProductVersion)
+                        End If
                       End If
                     End If
                   End If
                 End If
-              End If
-              ' This pumps window messages during the long module walk.
-              System.Windows.Forms.Application.DoEvents()
-            Next MM
+                ' This pumps window messages during the long module walk.
+                System.Windows.Forms.Application.DoEvents()
+              Next MM
+            End If
           End If
-        End If
+        Catch ex As Exception
+
+        End Try
+        ProcessRunning.Dispose()
         ProcessRunning = Nothing
         System.Windows.Forms.Application.DoEvents()
       Next i
@@ -237,19 +241,24 @@ Public Class FormTechSupport
       Processes = Process.GetProcesses
       For i = 0 To Processes.Length - 1
         ProcessRunning = Processes(i)
-        If Not IsNothing(ProcessRunning) Then
-          If ProcessRunning.HasExited = False Then
-            MM = ProcessRunning.MainModule
-            If Not IsNothing(MM) Then
-              FP = MM.FileName
-              If Not IsNothing(FP) Then
-                If Not FP = String.Empty Then
-                  SB.AppendLine(FP)
+        Try
+          If Not IsNothing(ProcessRunning) Then
+            If ProcessRunning.HasExited = False Then
+              MM = ProcessRunning.MainModule
+              If Not IsNothing(MM) Then
+                FP = MM.FileName
+                If Not IsNothing(FP) Then
+                  If Not FP = String.Empty Then
+                    SB.AppendLine(FP)
+                  End If
                 End If
               End If
             End If
           End If
-        End If
+        Catch ex As Exception
+
+        End Try
+        ProcessRunning.Dispose()
         ProcessRunning = Nothing
         System.Windows.Forms.Application.DoEvents()
       Next i

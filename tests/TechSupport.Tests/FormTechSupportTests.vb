@@ -121,6 +121,27 @@ Public Class FormTechSupportTests
         t.Dispose()
     End Sub
 
+    ' A process that ends while the list is walked is left out, and the processes after it are still listed.
+    <Fact>
+    Public Sub T1_ProcessesAfterOneThatEndsAreListed()
+        Dim later As String = Path.Combine(myDir, "tslater")
+        File.Copy("/bin/sleep", later)
+        Using form As New BelriNor.FormTechSupport
+            Dim ending As Process = Process.Start("sleep", "60")
+            Dim after As Process = Process.Start(later, "60")
+            form.Show()
+            ' The first DoEvents of the walk runs this, before the walk reaches the newest processes.
+            form.BeginInvoke(New MethodInvoker(Sub()
+                                                   ending.Kill()
+                                                   ending.WaitForExit()
+                                               End Sub))
+            Dim listing As String = form.GetRunningProcesses()
+            after.Kill()
+            Assert.True(ending.HasExited)
+            Assert.Contains("--TSLATER--", listing)
+        End Using
+    End Sub
+
     ' A failed read or write hands its exception back in err, which the callers pass in as Nothing.
     <Fact>
     Public Sub T1_WinRegistryReportsFailures()
