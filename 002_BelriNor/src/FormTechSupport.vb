@@ -374,6 +374,8 @@ Public Class FormTechSupport
   End Sub
 
   Private Sub SendButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendButton.Click
+    ' A second click while AddFile pumps messages would send the same mail again.
+    SendButton.Enabled = False
     Try
       'Adds Attachment.
       AddFile(myUserPath)
