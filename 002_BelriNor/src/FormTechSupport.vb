@@ -38,7 +38,8 @@ Public Class FormTechSupport
     Get
       Dim val As String
       Dim key As String = "HKEY_CURRENT_USER\Software\TelmeVio\Associate"
-      val = CStr(My.Computer.Registry.GetValue(key, "Path", String.Empty))
+      ' A missing key gives Nothing instead of the default, so it counts as an empty path.
+      val = CStr(If(My.Computer.Registry.GetValue(key, "Path", String.Empty), String.Empty))
       ' Backslashes become forward slashes to match the "/OA.dll" appended in CollectSystemInfo.
       Return val.Replace("\", "/")
     End Get
@@ -185,34 +186,38 @@ Public Class FormTechSupport
     Dim i As Integer
     Try
       Dim Processes() As Process
-      ' Any exception, for example when the modules of a process cannot be read, jumps to the
-      ' outer Catch. The listing then stops at that process and returns only what was gathered so
-      ' far.
+      ' A process that cannot be read, for example one whose modules are protected or one that
+      ' has just exited, is left at the inner Catch and the listing goes on with the next process.
       Processes = Process.GetProcesses
       For i = 0 To Processes.Length - 1
         ProcessRunning = Processes(i)
-        ' The name header is written even if no modules follow.
-        SB.AppendLine("--" + ProcessRunning.ProcessName.ToUpper + "--")
-        If Not IsNothing(ProcessRunning) Then
-          If ProcessRunning.HasExited = False Then
-            For Each MM In ProcessRunning.Modules
-              If Not IsNothing(MM) Then
-                If Not ProcessRunning.HasExited = True Then
-                  If Not IsNothing(ProcessRunning.Modules) Then
-                    If ProcessRunning.Modules.Count > 0 Then
-                      SB.Append(ControlChars.NewLine + MM.FileName)
-                      If File.Exists(MM.FileName) = True Then
-                        SB.Append(", " + MM.FileVersionInfo.ProductVersion)
+        Try
+          ' The name header is written even if no modules follow.
+          SB.AppendLine("--" + ProcessRunning.ProcessName.ToUpper + "--")
+          If Not IsNothing(ProcessRunning) Then
+            If ProcessRunning.HasExited = False Then
+              For Each MM In ProcessRunning.Modules
+                If Not IsNothing(MM) Then
+                  If Not ProcessRunning.HasExited = True Then
+                    If Not IsNothing(ProcessRunning.Modules) Then
+                      If ProcessRunning.Modules.Count > 0 Then
+                        SB.Append(ControlChars.NewLine + MM.FileName)
+                        If File.Exists(MM.FileName) = True Then
+                          SB.Append(", " + MM.FileVersionInfo.ProductVersion)
+                        End If
                       End If
                     End If
                   End If
                 End If
-              End If
-              ' This pumps window messages during the long module walk.
-              System.Windows.Forms.Application.DoEvents()
-            Next MM
+                ' This pumps window messages during the long module walk.
+                System.Windows.Forms.Application.DoEvents()
+              Next MM
+            End If
           End If
-        End If
+        Catch ex As Exception
+
+        End Try
+        ProcessRunning.Dispose()
         ProcessRunning = Nothing
         System.Windows.Forms.Application.DoEvents()
       Next i
@@ -236,19 +241,24 @@ Public Class FormTechSupport
       Processes = Process.GetProcesses
       For i = 0 To Processes.Length - 1
         ProcessRunning = Processes(i)
-        If Not IsNothing(ProcessRunning) Then
-          If ProcessRunning.HasExited = False Then
-            MM = ProcessRunning.MainModule
-            If Not IsNothing(MM) Then
-              FP = MM.FileName
-              If Not IsNothing(FP) Then
-                If Not FP = String.Empty Then
-                  SB.AppendLine(FP)
+        Try
+          If Not IsNothing(ProcessRunning) Then
+            If ProcessRunning.HasExited = False Then
+              MM = ProcessRunning.MainModule
+              If Not IsNothing(MM) Then
+                FP = MM.FileName
+                If Not IsNothing(FP) Then
+                  If Not FP = String.Empty Then
+                    SB.AppendLine(FP)
+                  End If
                 End If
               End If
             End If
           End If
-        End If
+        Catch ex As Exception
+
+        End Try
+        ProcessRunning.Dispose()
         ProcessRunning = Nothing
         System.Windows.Forms.Application.DoEvents()
       Next i
@@ -298,9 +308,10 @@ Public Class FormTechSupport
   End Function
 
   Private Function GetMyProgramVersion(ByVal filename As String) As String
-    ' GetVersionInfo throws when the file is missing. CollectSystemInfo has no handler, so a
-    ' missing OA.dll leaves the system information box blank and shows the exception from the
-    ' constructor.
+    ' GetVersionInfo throws when the file is missing, so a missing OA.dll gives an empty version.
+    If Not File.Exists(filename) Then
+      Return String.Empty
+    End If
     Dim myFileVersionInfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(filename)
     Return myFileVersionInfo.FileVersion
   End Function
@@ -363,6 +374,8 @@ Public Class FormTechSupport
   End Sub
 
   Private Sub SendButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendButton.Click
+    ' A second click while AddFile pumps messages would send the same mail again.
+    SendButton.Enabled = False
     Try
       'Adds Attachment.
       AddFile(myUserPath)

@@ -101,6 +101,60 @@ Public Class FormTechSupportTests
         End Using
     End Sub
 
+    ' Without OA.dll the rest of the system information is still collected; a timer closes any message box the
+    ' form shows.
+    <Fact>
+    Public Sub T1_NoAddinFile()
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   f.Close()
+                                   Exit For
+                               Next
+                           End Sub
+        t.Start()
+        File.Delete(Path.Combine(myDir, "install", "OA.dll"))
+        Using form As New BelriNor.FormTechSupport
+            Assert.Equal(New String() {"Outlook " & New Outlook.Application().Version, "Outlook Associate ", "Ada Lovelace", "SN-1234"}, _
+                         Text(form, "SystemInfoRichTextBox").Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None).Take(4).ToArray)
+        End Using
+        t.Dispose()
+    End Sub
+
+    ' A process that ends while the list is walked is left out, and the processes after it are still listed.
+    <Fact>
+    Public Sub T1_ProcessesAfterOneThatEndsAreListed()
+        Dim later As String = Path.Combine(myDir, "tslater")
+        File.Copy("/bin/sleep", later)
+        Using form As New BelriNor.FormTechSupport
+            Dim ending As Process = Process.Start("sleep", "60")
+            Dim after As Process = Process.Start(later, "60")
+            form.Show()
+            ' The first DoEvents of the walk runs this, before the walk reaches the newest processes.
+            form.BeginInvoke(New MethodInvoker(Sub()
+                                                   ending.Kill()
+                                                   ending.WaitForExit()
+                                               End Sub))
+            Dim listing As String = form.GetRunningProcesses()
+            after.Kill()
+            Assert.True(ending.HasExited)
+            Assert.Contains("--TSLATER--", listing)
+        End Using
+    End Sub
+
+    ' A failed read or write hands its exception back in err, which the callers pass in as Nothing.
+    <Fact>
+    Public Sub T1_WinRegistryReportsFailures()
+        Dim err As Exception = Nothing
+        Assert.Null(BelriNor.WinRegistry.GetValue(Registry.LocalMachine, New String("k"c, 300), "FN", err))
+        Assert.IsType(Of ArgumentException)(err)
+        err = Nothing
+        Using root As RegistryKey = Registry.LocalMachine.OpenSubKey("Software")
+            BelriNor.WinRegistry.SetValue(root, "TelmeVio\Associate\New", "FN", "x", err)
+        End Using
+        Assert.IsType(Of UnauthorizedAccessException)(err)
+    End Sub
+
     <Fact>
     Public Sub T2_SendFilesTheMailOrAborts()
         Using form As New BelriNor.FormTechSupport
