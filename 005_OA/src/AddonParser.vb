@@ -29,31 +29,28 @@ Imports System.IO
         Dim a As Addon
         a = New Addon
         If File.Exists(filename) Then
-            Dim reader As New StreamReader(filename)
-            Dim s As New XmlSerializer(GetType(Addon))
-            a = CType(s.Deserialize(reader), Addon)
-            Me.name = Trim(a.name)
-            Me.progid = Trim(a.progid)
-            Me.url = Trim(a.url)
-            reader.Close()
+            Using reader As New StreamReader(filename)
+                Dim s As New XmlSerializer(GetType(Addon))
+                a = CType(s.Deserialize(reader), Addon)
+                Me.name = Trim(a.name)
+                Me.progid = Trim(a.progid)
+                Me.url = Trim(a.url)
+            End Using
         End If
     End Sub
 
     Public Sub SaveAs(ByVal filename As String)
-        Try
-            Dim writer As New StreamWriter(filename)
+        Using writer As New StreamWriter(filename)
             Dim s As New XmlSerializer(GetType(Addon))
             s.Serialize(writer, Me)
-            writer.Close()
-        Catch ex As Exception
-
-        End Try
+        End Using
 
     End Sub
 
     Public Function ValidUrl(ByVal searchPath As String) As String
         Dim validString As String = ""
         If url.IndexOf("http://") >= 0 _
+        Or url.IndexOf("https://") >= 0 _
         Or url.IndexOf("res://") >= 0 _
         Or File.Exists(url) Then
             validString = url

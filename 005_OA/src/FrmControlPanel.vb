@@ -88,6 +88,7 @@ Partial Friend Class FrmControlPanel
         Dim ans As Addon
         Dim o As Object
         For i As Integer = 0 To Addon.items.Count - 1
+            ans = Nothing
             ans = Addon.items(i)
             ' An add-in with no progid gets no tab.
             If ans.progid = "" Then Continue For
@@ -138,6 +139,7 @@ Partial Friend Class FrmControlPanel
 
         dlg = New FrmExclusionList()
         dlg.ShowDialog()
+        dlg.Dispose()
     End Sub
 
     Private Sub SaveContactFolderButton_CloseDropDown(ByVal folderEntryId As String) Handles SaveContactFolderButton.CloseDropDown

@@ -94,13 +94,13 @@ Public Class OutlookFields
         Dim objs As New OutlookFields()
 
         ' A missing file gives an empty collection, not Nothing. Malformed XML makes Deserialize
-        ' throw.
+        ' throw, and the file is closed all the same.
         If System.IO.File.Exists(filename) Then
-            Dim reader As New System.IO.StreamReader(filename)
-            Dim deserializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFields))
-            objs = CType(deserializer.Deserialize(reader),  _
-                OutlookFields)
-            reader.Close()
+            Using reader As New System.IO.StreamReader(filename)
+                Dim deserializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFields))
+                objs = CType(deserializer.Deserialize(reader),  _
+                    OutlookFields)
+            End Using
         End If
 
         Return objs
@@ -108,16 +108,11 @@ Public Class OutlookFields
 
 
     Public Sub Save(ByVal filename As String)
-        ' Any I/O or serialization error is caught and dropped, so callers get no sign that the
-        ' file was not written.
-        Try
-            Dim writer As New System.IO.StreamWriter(filename)
+        ' An I/O or serialization error reaches the caller, and the file is closed all the same.
+        Using writer As New System.IO.StreamWriter(filename)
             Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFields))
             serializer.Serialize(writer, Me)
-            writer.Close()
-        Catch ex As Exception
-
-        End Try
+        End Using
     End Sub
 
 End Class
@@ -199,7 +194,8 @@ Friend Class OutlookContactAccess
     ''' <param name="folder"></param>
     ''' -----------------------------------------------------------------
     Public Function Save2(ByVal folder As String) As Boolean
-        ' result stays True until the save. Each early exit returns Not result, which is False.
+        ' result stays True until the save or an error. Each early exit returns Not result, which
+        ' is False.
         Dim result As Boolean = True
 
         Dim app As Outlook.Application = Nothing
@@ -240,6 +236,7 @@ Friend Class OutlookContactAccess
             ' Messages are appended to any earlier LastError text, which is not cleared between
             ' calls.
             LastError &= Environment.NewLine & ex.ToString
+            result = False
         Finally
             If Not IsNothing(app) Then
                 app = Nothing
@@ -311,14 +308,17 @@ Friend Class OutlookContactAccess
     ''' <returns>True if the save procedure was successful.</returns>
     ''' -----------------------------------------------------------------
     Public Function Save() As Boolean
-        ' Because of On Error Resume Next, a failing contact.Save still returns True. Only a
-        ' missing contact returns False.
-        On Error Resume Next
+        ' A missing contact or a failing contact.Save returns False; the error goes to LastError.
         Dim result As Boolean = True
         If IsNothing(contact) Then
             Return Not result
         End If
-        contact.Save()
+        Try
+            contact.Save()
+        Catch ex As Exception
+            LastError &= Environment.NewLine & ex.ToString
+            Return Not result
+        End Try
         Return result
     End Function
 
@@ -352,6 +352,7 @@ Friend Class OutlookContactAccess
         Dim contactitem As Outlook.ContactItem = Nothing
         Dim att As Outlook.Attachment = Nothing
         Dim sTempFileName As String = String.Empty
+        Dim count As Integer = 0
         Try
             If Not System.IO.Directory.Exists(temppath) Then
                 System.IO.Directory.CreateDirectory(temppath)
@@ -384,6 +385,7 @@ Friend Class OutlookContactAccess
                                     ' deleted only after all adds. The new attachments are kept
                                     ' only once contact is saved.
                                     contact.Attachments.Add(sTempFileName)
+                                    count += 1
                                 End If
                                 att = Nothing
                             End If
@@ -404,7 +406,7 @@ Friend Class OutlookContactAccess
                 System.IO.Directory.Delete(temppath, True)
             End If
         End Try
-
+        Return count
     End Function
     ''' -----------------------------------------------------------------
     ''' <summary>
@@ -469,7 +471,8 @@ Friend Class OutlookContactAccess
             ' ReleaseComObject is called on the previous item before the new one is kept. Any
             ' other reference to that same item in this process can no longer be used afterwards.
             ' Only a COM item can be released; a managed item (no COM here) is just dropped.
-            If Not IsNothing(contact) AndAlso Runtime.InteropServices.Marshal.IsComObject(contact) Then
+            ' The same item assigned again is kept as it is.
+            If Not IsNothing(contact) AndAlso contact IsNot Value AndAlso Runtime.InteropServices.Marshal.IsComObject(contact) Then
                 'Release Contact Item
                 Runtime.InteropServices.Marshal.ReleaseComObject(contact)
             End If
@@ -615,7 +618,7 @@ Friend Class OutlookContactAccess
                 End Select
             Catch ex As Exception
                 Log("Convert2SupportedValue: " & ex.ToString, TraceLevel.Error)
-                Log("Key = " & key & ", Value = " & value.ToString, TraceLevel.Error)
+                Log("Key = " & key & ", Value = " & Convert.ToString(value), TraceLevel.Error)
                 If Not IsNothing(prpitem) Then
                     Log("Item Name = " & prpitem.Name, TraceLevel.Error)
                     Log("Item Value = " & CStr(prpitem.Value), TraceLevel.Error)
@@ -783,7 +786,7 @@ Friend Class OutlookContactAccess
 
 
         'Check type to be returned
-        If type = Outlook.OlMailingAddress.olNone Then
+        If type = Outlook.OlMailingAddress.olNone AndAlso Not IsNothing(vcard) Then
             ' olNone means the contact's selected mailing address is used. If that is also olNone,
             ' an empty string is returned.
             type = vcard.SelectedMailingAddress
