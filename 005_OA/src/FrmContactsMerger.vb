@@ -173,9 +173,8 @@ Friend Class FrmContactsMerger
                 Application.DoEvents()
             End While
 
-            ' With an empty file this yields "()", which matches every name, so every property is
-            ' hidden.
-            excludePropPattern = String.Format("({0})", excludePropPattern)
+            ' An empty file leaves the pattern empty, which excludes nothing.
+            If excludePropPattern <> String.Empty Then excludePropPattern = String.Format("({0})", excludePropPattern)
             sr.Close()
 
         Catch ex As Exception
@@ -287,7 +286,7 @@ Friend Class FrmContactsMerger
         ' matches "HomeAddress". Case is ignored as well.
         Dim exclusions As MatchCollection = Regex.Matches(item.Name, excludePropPattern, RegexOptions.IgnorePatternWhitespace Or RegexOptions.IgnoreCase)
 
-        If exclusions.Count > 0 Then Return Not bValid
+        If excludePropPattern <> String.Empty AndAlso exclusions.Count > 0 Then Return Not bValid
 
         ' Text properties count only when non-empty. Numbers and dates always count. Internal
         ' properties count only when their value parses as a date. Every other type is hidden.
@@ -390,7 +389,7 @@ Friend Class FrmContactsMerger
 
             MergeWorker.ReportProgress(15)
 
-            progBase = 50 - (15 / ListViewContactResult.Items.Count)
+            progBase = (50 - 15) \ ListViewContactResult.Items.Count
 
             For i = 0 To ListViewContactResult.Items.Count - 1
                 item = GetListViewContactResult(i)
@@ -404,7 +403,12 @@ Friend Class FrmContactsMerger
             Next
 
             MergeWorker.ReportProgress(50)
-            ctcItemPxy.Save()
+            ' A cancel stops the merge before anything is saved or deleted.
+            If MergeWorker.CancellationPending Then Exit Sub
+            If Not ctcItemPxy.Save() Then
+                Log("Saving Contact => " & ctcItemPxy.LastError, TraceLevel.Error)
+                Exit Sub
+            End If
             MergeWorker.ReportProgress(55)
             Application.DoEvents()
 
@@ -417,13 +421,14 @@ Friend Class FrmContactsMerger
 
             MergeWorker.ReportProgress(80)
 
-            ' Deletion comes last. An exception in any earlier step skips it, which leaves the
-            ' duplicates in place.
+            ' Deletion comes last. An exception or a cancel in any earlier step skips it, which
+            ' leaves the duplicates in place.
+            If MergeWorker.CancellationPending Then Exit Sub
             DeleteDuplicateContacts()
             MergeWorker.ReportProgress(100)
 
-            ' This is cleared only after every step has run. An exception or the early exit leaves
-            ' UserCanceled True.
+            ' This is cleared only after every step has run. An exception or an early exit leaves
+            ' UserCanceled True, and the form reports the merge as aborted.
             bUserCanceled = False
 
         Catch ex As Exception
@@ -489,7 +494,7 @@ Friend Class FrmContactsMerger
         Dim ctcItemPxy As OutlookContactAccess
         Dim i, progBase As Integer
 
-        progBase = 100 - (80 / contacts.Length)
+        progBase = (100 - 80) \ contacts.Length
         For i = 0 To contacts.Length - 1
             ' Every contact except the one at selectedContactIndex is deleted.
             If i <> selectedContactIndex Then
@@ -668,9 +673,15 @@ Friend Class FrmContactsMerger
             filename = ThisAssembly.inst.userPath + "/" + My.Settings.ContactConfigFile
             fields = OutlookFields.Load(filename)
 
+            ' Slots this contact does not fill keep nothing of the contact shown before.
+            For i = 0 To saveContactNames.Length - 1
+                saveContactNames(i).Text = String.Empty
+                saveContactValues(i).Text = String.Empty
+            Next i
+
             For i = 0 To fields.Count - 1
 
-                If Not Regex.IsMatch(fields(i).MapiId, "FullName", RegexOptions.IgnoreCase) Or Not Regex.IsMatch(fields(i).MapiId, "Email1Address", RegexOptions.IgnoreCase) Then
+                If Not Regex.IsMatch(fields(i).MapiId, "FullName", RegexOptions.IgnoreCase) And Not Regex.IsMatch(fields(i).MapiId, "Email1Address", RegexOptions.IgnoreCase) Then
                     item = contacts(index).ItemProperties.Item(fields(i).MapiId)
                     If Not IsNothing(item) AndAlso Not IsNothing(item.Value) Then
                         saveContactNames(slot).Text = fields(i).FriendlyName
@@ -743,7 +754,7 @@ Friend Class FrmContactsMerger
 
     Private Sub MergeWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles MergeWorker.RunWorkerCompleted
         TabPage4CopyingContactsPanel.Hide()
-        If e.Cancelled Then
+        If e.Cancelled Or bUserCanceled Then
             MergeFinishedLabel.Text = "Aborted before copying all of the contact data"
         Else
             MergeFinishedLabel.Text = "Contact data has been successfully copied"
@@ -752,7 +763,7 @@ Friend Class FrmContactsMerger
         TabPage4FinishedPanel.Show()
     End Sub
 
-    Private Sub CmdCancelMerge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CmdCancelMerge_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdCancelMerge.Click
         CmdCancelMerge.Enabled = False
         MergeWorker.CancelAsync()
         MergeProgressLabel.Text = "Canceling ..."
@@ -815,7 +826,9 @@ Friend Class FrmContactsMerger
 
     Private Sub MergeContactDefaultRadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MergeContactDefaultRadioButton.CheckedChanged
         CmdSave.Visible = False
-        ' The preview is reset to the first contact only while step 2 is on screen.
+        ' The default option keeps the first contact again, also after another was picked from the
+        ' menu. The preview is reset to it only while step 2 is on screen.
+        If MergeContactDefaultRadioButton.Checked Then selectedContactIndex = 0
         If MergeContactDefaultRadioButton.Checked And MainTabControl.SelectedTab Is TabPage2 Then LoadSaveToContactProfile(0)
     End Sub
 

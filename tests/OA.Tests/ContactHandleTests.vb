@@ -17,7 +17,7 @@ Public Class ContactHandleTests
             "<folder name=""Contacts"" default=""Contacts"" type=""olContactItem"">" & _
             "<item id=""CA"" class=""IPM.Contact""><FullName>Ann Lee</FullName><Email1Address>ann.lee@example.com</Email1Address>" & _
             "<CompanyName>Example Ltd</CompanyName><WebPage>http://ann.example.com</WebPage><Body>Likes tea.</Body></item>" & _
-            Dan("C1", "<CompanyName>Dup Ltd</CompanyName><JobTitle>Sales</JobTitle><Body>Met at the fair.</Body><attachment name=""fair.txt"">Zg==</attachment>") & _
+            Dan("C1", "<CompanyName>Dup Ltd</CompanyName><JobTitle>Sales</JobTitle><MobileTelephoneNumber>111</MobileTelephoneNumber><Body>Met at the fair.</Body><attachment name=""fair.txt"">Zg==</attachment>") & _
             Dan("C2", "<CompanyName>Dup &amp; Co</CompanyName><Body>Prefers calls.</Body>") & _
             "</folder><folder name=""Clients"" type=""olContactItem"">" & Dan("C3", "<BusinessTelephoneNumber>333</BusinessTelephoneNumber><Body>Old notes.</Body>") & _
             "</folder></folder></mailbox>")
@@ -120,6 +120,24 @@ Public Class ContactHandleTests
         Assert.Equal({"dan@example.com////333,nora@example.com/Nora New///", Res.CH_ContactSaved}, Start(AddressOf SaveNew))
     End Sub
 
+    ' A new contact saved by folder path while the mailbox file cannot be read, then a found contact saved while the
+    ' mailbox file cannot be written.
+    Private Shared Sub SaveFails()
+        Dim mailbox As String = Environment.GetEnvironmentVariable("OUTLOOK_MAILBOX")
+        Dim text As String = File.ReadAllText(mailbox)
+        File.WriteAllText(mailbox, "<mailbox>")
+        Dim byPath As Boolean = New OutlookContactAccess(CType(New Outlook.Application().CreateItem(Outlook.OlItemType.olContactItem), Outlook.ContactItem)).Save2("Mailbox\Clients")
+        File.WriteAllText(mailbox, text)
+        Outlook.MailboxFile.Open(mailbox)
+        Directory.CreateDirectory(mailbox & ".tmp")
+        Report(byPath, New OutlookContactAccess(CType(New Outlook.Application().Session.GetItemFromID("C1"), Outlook.ContactItem)).Save())
+    End Sub
+
+    <Fact>
+    Public Sub A4_SavesThatFailReturnFalse()
+        Assert.Equal({"False", "False"}, Start(AddressOf SaveFails))
+    End Sub
+
     Private Shared Sub DeleteThenMerge()
         Dim ch As ContactHandle = Section("D")
         Drive(Answer("Yes"), Answer("OK"))
@@ -158,7 +176,15 @@ Public Class ContactHandleTests
         Assert.Equal({"http://ann.example.com", "Web Page", "WebPage", "http://ann.example.com", "Web Page", "Web Page"}, Start(AddressOf FieldChoice))
     End Sub
 
+    <Fact>
+    Public Sub A4_FieldChoiceThatCannotBeWrittenThrows()
+        Assert.ThrowsAny(Of IOException)(Sub() Call New OutlookFields().Save(Path.Combine(dir, "missing", "ch.config")))
+    End Sub
+
+    ' args(0): "pick" merges into contact 3 picked from the save-to menu; "back" picks it, then chooses the default
+    ' option again; "cancel" presses Cancel while the merge runs; "fail" merges while the mailbox file cannot be written.
     Private Shared Sub Merge()
+        Dim how As String = CType(AppDomain.CurrentDomain.GetData("args"), String())(0)
         Dim ch As ContactHandle = Section("D")
         Dim m As FrmContactsMerger = Nothing
         Dim picked As String = Nothing
@@ -187,25 +213,46 @@ Public Class ContactHandleTests
                   Return True
               End Function,
               Function()
-                  picked = m.SaveContactCustom3NameLabel.Text & "=" & m.SaveContactCustom3Label.Text
+                  ' The preview of contact 3 in its two first slots (contact 1 filled both).
+                  picked = m.SaveContactCustom1NameLabel.Text & "=" & m.SaveContactCustom1Label.Text & "," & m.SaveContactCustom2NameLabel.Text & "=" & m.SaveContactCustom2Label.Text
+                  If how = "back" Then m.MergeContactDefaultRadioButton.Checked = True
                   m.CmdNext2TabPage3.PerformClick()
                   m.CopyFileAttach2ContactRadioButton.Checked = True
+                  If how = "fail" Then Directory.CreateDirectory(Environment.GetEnvironmentVariable("OUTLOOK_MAILBOX") & ".tmp")
                   m.CmdDoMerge.PerformClick()
+                  If how = "cancel" Then m.CmdCancelMerge.PerformClick()
                   Return True
               End Function,
-              Function() Not m.UserCanceled AndAlso Not m.MergeWorker.IsBusy,
+              Function() Not m.MergeWorker.IsBusy,
               Function()
                   m.OKButton.PerformClick()
                   Return True
               End Function)
         ch.MergeButton.PerformClick()
-        Dim kept As Outlook.ContactItem = CType(New Outlook.Application().Session.GetItemFromID("C3"), Outlook.ContactItem)
-        Report(picked, Contacts("Clients"), Contacts("Contacts"), kept.Body.Contains("Met at the fair.") And kept.Body.Contains("Prefers calls."), kept.Attachments.Count, ch.ContactStatus.Text)
+        Pump(Function() Not m.MergeWorker.IsBusy)
+        Dim kept As Outlook.ContactItem = m.GetMergedContact
+        Report(picked, Contacts("Clients"), Contacts("Contacts"), kept.Body.Contains("Met at the fair.") And kept.Body.Contains("Prefers calls."), kept.Attachments.Count,
+               m.MergeFinishedLabel.Text, ch.ContactStatus.Text)
     End Sub
 
     <Fact>
     Public Sub A5_Merge_KeepsThePickedContactWithTheTickedValues()
-        Assert.Equal({"Business Phone=333", "dan@example.com/Dup, Dan/Dup & Co/Sales/333", "ann.lee@example.com//Example Ltd//", "True", "1",
-                      Res.CH_SContactDuplicateDeleted}, Start(AddressOf Merge))
+        Assert.Equal({"Business Phone=333,=", "dan@example.com/Dup, Dan/Dup & Co/Sales/333", "ann.lee@example.com//Example Ltd//", "True", "1",
+                      "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted}, Start(AddressOf Merge, "pick"))
+    End Sub
+
+    <Fact>
+    Public Sub A5_Merge_DefaultOptionAfterAPickKeepsTheFirstContact()
+        Assert.Equal({"Business Phone=333,=", "", "ann.lee@example.com//Example Ltd//,dan@example.com/Dup, Dan/Dup & Co/Sales/", "True", "1",
+                      "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted}, Start(AddressOf Merge, "back"))
+    End Sub
+
+    <Fact>
+    Public Sub A5_Merge_CancelOrAFailedSaveDeletesNothingAndIsNotReportedAsDone()
+        For Each how As String In {"cancel", "fail"}
+            Dim seen() As String = Start(AddressOf Merge, how)
+            Assert.Equal({"ann.lee@example.com//Example Ltd//,dan@example.com/Dup, Dan/Dup Ltd/Sales/,dan@example.com//Dup & Co//",
+                          "Aborted before copying all of the contact data", String.Format(Res.CH_SContactDuplicateFound, 3)}, {seen(2), seen(5), seen(6)})
+        Next
     End Sub
 End Class

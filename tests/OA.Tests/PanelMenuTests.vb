@@ -44,6 +44,11 @@ Public Class PanelMenuTests
         Assert.Equal({"True", "30000", "Verbose", "Mailbox\Contacts", "False", "Verbose"}, Start(AddressOf ControlPanelOK))
     End Sub
 
+    <Fact>
+    Public Sub A6_AddonThatCannotBeWrittenThrows()
+        Assert.ThrowsAny(Of IOException)(Sub() Call New OA.Addon With {.name = "Quick Notes", .progid = "X.Y"}.SaveAs(Path.Combine(dir, "missing", "notes.xml")))
+    End Sub
+
     Private Shared Sub ExclusionRoundTrip()
         Dim file As String = OA.ThisAssembly.inst.userPath & "/" & OA.My.Settings.ContactExclusionNamesOrEmailAddress
         IO.File.WriteAllText(file, "  old@example.com " & vbLf & vbLf & "ann@example.com" & vbLf)
