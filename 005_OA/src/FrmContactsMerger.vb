@@ -417,6 +417,11 @@ Friend Class FrmContactsMerger
             ' duplicates are the copy source.
             If CopyFileAttach2ContactRadioButton.Checked Then
                 ctcItemPxy.CopyAttachments(contacts)
+                ' The copied attachments are kept only once the contact is saved again.
+                If Not ctcItemPxy.Save() Then
+                    Log("Saving Contact => " & ctcItemPxy.LastError, TraceLevel.Error)
+                    Exit Sub
+                End If
             End If
 
             MergeWorker.ReportProgress(80)

@@ -232,19 +232,19 @@ Public Class ContactHandleTests
         Pump(Function() Not m.MergeWorker.IsBusy)
         Dim kept As Outlook.ContactItem = m.GetMergedContact
         Report(picked, Contacts("Clients"), Contacts("Contacts"), kept.Body.Contains("Met at the fair.") And kept.Body.Contains("Prefers calls."), kept.Attachments.Count,
-               m.MergeFinishedLabel.Text, ch.ContactStatus.Text)
+               m.MergeFinishedLabel.Text, ch.ContactStatus.Text, kept.Saved)
     End Sub
 
     <Fact>
     Public Sub A5_Merge_KeepsThePickedContactWithTheTickedValues()
         Assert.Equal({"Business Phone=333,=", "dan@example.com/Dup, Dan/Dup & Co/Sales/333", "ann.lee@example.com//Example Ltd//", "True", "1",
-                      "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted}, Start(AddressOf Merge, "pick"))
+                      "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted, "True"}, Start(AddressOf Merge, "pick"))
     End Sub
 
     <Fact>
     Public Sub A5_Merge_DefaultOptionAfterAPickKeepsTheFirstContact()
         Assert.Equal({"Business Phone=333,=", "", "ann.lee@example.com//Example Ltd//,dan@example.com/Dup, Dan/Dup & Co/Sales/", "True", "1",
-                      "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted}, Start(AddressOf Merge, "back"))
+                      "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted, "True"}, Start(AddressOf Merge, "back"))
     End Sub
 
     <Fact>
