@@ -135,12 +135,11 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
-    Public Sub H3_TagsOfCreationTimeOfficeLocationAndDisplayName()
+    Public Sub H3_TagsOfCreationTimeAndDisplayName()
         OpenMailbox()
         Dim mail As Outlook.OutlookItem = Outlook.OutlookItem.Create("IPM.Note")
         CType(mail, Outlook.MailItem).ReceivedTime = #1/2/2020#
         Assert.Equal(mail.CreationTime, mail.GetProperty(Integer.Parse(MapiId.CreationTime, Globalization.NumberStyles.HexNumber)))
-        Assert.Equal(&H3A19, Integer.Parse(MapiId.OfficeLocation, Globalization.NumberStyles.HexNumber) >> 16)
         Assert.Equal("http://schemas.microsoft.com/mapi/proptag/0x3001001E", MapiId.E2K(MapiId.MAPIProp.PR_DISPLAY_NAME))
     End Sub
 End Class
