@@ -372,10 +372,8 @@ Partial Friend Class EmailHandle
 
                 If curEmail.subjectStr = String.Empty Then
                     curEmail.subjectStr = "(no subject)"
-                    SubjectCell.Value = curEmail.subjectStr
-                Else
-                    SubjectCell.Value = curEmail.subjectStr
                 End If
+                SubjectCell.Value = curEmail.subjectStr
 
                 ' This EntryID opens the mail on click and loads the hover preview.
                 SubjectCell.Tag = curEmail.entryId
@@ -429,10 +427,8 @@ Partial Friend Class EmailHandle
 
             If item.subjectStr = String.Empty Then
                 item.subjectStr = "(no subject)"
-                SubjectCell.Value = item.subjectStr
-            Else
-                SubjectCell.Value = item.subjectStr
             End If
+            SubjectCell.Value = item.subjectStr
 
             SubjectCell.Tag = item.entryId
             SubjectCell.LinkBehavior = LinkBehavior.HoverUnderline
