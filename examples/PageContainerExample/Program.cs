@@ -1,5 +1,5 @@
-// Example for 001_ObroVikOL: GartaTia's COM register/unregister functions on the registry (G1), and a GartaTia.
-// With /show the control is loaded in a window: no Outlook can be found here, so its error dialog shows (G2).
+// Example for ObroVikOL: ADXOLPageContainer's COM register/unregister functions on the registry, and an ADXOLPageContainer.
+// With /show the control is loaded in a window: no Outlook can be found here, so its error dialog shows.
 using System;
 using System.Windows.Forms;
 using Microsoft.Win32;
@@ -25,14 +25,14 @@ static class Program
   [STAThread]
   static void Main(string[] args)
   {
-    Type t = typeof(GartaTia);
+    Type t = typeof(ADXOLPageContainer);
     string clsid = "CLSID\\{" + t.GUID + "}";
     Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
 
     // Without a CLSID key RegisterFunction writes no "Control" key.
-    GartaTia.RegisterFunction(t);
+    ADXOLPageContainer.RegisterFunction(t);
     Print("RegisterFunction with no CLSID key:", clsid);
-    GartaTia.UnregisterFunction(t);
+    ADXOLPageContainer.UnregisterFunction(t);
     Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
 
     // The CLSID key as COM registration writes it before it calls the register function.
@@ -46,18 +46,18 @@ static class Program
         server.SetValue("Assembly", t.Assembly.FullName);
       }
     }
-    GartaTia.RegisterFunction(t);
+    ADXOLPageContainer.RegisterFunction(t);
     Print("After RegisterFunction:", clsid);
-    GartaTia.UnregisterFunction(t);
+    ADXOLPageContainer.UnregisterFunction(t);
     Print("After UnregisterFunction:", clsid);
     Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
 
-    using (GartaTia control = new GartaTia())
+    using (ADXOLPageContainer control = new ADXOLPageContainer())
     {
       Console.WriteLine("Created {0} ({1}x{2})", control.Name, control.Width, control.Height);
       if (args.Length > 0 && args[0] == "/show")
       {
-        Form form = new Form { Text = "GartaTia", ClientSize = control.Size };
+        Form form = new Form { Text = "ADXOLPageContainer", ClientSize = control.Size };
         control.Dock = DockStyle.Fill;
         form.Controls.Add(control);
         Application.Run(form);

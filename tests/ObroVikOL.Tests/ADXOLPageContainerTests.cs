@@ -8,14 +8,14 @@ using Microsoft.Win32;
 using ObroVik.OL;
 using Xunit;
 
-public class GartaTiaTests
+public class ADXOLPageContainerTests
 {
   [Guid("5F0C2B8E-3C1A-4D7E-9B21-0A1B2C3D4E5F")]
   class Registered { }
 
   // Mono keeps HKCR in its machine store, so these tests get a registry folder of their own (Mono reads
   // MONO_REGISTRY_PATH once, when the registry is first used in the AppDomain); it goes when the domain unloads.
-  static GartaTiaTests()
+  static ADXOLPageContainerTests()
   {
     string reg = Path.Combine(Path.GetTempPath(), "gt-reg-" + Guid.NewGuid().ToString("N"));
     Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", reg);
@@ -27,7 +27,7 @@ public class GartaTiaTests
     using (RegistryKey key = Registry.ClassesRoot.OpenSubKey(path)) return key != null;
   }
 
-  // G1: the Control key needs the CLSID key; the control is not marked safe for scripting or initializing;
+  // The Control key needs the CLSID key; the control is not marked safe for scripting or initializing;
   // unregister removes the Control key and the category keys an earlier registration left.
   [Fact]
   public void RegisterWritesOnlyControlAndUnregisterRemovesControlAndCategories()
@@ -38,16 +38,16 @@ public class GartaTiaTests
     Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
     try
     {
-      GartaTia.RegisterFunction(t);
+      ADXOLPageContainer.RegisterFunction(t);
       Assert.False(Exists(keys[0]));
       Registry.ClassesRoot.DeleteSubKeyTree(clsid, false);
 
       Registry.ClassesRoot.CreateSubKey(clsid).Close();
-      GartaTia.RegisterFunction(t);
+      ADXOLPageContainer.RegisterFunction(t);
       Assert.Equal(new[] { true, false, false }, keys.Select(Exists));
       Registry.ClassesRoot.CreateSubKey(keys[1]).Close();
       Registry.ClassesRoot.CreateSubKey(keys[2]).Close();
-      GartaTia.UnregisterFunction(t);
+      ADXOLPageContainer.UnregisterFunction(t);
       Assert.All(keys, k => Assert.False(Exists(k), k));
       Assert.True(Exists(clsid));
     }
@@ -57,7 +57,7 @@ public class GartaTiaTests
     }
   }
 
-  // G2: loaded in a form, GartaTia finds no Outlook here and shows the error dialog once; Cancel rethrows what it showed.
+  // Loaded in a form, ADXOLPageContainer finds no Outlook here and shows the error dialog once; Cancel rethrows what it showed.
   [Fact]
   public void LoadWithoutOutlookShowsErrorDialogAndCancelRethrows()
   {
@@ -65,7 +65,7 @@ public class GartaTiaTests
     using (Form form = new Form())
     using (Timer timer = new Timer { Interval = 200 })
     {
-      form.Controls.Add(new GartaTia());
+      form.Controls.Add(new ADXOLPageContainer());
       timer.Tick += delegate
       {
         Form dialog = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f != form);

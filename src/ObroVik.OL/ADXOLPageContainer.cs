@@ -16,7 +16,7 @@ namespace ObroVik.OL
   [ComVisible(true)]
   [Guid("ADE6F0D5-1005-406d-B0BF-F9879F000003")]
   [ToolboxItem(false)]
-  public class GartaTia : UserControl
+  public class ADXOLPageContainer : UserControl
   {
     public static System.Globalization.CultureInfo OBDELIXCultureInfo = System.Globalization.CultureInfo.InvariantCulture;
 
@@ -47,7 +47,7 @@ namespace ObroVik.OL
 
     [DllImport("User32.dll")]
     internal static extern int EnumChildWindows(IntPtr hWndParent,
-      GartaTia.EnumChildProcDelegate lpEnumProc, IntPtr lParam);
+      ADXOLPageContainer.EnumChildProcDelegate lpEnumProc, IntPtr lParam);
 
     private System.Guid extID = new System.Guid("441D6D15-71C6-43f7-89AF-B56EA1516DAE");
     private IntPtr handleChild = IntPtr.Zero;
@@ -64,7 +64,7 @@ namespace ObroVik.OL
     private int counter;
     private object outlookApplication;
 
-    public GartaTia()
+    public ADXOLPageContainer()
     {
       //This call is required by the Windows.Forms Designer.
       InitializeComponent();
@@ -81,7 +81,7 @@ namespace ObroVik.OL
 
     private void InitializeComponent()
     {
-      this.Name = "GartaTia";
+      this.Name = "ADXOLPageContainer";
       this.Size = new System.Drawing.Size(656, 336);
       this.Resize += new System.EventHandler(this.ADXOLPageContainer_Resize);
       this.Load += new System.EventHandler(ADXOLPageContainer_Load);
@@ -128,7 +128,7 @@ namespace ObroVik.OL
 
     private void ADXOLPageContainer_Resize(object sender, System.EventArgs e)
     {
-      GartaTia.EnumChildProcDelegate enumChildProcDelegate = new GartaTia.EnumChildProcDelegate(SetChildHandle);
+      ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(SetChildHandle);
       // The handle is cleared first so that a stale handle is not resized when the control has no
       // child.
       handleChild = IntPtr.Zero;
@@ -152,7 +152,7 @@ namespace ObroVik.OL
       {
         if (this.flag)
         {
-          GartaTia.EnumChildProcDelegate enumChildProcDelegate = new GartaTia.EnumChildProcDelegate(EnumChildProc);
+          ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(EnumChildProc);
           EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
           this.flag = false;
         }
@@ -169,7 +169,7 @@ namespace ObroVik.OL
       {
         if (this.flag)
         {
-          GartaTia.EnumChildProcDelegate enumChildProcDelegate = new GartaTia.EnumChildProcDelegate(EnumChildProc);
+          ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(EnumChildProc);
           EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
           this.flag = false;
           this.counter = 0;
@@ -187,7 +187,7 @@ namespace ObroVik.OL
       {
         if (this.flag)
         {
-          GartaTia.EnumChildProcDelegate enumChildProcDelegate = new GartaTia.EnumChildProcDelegate(EnumChildProc);
+          ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(EnumChildProc);
           EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
           this.flag = false;
           this.counter = 0;
@@ -486,14 +486,14 @@ namespace ObroVik.OL
       // Only the Control key is written: the control is not marked safe for scripting or
       // initializing, so no web page can drive it. The unregister function still removes both
       // category keys that an earlier registration may have left.
-      GartaTia.ComHelper.ControlRegister(t);
+      ADXOLPageContainer.ComHelper.ControlRegister(t);
     }
 
     [ComUnregisterFunction()]
     public static void UnregisterFunction(Type t)
     {
-      GartaTia.ComHelper.ControlUnregister(t);
-      GartaTia.ComHelper.UnregisterSafeForScripting(t);
+      ADXOLPageContainer.ComHelper.ControlUnregister(t);
+      ADXOLPageContainer.ComHelper.UnregisterSafeForScripting(t);
     }
   }
 
@@ -573,8 +573,8 @@ namespace ObroVik.OL
               if (this.ChildWindowHandle == ParentWindowHandle)
                   return true;
 
-              GartaTia.EnumChildProcDelegate enumChildProcDelegate = new GartaTia.EnumChildProcDelegate(CheckEnumWindowsProc);
-              GartaTia.EnumChildWindows(ParentWindowHandle, enumChildProcDelegate, IntPtr.Zero);
+              ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(CheckEnumWindowsProc);
+              ADXOLPageContainer.EnumChildWindows(ParentWindowHandle, enumChildProcDelegate, IntPtr.Zero);
               return this.ChildExists;
           }
       }
