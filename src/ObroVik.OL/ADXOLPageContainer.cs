@@ -51,7 +51,7 @@ namespace ObroVik.OL
 
     private System.Guid extID = new System.Guid("441D6D15-71C6-43f7-89AF-B56EA1516DAE");
     private IntPtr handleChild = IntPtr.Zero;
-    private bool flag = true;
+    private bool forwardFocus = true;
     #region Component Designer generated code
 
     /// <summary> 
@@ -128,11 +128,10 @@ namespace ObroVik.OL
 
     private void ADXOLPageContainer_Resize(object sender, System.EventArgs e)
     {
-      ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(SetChildHandle);
       // The handle is cleared first so that a stale handle is not resized when the control has no
       // child.
       handleChild = IntPtr.Zero;
-      EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
+      EnumChildWindows(this.Handle, new EnumChildProcDelegate(SetChildHandle), this.Handle);
       if (handleChild != IntPtr.Zero)
       {
         // An insert-after value of 1 is HWND_BOTTOM. With flags 0 the child is also moved to the
@@ -150,46 +149,43 @@ namespace ObroVik.OL
       // event in three is forwarded: forward, then counter 1, then counter 2, which resets.
       if (this.IndexOfOBDELIXString(this.version, "9.0") >= 0)
       {
-        if (this.flag)
+        if (this.forwardFocus)
         {
-          ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(EnumChildProc);
-          EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
-          this.flag = false;
+          EnumChildWindows(this.Handle, new EnumChildProcDelegate(EnumChildProc), this.Handle);
+          this.forwardFocus = false;
         }
         else
           this.counter++;
         if (this.counter == 2)
         {
-          this.flag = true;
+          this.forwardFocus = true;
           this.counter = 0;
         }
       }
 
       if (this.IndexOfOBDELIXString(this.version, "10.0") >= 0)
       {
-        if (this.flag)
+        if (this.forwardFocus)
         {
-          ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(EnumChildProc);
-          EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
-          this.flag = false;
+          EnumChildWindows(this.Handle, new EnumChildProcDelegate(EnumChildProc), this.Handle);
+          this.forwardFocus = false;
           this.counter = 0;
         }
         else
           this.counter++;
         if (this.counter == 2)
         {
-          this.flag = true;
+          this.forwardFocus = true;
           this.counter = 0;
         }
       }
 
       if (this.IndexOfOBDELIXString(this.version, "11.0") >= 0)
       {
-        if (this.flag)
+        if (this.forwardFocus)
         {
-          ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(EnumChildProc);
-          EnumChildWindows(this.Handle, enumChildProcDelegate, this.Handle);
-          this.flag = false;
+          EnumChildWindows(this.Handle, new EnumChildProcDelegate(EnumChildProc), this.Handle);
+          this.forwardFocus = false;
           this.counter = 0;
         }
         else
@@ -198,7 +194,7 @@ namespace ObroVik.OL
         // where the other branches skip two.
         if (this.counter == 3)
         {
-          this.flag = true;
+          this.forwardFocus = true;
           this.counter = 0;
         }
       }
@@ -319,32 +315,32 @@ namespace ObroVik.OL
             for (int i = 1; i <= System.Convert.ToInt32(objCount); i++)
             {
               object objItem = null;
-              object objectv = null;
+              object addinObject = null;
               try
               {
                 objItem = objCollection.GetType().InvokeMember("Item",
                   BindingFlags.InvokeMethod, null, objCollection,
                   new object[] { i });
-                bool flag = Convert.ToBoolean(
+                bool connected = Convert.ToBoolean(
                   objItem.GetType().InvokeMember("Connect", System.Reflection.BindingFlags.GetProperty, null, objItem, new object[0]));
 
                 // Only connected add-ins are notified.
-                if (flag)
+                if (connected)
                 {
-                  objectv = objItem.GetType().InvokeMember("Object",
+                  addinObject = objItem.GetType().InvokeMember("Object",
                     System.Reflection.BindingFlags.GetProperty, null, objItem, new object[0]);
-                  if (objectv != null)
+                  if (addinObject != null)
                   {
                     // A transparent proxy is only called when the proxied type is named
                     // OBDELIXRemoteObject, compared case-insensitively. The call goes through its
                     // CallMethod.
-                    if (System.Runtime.Remoting.RemotingServices.IsTransparentProxy(objectv))
+                    if (System.Runtime.Remoting.RemotingServices.IsTransparentProxy(addinObject))
                     {
-                      RealProxy realProxy = System.Runtime.Remoting.RemotingServices.GetRealProxy(objectv);
+                      RealProxy realProxy = System.Runtime.Remoting.RemotingServices.GetRealProxy(addinObject);
                       Type type = realProxy.GetProxiedType();
                       if (Utils.CompareStrings(type.Name, "OBDELIXRemoteObject"))
                       {
-                        CallRemoteMethod(objectv, "DoExtensionEvent",
+                        CallRemoteMethod(addinObject, "DoExtensionEvent",
                           new object[] { 
                           this.extID, "Synchronize", new object[] { key, 
                           new object[] { this.HandleContainer, this.Size } } });
@@ -355,14 +351,14 @@ namespace ObroVik.OL
                       // DoExtensionEvent is looked up on the base type of the add-in object, not
                       // on its own type, and may be non-public. Objects without it are skipped
                       // silently.
-                      Type type = objectv.GetType().BaseType;
+                      Type type = addinObject.GetType().BaseType;
                       if (type != null)
                       {
                         System.Reflection.MethodInfo methodInfo = type.GetMethod("DoExtensionEvent",
                           System.Reflection.BindingFlags.Public |
                           System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
                         if (methodInfo != null)
-                          methodInfo.Invoke(objectv, new object[] { this.extID, "Synchronize", 
+                          methodInfo.Invoke(addinObject, new object[] { this.extID, "Synchronize", 
                           new object[] { key, new object[] { this.HandleContainer, this.Size } } });
                       }
                     }
@@ -374,8 +370,8 @@ namespace ObroVik.OL
                 // Each collection item is released even when the call into the add-in throws.
                 if (objItem != null)
                   System.Runtime.InteropServices.Marshal.ReleaseComObject(objItem);
-                if (objectv != null)
-                  objectv = null;
+                if (addinObject != null)
+                  addinObject = null;
               }
             }
           }
@@ -573,8 +569,7 @@ namespace ObroVik.OL
               if (this.ChildWindowHandle == ParentWindowHandle)
                   return true;
 
-              ADXOLPageContainer.EnumChildProcDelegate enumChildProcDelegate = new ADXOLPageContainer.EnumChildProcDelegate(CheckEnumWindowsProc);
-              ADXOLPageContainer.EnumChildWindows(ParentWindowHandle, enumChildProcDelegate, IntPtr.Zero);
+              ADXOLPageContainer.EnumChildWindows(ParentWindowHandle, new ADXOLPageContainer.EnumChildProcDelegate(CheckEnumWindowsProc), IntPtr.Zero);
               return this.ChildExists;
           }
       }
