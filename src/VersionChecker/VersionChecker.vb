@@ -8,9 +8,9 @@ Public Class VersionChecker
     Const MyPurchaseActId As String = "YOUR_ACTIVATION_ID"
 
     <STAThread()> _
-    Public Shared Sub main()
-        Dim FC As New VersionChecker()
-        FC.Check4Update()
+    Public Shared Sub Main()
+        Dim checker As New VersionChecker()
+        checker.Check4Update()
     End Sub
 
     Private Function GetInstallPath() As String
@@ -29,17 +29,17 @@ Public Class VersionChecker
     Private Function KillOutlook() As Boolean
         On Error Resume Next
 
-        Dim pV() As Process = Process.GetProcessesByName("OUTLOOK")
+        Dim processes() As Process = Process.GetProcessesByName("OUTLOOK")
 
-        If pV.Length > 0 Then
+        If processes.Length > 0 Then
             Dim i As Integer
-            For i = 0 To pV.Length - 1
-                If Not pV(i).CloseMainWindow() Then
-                    pV(i).Kill()
+            For i = 0 To processes.Length - 1
+                If Not processes(i).CloseMainWindow() Then
+                    processes(i).Kill()
                 End If
-                If Not pV(i).HasExited Then
-                    pV(i).Kill()
-                    Do While Not pV(i).WaitForExit(500)
+                If Not processes(i).HasExited Then
+                    processes(i).Kill()
+                    Do While Not processes(i).WaitForExit(500)
                         Application.DoEvents()
                     Loop
                 End If
@@ -48,23 +48,22 @@ Public Class VersionChecker
     End Function
 
     Private Sub Check4Update()
-        Dim pCnt As Integer = 0
-        Dim lCnt As Integer
-        Dim jCnt As Integer
+        Dim fileCount As Integer
+        Dim updateResult As Integer
         Dim LaunchFile As String
 
-        Dim blnPreviewAccepted As Integer = 1
+        Dim previewAccepted As Integer = 1
         Dim eS As eSeller = Nothing
         Try
             eS = New eSeller
-            jCnt = eS.CheckForUpdate(MyPubId, MyESellerId, My.Settings.Mode, My.Settings.UpdateURL & "?" & GetVersion(), "", "", blnPreviewAccepted, "", _
+            updateResult = eS.CheckForUpdate(MyPubId, MyESellerId, My.Settings.Mode, My.Settings.UpdateURL & "?" & GetVersion(), "", "", previewAccepted, "", _
             "", "", MyPurchaseActId, "")
 
-            If jCnt = 0 Then
+            If updateResult = 0 Then
                 ' perform download and autorun process
-                lCnt = eS.GetFileLocationCount()
-                If lCnt > 0 Then
-                    LaunchFile = eS.GetFileLocation(lCnt)
+                fileCount = eS.GetFileLocationCount()
+                If fileCount > 0 Then
+                    LaunchFile = eS.GetFileLocation(fileCount)
                     eS.LaunchUpdate(LaunchFile, "")
                 End If
             End If

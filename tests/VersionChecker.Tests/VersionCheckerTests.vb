@@ -6,7 +6,7 @@ Imports System.Text
 Imports System.Threading
 Imports Xunit
 
-' V1: VersionChecker.exe (a copy, run by Mono) asks a page served here on 127.0.0.1 for an update.
+' VersionChecker.exe (a copy, run by Mono) asks a page served here on 127.0.0.1 for an update.
 Public Class VersionCheckerTests
 
     ' Serves (HTTP/1.0) pageBody ("{0}" = this server's address) for /version.php and a script that writes the
