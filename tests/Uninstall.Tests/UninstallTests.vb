@@ -47,7 +47,7 @@ Public Class UninstallTests
         Assert.Contains("Box=Uninstall" & vbLf, RunProbe(""))
     End Sub
 
-    ' U2: Yes closes a running OUTLOOK (a copy of a native program) and reaches the last page; msiexec cannot
+    ' Yes closes a running OUTLOOK (a copy of a native program) and reaches the last page; msiexec cannot
     ' start here, so that page says the program has not been uninstalled.
     <Fact>
     Public Sub YesClosesOutlookAndReportsTheResult()
