@@ -3,7 +3,7 @@ Public Class Uninstall
     Dim msiProductCode As String
     Dim skipConfirm As Boolean = False
     Dim regKey As String = "HKEY_LOCAL_MACHINE\SOFTWARE\TelmeVio\Associate"
-    Dim regKeyName As String = "Version"
+    Dim regValueName As String = "Version"
     Dim version As String = String.Empty
 
     Public Sub New()
@@ -32,7 +32,7 @@ Public Class Uninstall
         Me.Text = String.Format(Me.Text, progName)
 
 
-        version = GetCurrentVersion(regKey, regKeyName)
+        version = GetCurrentVersion(regKey, regValueName)
 
         If version <> String.Empty Then
             ConfirmRemoveProgNameLabel.Text = String.Format("{0} Installed Version: {1}", progName, version)
