@@ -36,7 +36,7 @@ Public Class OutlookHandleTests
     End Function
 
     <Fact>
-    Public Sub H1_TreeOfAllStoresWithIconsAndBranchTicking()
+    Public Sub TreeOfAllStoresWithIconsAndBranchTicking()
         OpenMailbox()
         Dim tree As OutlookFolderTree = NewTree()
         Assert.Equal({"Archive", "Mailbox"}, tree.OutlookTreeView.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray)
@@ -55,7 +55,7 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
-    Public Sub H2_SaveThenLoadRestoresTheTicks()
+    Public Sub SaveThenLoadRestoresTheTicks()
         Dim file As String = Path.Combine(OpenMailbox(), "ticks.xml")
         Dim tree As OutlookFolderTree = NewTree()
         Node(tree, "Mailbox\Inbox").Checked = True
@@ -77,7 +77,7 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
-    Public Sub H2_EmptyTreeFileLoadsAndSharedLoadTreeLabelsTheNodes()
+    Public Sub EmptyTreeFileLoadsAndSharedLoadTreeLabelsTheNodes()
         Dim dir As String = OpenMailbox()
         Dim emptyFile As String = Path.Combine(dir, "empty.xml"), file As String = Path.Combine(dir, "ticks.xml")
         Dim empty As New OutlookFolderTree
@@ -94,7 +94,7 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
-    Public Sub H3_FullPathEntryIdsAndSchemaNames()
+    Public Sub FullPathEntryIdsAndSchemaNames()
         OpenMailbox()
         Dim app As New Outlook.Application
         Dim inbox As Outlook.MAPIFolder = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderInbox)
@@ -118,7 +118,7 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
-    Public Sub H3_EntryIdOfFullPathsAndRepeatedNames()
+    Public Sub EntryIdOfFullPathsAndRepeatedNames()
         OpenMailbox()
         Dim app As New Outlook.Application
         Dim contacts As Outlook.MAPIFolder = app.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts)
@@ -135,7 +135,7 @@ Public Class OutlookHandleTests
     End Sub
 
     <Fact>
-    Public Sub H3_TagsOfCreationTimeAndDisplayName()
+    Public Sub TagsOfCreationTimeAndDisplayName()
         OpenMailbox()
         Dim mail As Outlook.OutlookItem = Outlook.OutlookItem.Create("IPM.Note")
         CType(mail, Outlook.MailItem).ReceivedTime = #1/2/2020#
