@@ -202,9 +202,9 @@ Public Class OutlookFolderTree
             If IsNothing(node) Then
                 nextNode = Me.OutlookTreeView.Nodes.Add(folder.Name)
                 If isDefaultPersonalFolder(folder.EntryID) Then
-                    nextNode.ImageIndex = 1
+                    nextNode.ImageIndex = icons.homePersonalFolder
                 Else
-                    nextNode.ImageIndex = 2
+                    nextNode.ImageIndex = icons.personalFolder
                 End If
             Else
                 nextNode = node.Nodes.Add(folder.Name)
