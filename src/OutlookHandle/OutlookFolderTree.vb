@@ -478,7 +478,7 @@ Public Class OutlookFolderTreeArray
 
     Public Shared Function Load(ByVal filename As String) As OutlookFolderTreeArray
         Dim sr As New System.IO.StreamReader(filename)
-        Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         Dim settings As New System.Xml.XmlReaderSettings()
         ' A DOCTYPE in the file is rejected, and with no resolver no external resource is fetched
         ' while reading.
@@ -486,7 +486,7 @@ Public Class OutlookFolderTreeArray
         settings.XmlResolver = Nothing
         Dim ofta As OutlookFolderTreeArray = Nothing
         Try
-            ofta = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
+            ofta = CType(serializer.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
         Finally
             sr.Close()
         End Try
@@ -499,12 +499,12 @@ Public Class OutlookFolderTreeArray
     ''' </summary>
     Public Shared Sub LoadTree(ByVal tree As TreeView, ByVal filename As String)
         Dim sr As New System.IO.StreamReader(filename)
-        Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         Dim settings As New System.Xml.XmlReaderSettings()
         settings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
         settings.XmlResolver = Nothing
         Try
-            Dim ofta As OutlookFolderTreeArray = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
+            Dim ofta As OutlookFolderTreeArray = CType(serializer.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
             ofta.LoadTreeView(tree)
         Finally
             sr.Close()
@@ -514,11 +514,11 @@ Public Class OutlookFolderTreeArray
 
     Public Shared Sub SaveAs(ByVal tree As TreeView, ByVal filename As String)
         Dim sw As New System.IO.StreamWriter(filename)
-        Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         ' The constructor resolves every node through Outlook. The StreamWriter has already
         ' created or truncated the file, so an exception here leaves it empty or partial.
         Try
-            x.Serialize(sw, New OutlookFolderTreeArray(tree))
+            serializer.Serialize(sw, New OutlookFolderTreeArray(tree))
         Finally
             sw.Close()
         End Try
