@@ -504,8 +504,7 @@ Public Class OutlookFolderTreeArray
         settings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
         settings.XmlResolver = Nothing
         Try
-            Dim ofta As OutlookFolderTreeArray = CType(serializer.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
-            ofta.LoadTreeView(tree)
+            CType(serializer.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray).LoadTreeView(tree)
         Finally
             sr.Close()
         End Try
