@@ -363,31 +363,31 @@ Public Class OutlookFolderTree
         End If
 
         'propose the load
-        Dim o As OutlookFolderTreeArray = OutlookFolderTreeArray.Load(filename)
-        Dim ofolder As OutlookFolderTreeData() = Nothing
+        Dim savedTree As OutlookFolderTreeArray = OutlookFolderTreeArray.Load(filename)
+        Dim checkedFolders As OutlookFolderTreeData() = Nothing
         'exit if there is an issue with the data
 
-        If Not IsNothing(o) Then
-            If IsNothing(o.folders) OrElse o.folders.Length = 0 Then
+        If Not IsNothing(savedTree) Then
+            If IsNothing(savedTree.folders) OrElse savedTree.folders.Length = 0 Then
                 Exit Sub
             End If
         End If
 
-        ' Flattens every checked entry, at any depth of the saved tree, into ofolder.
-        GetCheckedItems(o.folders, ofolder)
+        ' Flattens every checked entry, at any depth of the saved tree, into checkedFolders.
+        GetCheckedItems(savedTree.folders, checkedFolders)
 
         'exit if there are no checked items 
-        If Not IsNothing(ofolder) Then
-            If ofolder.Length = 0 Then
+        If Not IsNothing(checkedFolders) Then
+            If checkedFolders.Length = 0 Then
                 Exit Sub
             End If
             Dim counter As Integer
-            For counter = 0 To ofolder.Length - 1
+            For counter = 0 To checkedFolders.Length - 1
                 For Each node As TreeNode In Me.OutlookTreeView.Nodes
                     ' Saved folders are matched by FullPath, the chain of node texts. A folder
                     ' that was renamed or moved since saving is not matched.
-                    If node.FullPath = ofolder(counter).fullpath Then
-                        If ofolder(counter).checked Then
+                    If node.FullPath = checkedFolders(counter).fullpath Then
+                        If checkedFolders(counter).checked Then
                             ' This also raises AfterCheck, so with Include subfolders ticked a
                             ' restored folder ticks all its subfolders too. Loading only ever
                             ' ticks nodes and never clears a tick already set.
@@ -395,7 +395,7 @@ Public Class OutlookFolderTree
                         End If
                     End If
                     'load all checked items
-                    LoadTreeNode(node, ofolder)
+                    LoadTreeNode(node, checkedFolders)
                 Next
             Next
         End If
