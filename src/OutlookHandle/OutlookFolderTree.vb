@@ -202,9 +202,9 @@ Public Class OutlookFolderTree
             If IsNothing(node) Then
                 nextNode = Me.OutlookTreeView.Nodes.Add(folder.Name)
                 If isDefaultPersonalFolder(folder.EntryID) Then
-                    nextNode.ImageIndex = 1
+                    nextNode.ImageIndex = icons.homePersonalFolder
                 Else
-                    nextNode.ImageIndex = 2
+                    nextNode.ImageIndex = icons.personalFolder
                 End If
             Else
                 nextNode = node.Nodes.Add(folder.Name)
@@ -363,31 +363,31 @@ Public Class OutlookFolderTree
         End If
 
         'propose the load
-        Dim o As OutlookFolderTreeArray = OutlookFolderTreeArray.Load(filename)
-        Dim ofolder As OutlookFolderTreeData() = Nothing
+        Dim savedTree As OutlookFolderTreeArray = OutlookFolderTreeArray.Load(filename)
+        Dim checkedFolders As OutlookFolderTreeData() = Nothing
         'exit if there is an issue with the data
 
-        If Not IsNothing(o) Then
-            If IsNothing(o.folders) OrElse o.folders.Length = 0 Then
+        If Not IsNothing(savedTree) Then
+            If IsNothing(savedTree.folders) OrElse savedTree.folders.Length = 0 Then
                 Exit Sub
             End If
         End If
 
-        ' Flattens every checked entry, at any depth of the saved tree, into ofolder.
-        GetCheckedItems(o.folders, ofolder)
+        ' Flattens every checked entry, at any depth of the saved tree, into checkedFolders.
+        GetCheckedItems(savedTree.folders, checkedFolders)
 
         'exit if there are no checked items 
-        If Not IsNothing(ofolder) Then
-            If ofolder.Length = 0 Then
+        If Not IsNothing(checkedFolders) Then
+            If checkedFolders.Length = 0 Then
                 Exit Sub
             End If
             Dim counter As Integer
-            For counter = 0 To ofolder.Length - 1
+            For counter = 0 To checkedFolders.Length - 1
                 For Each node As TreeNode In Me.OutlookTreeView.Nodes
                     ' Saved folders are matched by FullPath, the chain of node texts. A folder
                     ' that was renamed or moved since saving is not matched.
-                    If node.FullPath = ofolder(counter).fullpath Then
-                        If ofolder(counter).checked Then
+                    If node.FullPath = checkedFolders(counter).fullpath Then
+                        If checkedFolders(counter).checked Then
                             ' This also raises AfterCheck, so with Include subfolders ticked a
                             ' restored folder ticks all its subfolders too. Loading only ever
                             ' ticks nodes and never clears a tick already set.
@@ -395,7 +395,7 @@ Public Class OutlookFolderTree
                         End If
                     End If
                     'load all checked items
-                    LoadTreeNode(node, ofolder)
+                    LoadTreeNode(node, checkedFolders)
                 Next
             Next
         End If
@@ -478,7 +478,7 @@ Public Class OutlookFolderTreeArray
 
     Public Shared Function Load(ByVal filename As String) As OutlookFolderTreeArray
         Dim sr As New System.IO.StreamReader(filename)
-        Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         Dim settings As New System.Xml.XmlReaderSettings()
         ' A DOCTYPE in the file is rejected, and with no resolver no external resource is fetched
         ' while reading.
@@ -486,7 +486,7 @@ Public Class OutlookFolderTreeArray
         settings.XmlResolver = Nothing
         Dim ofta As OutlookFolderTreeArray = Nothing
         Try
-            ofta = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
+            ofta = CType(serializer.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
         Finally
             sr.Close()
         End Try
@@ -499,13 +499,12 @@ Public Class OutlookFolderTreeArray
     ''' </summary>
     Public Shared Sub LoadTree(ByVal tree As TreeView, ByVal filename As String)
         Dim sr As New System.IO.StreamReader(filename)
-        Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         Dim settings As New System.Xml.XmlReaderSettings()
         settings.DtdProcessing = System.Xml.DtdProcessing.Prohibit
         settings.XmlResolver = Nothing
         Try
-            Dim ofta As OutlookFolderTreeArray = CType(x.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray)
-            ofta.LoadTreeView(tree)
+            CType(serializer.Deserialize(System.Xml.XmlReader.Create(sr, settings)), OutlookFolderTreeArray).LoadTreeView(tree)
         Finally
             sr.Close()
         End Try
@@ -514,11 +513,11 @@ Public Class OutlookFolderTreeArray
 
     Public Shared Sub SaveAs(ByVal tree As TreeView, ByVal filename As String)
         Dim sw As New System.IO.StreamWriter(filename)
-        Dim x As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(OutlookFolderTreeArray))
         ' The constructor resolves every node through Outlook. The StreamWriter has already
         ' created or truncated the file, so an exception here leaves it empty or partial.
         Try
-            x.Serialize(sw, New OutlookFolderTreeArray(tree))
+            serializer.Serialize(sw, New OutlookFolderTreeArray(tree))
         Finally
             sw.Close()
         End Try
