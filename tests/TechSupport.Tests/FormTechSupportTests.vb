@@ -1,4 +1,4 @@
-' T1 and T2 through FormTechSupport, with a mailbox file, the registry values and a user folder of
+' The system information, the log and Send For Help of FormTechSupport, with a mailbox file, the registry values and a user folder of
 ' their own (XDG_DATA_HOME); registry values are put back afterwards.
 Imports Microsoft.Win32
 Imports Outlook = Interop.Outlook
@@ -85,7 +85,7 @@ Public Class FormTechSupportTests
     End Function
 
     <Fact>
-    Public Sub T1_SystemInformationAndLog()
+    Public Sub SystemInformationAndLog()
         Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
         File.WriteAllText(Path.Combine(myUser, "Logs", "Associate.log"), "one" & vbLf & vbLf & "two" & vbLf & vbLf & vbLf & "three" & vbLf)
         Using form As New BelriNor.FormTechSupport
@@ -104,7 +104,7 @@ Public Class FormTechSupportTests
     ' Without OA.dll the rest of the system information is still collected; a timer closes any message box the
     ' form shows.
     <Fact>
-    Public Sub T1_NoAddinFile()
+    Public Sub NoAddinFile()
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
@@ -123,7 +123,7 @@ Public Class FormTechSupportTests
 
     ' A process that ends while the list is walked is left out, and the processes after it are still listed.
     <Fact>
-    Public Sub T1_ProcessesAfterOneThatEndsAreListed()
+    Public Sub ProcessesAfterOneThatEndsAreListed()
         Dim later As String = Path.Combine(myDir, "tslater")
         File.Copy("/bin/sleep", later)
         Using form As New BelriNor.FormTechSupport
@@ -144,7 +144,7 @@ Public Class FormTechSupportTests
 
     ' A failed read or write hands its exception back in err, which the callers pass in as Nothing.
     <Fact>
-    Public Sub T1_WinRegistryReportsFailures()
+    Public Sub WinRegistryReportsFailures()
         Dim err As Exception = Nothing
         Assert.Null(BelriNor.WinRegistry.GetValue(Registry.LocalMachine, New String("k"c, 300), "FN", err))
         Assert.IsType(Of ArgumentException)(err)
@@ -156,7 +156,7 @@ Public Class FormTechSupportTests
     End Sub
 
     <Fact>
-    Public Sub T2_SendFilesTheMailOrAborts()
+    Public Sub SendFilesTheMailOrAborts()
         Using form As New BelriNor.FormTechSupport
             Assert.Equal("Abort sending message", SendAndAnswer(form))
             Assert.True(form.IsDisposed)
@@ -189,7 +189,7 @@ Public Class FormTechSupportTests
     End Sub
 
     <Fact>
-    Public Sub T2_TheMailStaysWhenOutlookWritesTheMailboxAfterwards()
+    Public Sub TheMailStaysWhenOutlookWritesTheMailboxAfterwards()
         Directory.CreateDirectory(Path.Combine(myUser, "Logs"))
         ' Mono writes registry changes to its files later; the other AppDomain reads "Path" from there.
         Registry.CurrentUser.OpenSubKey("Software\TelmeVio\Associate").Flush()
