@@ -181,7 +181,7 @@ Public Class FormTechSupport
 
   Public Function GetRunningProcesses() As String
     Dim SB As New StringBuilder
-    Dim MM As ProcessModule
+    Dim ProcModule As ProcessModule
     Dim ProcessRunning As Process
     Dim i As Integer
     Try
@@ -196,14 +196,14 @@ Public Class FormTechSupport
           SB.AppendLine("--" + ProcessRunning.ProcessName.ToUpper + "--")
           If Not IsNothing(ProcessRunning) Then
             If ProcessRunning.HasExited = False Then
-              For Each MM In ProcessRunning.Modules
-                If Not IsNothing(MM) Then
+              For Each ProcModule In ProcessRunning.Modules
+                If Not IsNothing(ProcModule) Then
                   If Not ProcessRunning.HasExited = True Then
                     If Not IsNothing(ProcessRunning.Modules) Then
                       If ProcessRunning.Modules.Count > 0 Then
-                        SB.Append(ControlChars.NewLine + MM.FileName)
-                        If File.Exists(MM.FileName) = True Then
-                          SB.Append(", " + MM.FileVersionInfo.ProductVersion)
+                        SB.Append(ControlChars.NewLine + ProcModule.FileName)
+                        If File.Exists(ProcModule.FileName) = True Then
+                          SB.Append(", " + ProcModule.FileVersionInfo.ProductVersion)
                         End If
                       End If
                     End If
@@ -211,7 +211,7 @@ Public Class FormTechSupport
                 End If
                 ' This pumps window messages during the long module walk.
                 System.Windows.Forms.Application.DoEvents()
-              Next MM
+              Next ProcModule
             End If
           End If
         Catch ex As Exception
@@ -232,7 +232,7 @@ Public Class FormTechSupport
   ''' </summary>
   Public Function GetRunningProcesses_Old() As String
     Dim SB As New StringBuilder
-    Dim MM As ProcessModule
+    Dim ProcModule As ProcessModule
     Dim FP As String
     Dim ProcessRunning As Process
     Try
@@ -244,9 +244,9 @@ Public Class FormTechSupport
         Try
           If Not IsNothing(ProcessRunning) Then
             If ProcessRunning.HasExited = False Then
-              MM = ProcessRunning.MainModule
-              If Not IsNothing(MM) Then
-                FP = MM.FileName
+              ProcModule = ProcessRunning.MainModule
+              If Not IsNothing(ProcModule) Then
+                FP = ProcModule.FileName
                 If Not IsNothing(FP) Then
                   If Not FP = String.Empty Then
                     SB.AppendLine(FP)
