@@ -95,8 +95,7 @@ Public Class FormTechSupport
     End If
 
 
-    Dim WI As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent
-    If WI.IsAuthenticated Then
+    If System.Security.Principal.WindowsIdentity.GetCurrent.IsAuthenticated Then
       SB.AppendLine("WindowsIdentity: NetworkUser")
     End If
 
@@ -164,19 +163,13 @@ Public Class FormTechSupport
   End Function
 
   Private Function GetMDACVersion() As String
-    Dim val As String
-
-    val = CStr(WinRegistry.GetValue(Registry.LocalMachine, "Software\Microsoft\DataAccess", "FullInstallVer", Nothing))
-
-    Return val
+    Return CStr(WinRegistry.GetValue(Registry.LocalMachine, "Software\Microsoft\DataAccess", "FullInstallVer", Nothing))
   End Function
 
   Private Function GetIEVersion() As String
-    Dim result As String = ""
-    result = String.Format("{0} Build {1}", _
+    Return String.Format("{0} Build {1}", _
                               WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Version", Nothing), _
                               WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Build", Nothing))
-    Return result
   End Function
 
   Public Function GetRunningProcesses() As String
@@ -312,8 +305,7 @@ Public Class FormTechSupport
     If Not File.Exists(filename) Then
       Return String.Empty
     End If
-    Dim myFileVersionInfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(filename)
-    Return myFileVersionInfo.FileVersion
+    Return System.Diagnostics.FileVersionInfo.GetVersionInfo(filename).FileVersion
   End Function
 
   Private Function GetLastestLog() As String
@@ -404,8 +396,7 @@ Public Class FormTechSupport
 
   Friend Function CreateRedemptionInst(ByVal progId As String) As Object
     ' If no loaded class has this ProgID, CreateObject throws.
-    Dim o As Object = CreateObject(progId)
-    Return o
+    Return CreateObject(progId)
   End Function
 
   Friend Function GetConfig(ByVal outlookApp As Outlook.Application, ByVal appGuid As String, ByVal name As String) As String
