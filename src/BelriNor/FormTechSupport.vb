@@ -95,8 +95,7 @@ Public Class FormTechSupport
     End If
 
 
-    Dim WI As System.Security.Principal.WindowsIdentity = System.Security.Principal.WindowsIdentity.GetCurrent
-    If WI.IsAuthenticated Then
+    If System.Security.Principal.WindowsIdentity.GetCurrent.IsAuthenticated Then
       SB.AppendLine("WindowsIdentity: NetworkUser")
     End If
 
@@ -164,24 +163,18 @@ Public Class FormTechSupport
   End Function
 
   Private Function GetMDACVersion() As String
-    Dim val As String
-
-    val = CStr(WinRegistry.GetValue(Registry.LocalMachine, "Software\Microsoft\DataAccess", "FullInstallVer", Nothing))
-
-    Return val
+    Return CStr(WinRegistry.GetValue(Registry.LocalMachine, "Software\Microsoft\DataAccess", "FullInstallVer", Nothing))
   End Function
 
   Private Function GetIEVersion() As String
-    Dim result As String = ""
-    result = String.Format("{0} Build {1}", _
+    Return String.Format("{0} Build {1}", _
                               WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Version", Nothing), _
                               WinRegistry.GetValue(Microsoft.Win32.Registry.LocalMachine, "Software\Microsoft\Internet Explorer", "Build", Nothing))
-    Return result
   End Function
 
   Public Function GetRunningProcesses() As String
     Dim SB As New StringBuilder
-    Dim MM As ProcessModule
+    Dim ProcModule As ProcessModule
     Dim ProcessRunning As Process
     Dim i As Integer
     Try
@@ -196,14 +189,14 @@ Public Class FormTechSupport
           SB.AppendLine("--" + ProcessRunning.ProcessName.ToUpper + "--")
           If Not IsNothing(ProcessRunning) Then
             If ProcessRunning.HasExited = False Then
-              For Each MM In ProcessRunning.Modules
-                If Not IsNothing(MM) Then
+              For Each ProcModule In ProcessRunning.Modules
+                If Not IsNothing(ProcModule) Then
                   If Not ProcessRunning.HasExited = True Then
                     If Not IsNothing(ProcessRunning.Modules) Then
                       If ProcessRunning.Modules.Count > 0 Then
-                        SB.Append(ControlChars.NewLine + MM.FileName)
-                        If File.Exists(MM.FileName) = True Then
-                          SB.Append(", " + MM.FileVersionInfo.ProductVersion)
+                        SB.Append(ControlChars.NewLine + ProcModule.FileName)
+                        If File.Exists(ProcModule.FileName) = True Then
+                          SB.Append(", " + ProcModule.FileVersionInfo.ProductVersion)
                         End If
                       End If
                     End If
@@ -211,7 +204,7 @@ Public Class FormTechSupport
                 End If
                 ' This pumps window messages during the long module walk.
                 System.Windows.Forms.Application.DoEvents()
-              Next MM
+              Next ProcModule
             End If
           End If
         Catch ex As Exception
@@ -232,7 +225,7 @@ Public Class FormTechSupport
   ''' </summary>
   Public Function GetRunningProcesses_Old() As String
     Dim SB As New StringBuilder
-    Dim MM As ProcessModule
+    Dim ProcModule As ProcessModule
     Dim FP As String
     Dim ProcessRunning As Process
     Try
@@ -244,9 +237,9 @@ Public Class FormTechSupport
         Try
           If Not IsNothing(ProcessRunning) Then
             If ProcessRunning.HasExited = False Then
-              MM = ProcessRunning.MainModule
-              If Not IsNothing(MM) Then
-                FP = MM.FileName
+              ProcModule = ProcessRunning.MainModule
+              If Not IsNothing(ProcModule) Then
+                FP = ProcModule.FileName
                 If Not IsNothing(FP) Then
                   If Not FP = String.Empty Then
                     SB.AppendLine(FP)
@@ -312,8 +305,7 @@ Public Class FormTechSupport
     If Not File.Exists(filename) Then
       Return String.Empty
     End If
-    Dim myFileVersionInfo As System.Diagnostics.FileVersionInfo = System.Diagnostics.FileVersionInfo.GetVersionInfo(filename)
-    Return myFileVersionInfo.FileVersion
+    Return System.Diagnostics.FileVersionInfo.GetVersionInfo(filename).FileVersion
   End Function
 
   Private Function GetLastestLog() As String
@@ -404,8 +396,7 @@ Public Class FormTechSupport
 
   Friend Function CreateRedemptionInst(ByVal progId As String) As Object
     ' If no loaded class has this ProgID, CreateObject throws.
-    Dim o As Object = CreateObject(progId)
-    Return o
+    Return CreateObject(progId)
   End Function
 
   Friend Function GetConfig(ByVal outlookApp As Outlook.Application, ByVal appGuid As String, ByVal name As String) As String
