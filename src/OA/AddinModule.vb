@@ -33,8 +33,8 @@ Friend Class AddinModule
         ' adxOlFormsPanel
         ' 
         Me.AdxOlFormsPanel.FormClassName = "OA.SideShowForm"
-        Me.AdxOlFormsPanel.InspectorItemTypes = CType(512, ObroVik.OL.ADXOlInspectorItemTypes)
-        Me.AdxOlFormsPanel.InspectorLayout = CType(3, ObroVik.OL.ADXOlInspectorLayout)
+        Me.AdxOlFormsPanel.InspectorItemTypes = ObroVik.OL.ADXOlInspectorItemTypes.olMail
+        Me.AdxOlFormsPanel.InspectorLayout = ObroVik.OL.ADXOlInspectorLayout.olRight
 
         ' 
         ' AddinModule
@@ -42,7 +42,7 @@ Friend Class AddinModule
         Me.AddinName = "OA"
         Me.RegisterForAllUsers = True
         Me.ShimProgID = "OAShim.Proxy"
-        Me.SupportedApps = CType(4, ObroVik.MSO.ADXOfficeHostApp)
+        Me.SupportedApps = ObroVik.MSO.ADXOfficeHostApp.ohaOutlook
     End Sub
 
     Public Overrides Function GetContainer() As System.ComponentModel.IContainer
@@ -93,9 +93,9 @@ Friend Class AddinModule
             AdxOlFormsManager1.LockUpdates()
             AdxOlFormsPanel.Enabled = myMail.Sent
             If My.Settings.DockStyle.ToLower = "right" Then
-                AdxOlFormsPanel.InspectorLayout = CType(3, ObroVik.OL.ADXOlInspectorLayout)
+                AdxOlFormsPanel.InspectorLayout = ObroVik.OL.ADXOlInspectorLayout.olRight
             Else
-                AdxOlFormsPanel.InspectorLayout = CType(4, ObroVik.OL.ADXOlInspectorLayout)
+                AdxOlFormsPanel.InspectorLayout = ObroVik.OL.ADXOlInspectorLayout.olLeft
             End If
             AdxOlFormsManager1.UnlockUpdates()
             ' Releases the COM reference that CurrentItem returned.
