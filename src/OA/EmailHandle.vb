@@ -117,10 +117,8 @@ Partial Friend Class EmailHandle
     End Sub
 
     Private Sub FatalErrorLink_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim fatalErrorLink As String = fatalErr.InfoLinkLabel.Text
-
         ' The link text selects the action, so it must equal the resource string exactly.
-        If fatalErrorLink = My.Resources.EH_SRemoveSenderFromExclusionList Then
+        If fatalErr.InfoLinkLabel.Text = My.Resources.EH_SRemoveSenderFromExclusionList Then
             Dim modif As New FrmExclusionList
 
             modif.ShowDialog()
@@ -134,7 +132,7 @@ Partial Friend Class EmailHandle
         fatalErr.Info.Text = String.Format(fatalErr.Info.Tag, text)
 
         If Not IsNothing(link) AndAlso link <> String.Empty Then
-            fatalErr.InfoLinkLabel.Text() = link
+            fatalErr.InfoLinkLabel.Text = link
             fatalErr.InfoLinkLabel.Show()
         Else
             fatalErr.InfoLinkLabel.Hide()
@@ -291,10 +289,10 @@ Partial Friend Class EmailHandle
     ''' Compares whole days counted through TimeSpan.Days, so time of day is ignored. Today at 00:00
     ''' against tomorrow at 08:30 differ by one day and give True; today at 23:59 gives False.
     ''' </summary>
-    Private Function IsFutureDate(ByVal Dref As Date, ByVal D1 As Date) As Boolean
+    Private Function IsFutureDate(ByVal Dref As Date, ByVal dateToCheck As Date) As Boolean
 
         Dim timeSpan0 As New TimeSpan(Dref.Ticks)
-        Dim timeSpan1 As New TimeSpan(D1.Ticks)
+        Dim timeSpan1 As New TimeSpan(dateToCheck.Ticks)
 
         Return (timeSpan1.Days > timeSpan0.Days)
 
@@ -363,11 +361,11 @@ Partial Friend Class EmailHandle
                     Me.myActiveDates.Add(New Date(curEmail.receivedOnDate.Ticks))
                     ' FilterViewByStatus and FilterViewByDate read this {isSentToMe, date} array
                     ' back by index, so its order must stay.
-                    IconCell.Tag() = New Object() {curEmail.isSentToMe, curEmail.receivedOnDate}
+                    IconCell.Tag = New Object() {curEmail.isSentToMe, curEmail.receivedOnDate}
                 Else
                     IconCell.Value = My.Resources.mail_sent
                     Me.myActiveDates.Add(New Date(curEmail.sentOnDate.Ticks))
-                    IconCell.Tag() = New Object() {curEmail.isSentToMe, curEmail.sentOnDate}
+                    IconCell.Tag = New Object() {curEmail.isSentToMe, curEmail.sentOnDate}
                 End If
 
                 If curEmail.subjectStr = String.Empty Then
@@ -418,11 +416,11 @@ Partial Friend Class EmailHandle
             If item.isSentToMe Then
                 IconCell.Value = My.Resources.mail_received.ToBitmap()
                 Me.myActiveDates.Add(New Date(item.receivedOnDate.Ticks))
-                IconCell.Tag() = New Object() {item.isSentToMe, item.receivedOnDate}
+                IconCell.Tag = New Object() {item.isSentToMe, item.receivedOnDate}
             Else
                 IconCell.Value = My.Resources.mail_sent.ToBitmap()
                 Me.myActiveDates.Add(New Date(item.sentOnDate.Ticks))
-                IconCell.Tag() = New Object() {item.isSentToMe, item.sentOnDate}
+                IconCell.Tag = New Object() {item.isSentToMe, item.sentOnDate}
             End If
 
             If item.subjectStr = String.Empty Then
@@ -480,7 +478,7 @@ Partial Friend Class EmailHandle
     End Sub
 
     Private Sub Menu_ThisMonthItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Menu_ThisMonthItems.Click
-        Dim beginMonthDate As New Date(Date.Today.Year(), Date.Today().Month, 1)
+        Dim beginMonthDate As New Date(Date.Today.Year, Date.Today.Month, 1)
         Dim endMonthDate As New Date(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
 
         Me.FilterViewByDate(beginMonthDate, endMonthDate)
@@ -533,15 +531,15 @@ Partial Friend Class EmailHandle
             curEmailTag = curRow.Cells("Icon").Tag
             ' Index 0 of the Icon tag is isSentToMe, so True marks a received mail and False a
             ' sent one.
-            Dim SentOrReceived As Boolean = CBool(curEmailTag(0))
+            Dim isSentToMe As Boolean = CBool(curEmailTag(0))
 
             curRow.Visible = False
 
             If Not showReceivedEmailsOnly Then
-                curRow.Visible = Not SentOrReceived
+                curRow.Visible = Not isSentToMe
             Else
                 If showReceivedEmailsOnly Then
-                    curRow.Visible = SentOrReceived
+                    curRow.Visible = isSentToMe
                 End If
             End If
 
@@ -612,10 +610,9 @@ Partial Friend Class EmailHandle
 
     Protected Overrides Function GetQueryStr() As String
         Dim rc As String = String.Empty
-        Dim EmailType As String = MySenderInfo.EmailType
 
         ' Sender types other than SMTP and EX yield an empty query string.
-        Select Case EmailType
+        Select Case MySenderInfo.EmailType
             Case "SMTP"
                 rc = GetQueryStr4Smtp()
 
@@ -835,11 +832,11 @@ Partial Friend Class EmailHandle
 
                 ' Only mail items reach the list; the other message classes fall through without
                 ' effect.
-                Select Case CType(item, Object).MessageClass
+                Select Case item.MessageClass
                     Case OutlookCommon.GetMessageClass(Outlook.OlItemType.olMailItem)
                         ' The message open in this panel's inspector is left out so it is not listed
                         ' against itself.
-                        If CType(item, Object).EntryID <> CType(MyOutlookInspector.CurrentItem(), Object).EntryID Then
+                        If item.EntryID <> MyOutlookInspector.CurrentItem().EntryID Then
                             Dim EmailItem As New EmailMsg(item, MySenderInfo.SenderName, MySenderInfo.Address)
                             Me.SafePopulateItem(EmailItem)
                             Application.DoEvents()
