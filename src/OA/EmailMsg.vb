@@ -58,8 +58,6 @@ Public Class EmailMsg
     ''' </summary>
     Public Sub New(ByVal mail As Outlook.MailItem, ByVal senderName As String, ByVal senderEmail As String)
         On Error Resume Next
-        Dim bodyText As String = String.Empty
-        Dim temp As String = String.Empty
         Dim fromType As String = String.Empty, fromName As String = String.Empty
         fromStr = GetSmtpEmailAddress(mail, fromType, fromName)
         ' When no address was resolved, the sender's display name is used, so fromStr may hold a
@@ -79,7 +77,7 @@ Public Class EmailMsg
         Else
             bodyStr = mail.Body.Substring(0, MaxMailTextLen)
         End If
-        inFolderStr = CObj(mail).Parent.Name
+        inFolderStr = mail.Parent.Name
         entryId = mail.EntryID
         mail = Nothing
         GC.Collect()
@@ -129,9 +127,7 @@ Public Class EmailCollection
     End Sub
     Public ReadOnly Property Count() As Integer Implements System.Collections.ICollection.Count
         Get
-            Dim ret As Integer
-            ret = iArray.Count
-            Return ret
+            Return iArray.Count
         End Get
     End Property
 
@@ -162,13 +158,13 @@ Public Class EmailCollection
 
     Public Sub SaveToFile(ByVal filename As String)
         ' Creates or overwrites the file. The Finally closes it even when serialization throws.
-        Dim xs As System.Xml.Serialization.XmlSerializer
+        Dim serializer As System.Xml.Serialization.XmlSerializer
 
-        xs = New System.Xml.Serialization.XmlSerializer(GetType(EmailCollection))
+        serializer = New System.Xml.Serialization.XmlSerializer(GetType(EmailCollection))
         Dim s As StreamWriter = New StreamWriter(filename)
 
         Try
-            xs.Serialize(s, Me)
+            serializer.Serialize(s, Me)
         Catch ex As System.Runtime.Serialization.SerializationException
             Throw New System.Runtime.Serialization.SerializationException(ex.ToString())
         Finally
@@ -179,13 +175,13 @@ Public Class EmailCollection
     Public Sub LoadFromFile(ByVal filename As String)
         ' FileMode.Open throws before the Try when the file is missing, so that case reaches the
         ' caller.
-        Dim xs As System.Xml.Serialization.XmlSerializer
-        xs = New System.Xml.Serialization.XmlSerializer(GetType(EmailCollection))
+        Dim serializer As System.Xml.Serialization.XmlSerializer
+        serializer = New System.Xml.Serialization.XmlSerializer(GetType(EmailCollection))
         Dim s As FileStream = New FileStream(filename, FileMode.Open)
 
         ' A failure while reading reaches the caller, and the current list is left as it was.
         Try
-            Me.iArray = CType(xs.Deserialize(s), EmailCollection).iArray
+            Me.iArray = CType(serializer.Deserialize(s), EmailCollection).iArray
         Catch ex As Exception
             Throw New System.Runtime.Serialization.SerializationException(ex.ToString())
         Finally
@@ -322,15 +318,15 @@ Class EmailSender
     ''' </summary>
     Public Sub New(ByVal mail As Outlook.MailItem)
         On Error Resume Next
-        Dim myInbox, sender As Outlook.MAPIFolder
+        Dim sentMailFolder, parentFolder As Outlook.MAPIFolder
         Dim app As Outlook.Application
         Dim match As System.Text.RegularExpressions.Match
 
         app = mail.Application
-        sender = CType(mail.Parent, Outlook.MAPIFolder)
-        myInbox = app.Session.GetDefaultFolder _
+        parentFolder = CType(mail.Parent, Outlook.MAPIFolder)
+        sentMailFolder = app.Session.GetDefaultFolder _
             (Outlook.OlDefaultFolders.olFolderSentMail)
-        If myInbox.EntryID = sender.EntryID Then
+        If sentMailFolder.EntryID = parentFolder.EntryID Then
             emailAddress = GetReceipientSmtpEmailAddress(mail, emailAddressType, name)
         Else
             emailAddress = GetSmtpEmailAddress(mail, emailAddressType, name)
@@ -356,8 +352,8 @@ Class EmailSender
         username = match.Groups("user").Value
         domainName = match.Groups("domain").Value
         app = Nothing
-        sender = Nothing
-        myInbox = Nothing
+        parentFolder = Nothing
+        sentMailFolder = Nothing
     End Sub
 
     Public Overrides Function ToString() As String
@@ -394,7 +390,7 @@ Class EmailSender
         safeMail = ModRedemption.CreateRedemptionInst("gm.GMMailItem")
         safeMail.Item = mail
         sender = safeMail.Sender
-        Dim address As String = sender.Fields(&H39FE001E)
+        Dim address As String = sender.Fields(OutlookHandle.MapiId.MAPIProp.PR_EMAIL)
         sender = Nothing
         safeMail = Nothing
         Return address
