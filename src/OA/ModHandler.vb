@@ -430,8 +430,7 @@ Friend Class OutlookContactAccess
     Property SearchKey() As String
         Get
             ' Read through Redemption from the custom property set identified by MyProp_GUID.
-            Dim res As String = ModRedemption.GetCustomProperty(OutlookContactAccess.MyProp_GUID, contact, MyProp_SearchKey)
-            Return CType(res, String)
+            Return ModRedemption.GetCustomProperty(OutlookContactAccess.MyProp_GUID, contact, MyProp_SearchKey)
         End Get
         Set(ByVal Value As String)
             ModRedemption.SetCustomProperty(OutlookContactAccess.MyProp_GUID, contact, MyProp_SearchKey, Value)
@@ -524,7 +523,7 @@ Friend Class OutlookContactAccess
     Public Function Type(ByVal name As String) As Outlook.OlUserPropertyType
         ' 0 is returned when the property is not found or an exception occurs. In the exception
         ' case the error is also stored in LastError.
-        Dim res As Outlook.OlUserPropertyType = CType(0, Outlook.OlUserPropertyType)
+        Dim res As Outlook.OlUserPropertyType = Outlook.OlUserPropertyType.olOutlookInternal
         Dim prpItm As Outlook.ItemProperty = Nothing
         Try
             prpItm = contact.ItemProperties.Item(name)
@@ -551,9 +550,9 @@ Friend Class OutlookContactAccess
                 ' The three e-mail fields are read as SMTP addresses through Redemption. The
                 ' setter has no such case and writes them through ItemProperties.
                 If (id = "Email1Address" Or id = "Email2Address" Or id = "Email3Address") Then
-                    res = ModRedemption.GetSmtpEmailAddress(CType(contact, Outlook.ContactItem), id)
+                    res = ModRedemption.GetSmtpEmailAddress(contact, id)
                 ElseIf (id = "RTFBody") Then
-                    res = ModRedemption.GetRTFBodyProperty(CType(contact, Outlook.ContactItem))
+                    res = ModRedemption.GetRTFBodyProperty(contact)
                 Else
                     Dim prpItm As Outlook.ItemProperty = contact.ItemProperties.Item(id)
                     If Not IsNothing(prpItm) Then
@@ -597,7 +596,7 @@ Friend Class OutlookContactAccess
                     Case Outlook.OlUserPropertyType.olText
                         prpitem.Value = value
                     ' For type 0, the value is written only when IsDate accepts it.
-                    Case CType(0, Outlook.OlUserPropertyType)
+                    Case Outlook.OlUserPropertyType.olOutlookInternal
                         If (IsDate(value)) Then
                             prpitem.Value = DateTime.Parse(CStr(value))
                         End If
@@ -870,9 +869,9 @@ Friend Class OutlookContactAccess
         ' A saved item is read through Redemption to get SMTP addresses. An unsaved item is read
         ' from the Outlook properties, so edits not yet saved are checked too.
         If contact.Saved Then
-            address.Add(ModRedemption.GetSmtpEmailAddress(CType(contact, Outlook.ContactItem), "Email1Address"))
-            address.Add(ModRedemption.GetSmtpEmailAddress(CType(contact, Outlook.ContactItem), "Email2Address"))
-            address.Add(ModRedemption.GetSmtpEmailAddress(CType(contact, Outlook.ContactItem), "Email3Address"))
+            address.Add(ModRedemption.GetSmtpEmailAddress(contact, "Email1Address"))
+            address.Add(ModRedemption.GetSmtpEmailAddress(contact, "Email2Address"))
+            address.Add(ModRedemption.GetSmtpEmailAddress(contact, "Email3Address"))
         Else
             address.Add(contact.Email1Address)
             address.Add(contact.Email2Address)
