@@ -26,7 +26,7 @@ Partial Class FrmControlPanel
         Me.ContactTabPage = New System.Windows.Forms.TabPage
         Me.AutoDetectLastSeenGroupBox = New System.Windows.Forms.GroupBox
         Me.AutoDetectLastSeenPictureBox = New System.Windows.Forms.PictureBox
-        Me.AutoDeletectLastSeenCheckBox = New System.Windows.Forms.CheckBox
+        Me.AutoDetectLastSeenCheckBox = New System.Windows.Forms.CheckBox
         Me.ExcludeListGroupBox = New System.Windows.Forms.GroupBox
         Me.ExclusionListButton = New System.Windows.Forms.Button
         Me.ExclusionListPictureBox = New System.Windows.Forms.PictureBox
@@ -95,7 +95,7 @@ Partial Class FrmControlPanel
         'AutoDetectLastSeenGroupBox
         '
         Me.AutoDetectLastSeenGroupBox.Controls.Add(Me.AutoDetectLastSeenPictureBox)
-        Me.AutoDetectLastSeenGroupBox.Controls.Add(Me.AutoDeletectLastSeenCheckBox)
+        Me.AutoDetectLastSeenGroupBox.Controls.Add(Me.AutoDetectLastSeenCheckBox)
         Me.AutoDetectLastSeenGroupBox.Location = New System.Drawing.Point(10, 273)
         Me.AutoDetectLastSeenGroupBox.Name = "AutoDetectLastSeenGroupBox"
         Me.AutoDetectLastSeenGroupBox.Size = New System.Drawing.Size(405, 115)
@@ -112,18 +112,18 @@ Partial Class FrmControlPanel
         Me.AutoDetectLastSeenPictureBox.TabIndex = 1
         Me.AutoDetectLastSeenPictureBox.TabStop = False
         '
-        'AutoDeletectLastSeenCheckBox
+        'AutoDetectLastSeenCheckBox
         '
-        Me.AutoDeletectLastSeenCheckBox.AutoSize = True
-        Me.AutoDeletectLastSeenCheckBox.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.AutoDeletectLastSeenCheckBox.Location = New System.Drawing.Point(72, 50)
-        Me.AutoDeletectLastSeenCheckBox.Name = "AutoDeletectLastSeenCheckBox"
-        Me.AutoDeletectLastSeenCheckBox.Size = New System.Drawing.Size(306, 17)
-        Me.AutoDeletectLastSeenCheckBox.TabIndex = 0
-        Me.AutoDeletectLastSeenCheckBox.TabStop = False
-        Me.AutoDeletectLastSeenCheckBox.Text = "Automatically record the last correspondant date"
-        Me.ToolTip1.SetToolTip(Me.AutoDeletectLastSeenCheckBox, "Save the last time an email was received from a contact")
-        Me.AutoDeletectLastSeenCheckBox.UseVisualStyleBackColor = True
+        Me.AutoDetectLastSeenCheckBox.AutoSize = True
+        Me.AutoDetectLastSeenCheckBox.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.AutoDetectLastSeenCheckBox.Location = New System.Drawing.Point(72, 50)
+        Me.AutoDetectLastSeenCheckBox.Name = "AutoDetectLastSeenCheckBox"
+        Me.AutoDetectLastSeenCheckBox.Size = New System.Drawing.Size(306, 17)
+        Me.AutoDetectLastSeenCheckBox.TabIndex = 0
+        Me.AutoDetectLastSeenCheckBox.TabStop = False
+        Me.AutoDetectLastSeenCheckBox.Text = "Automatically record the last correspondant date"
+        Me.ToolTip1.SetToolTip(Me.AutoDetectLastSeenCheckBox, "Save the last time an email was received from a contact")
+        Me.AutoDetectLastSeenCheckBox.UseVisualStyleBackColor = True
         '
         'ExcludeListGroupBox
         '
@@ -419,7 +419,7 @@ Partial Class FrmControlPanel
     Friend WithEvents ExclusionListPictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents ExclusionListButton As System.Windows.Forms.Button
     Friend WithEvents AutoDetectLastSeenGroupBox As System.Windows.Forms.GroupBox
-    Friend WithEvents AutoDeletectLastSeenCheckBox As System.Windows.Forms.CheckBox
+    Friend WithEvents AutoDetectLastSeenCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents AdvancedTabPage As System.Windows.Forms.TabPage
     Friend WithEvents LogLevelGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents LogLevelPictureBox As System.Windows.Forms.PictureBox

@@ -30,7 +30,7 @@ Partial Friend Class FrmControlPanel
             ' Text that is not a number throws here, and the Catch below keeps the form open.
             My.Settings.SearchTimeout = CInt(SearchTimeoutTextBox.Text) * MILLI_SECOND
             My.Settings.ContactSave2Folder = SaveContactFolderButton.Text
-            My.Settings.ContactAutoDetectLastSeen = AutoDeletectLastSeenCheckBox.Checked
+            My.Settings.ContactAutoDetectLastSeen = AutoDetectLastSeenCheckBox.Checked
 
             My.Settings.Save()
 
@@ -59,7 +59,7 @@ Partial Friend Class FrmControlPanel
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Me.AutoDeletectLastSeenCheckBox.Checked = My.Settings.ContactAutoDetectLastSeen
+        Me.AutoDetectLastSeenCheckBox.Checked = My.Settings.ContactAutoDetectLastSeen
     End Sub
 
     Public Sub New(ByVal outlookApp As Interop.Outlook.Application)
@@ -70,9 +70,9 @@ Partial Friend Class FrmControlPanel
         OutlookApplication = outlookApp
         InitializeLogLevel()
         ' Reverses the conversion on save, so 30000 shows as "30".
-        SearchTimeoutTextBox.Text = CStr(My.Settings.SearchTimeout / 1000)
+        SearchTimeoutTextBox.Text = CStr(My.Settings.SearchTimeout / MILLI_SECOND)
 
-        Me.AutoDeletectLastSeenCheckBox.Checked = My.Settings.ContactAutoDetectLastSeen
+        Me.AutoDetectLastSeenCheckBox.Checked = My.Settings.ContactAutoDetectLastSeen
         Me.SaveContactFolderButton.Initialize(outlookApp)
         Me.SaveContactFolderButton.Text = My.Settings.ContactSave2Folder
         Me.SaveContactFolderButton.Title = "Pick one contact folder"

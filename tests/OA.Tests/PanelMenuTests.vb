@@ -29,7 +29,7 @@ Public Class PanelMenuTests
                                openAfterBadTimeout = f.Visible
                                f.SearchTimeoutTextBox.Text = "30"
                                f.LogLevelComboBox.Text = "Verbose"
-                               f.AutoDeletectLastSeenCheckBox.Checked = False
+                               f.AutoDetectLastSeenCheckBox.Checked = False
                                f.SaveContactFolderButton.Text = "Mailbox\Contacts"
                                f.CmdOK.PerformClick()
                            End Sub
