@@ -61,7 +61,7 @@ Friend Class PushButton
     End Property
 
 
-    Private Sub PushButtonEx_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub PushButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Click
         '
         ' Toggle the pressed state
         '

@@ -117,7 +117,6 @@ Partial Friend Class SideShowForm
         Dim CurrentPanelName As String = String.Empty 'REturn Value
         Dim ScreenHeight As Integer = Height
         Dim tempPanel As UIComponents.XPPanel = Nothing
-        Dim PanelTop As Integer = 0 'Top of the panel found
 
         'Loop Thru each Panel Control in SubPanels
         For intSubPanels As Integer = 0 To XpPanels.Controls.Count - 1
@@ -127,7 +126,6 @@ Partial Friend Class SideShowForm
                 tempPanel = DirectCast(XpPanels.Controls(intSubPanels), UIComponents.XPPanel)
 
                 If tempPanel.Top < ScreenHeight Then
-                    PanelTop = tempPanel.Top
                     CurrentPanelName = tempPanel.Name
                 End If
 
