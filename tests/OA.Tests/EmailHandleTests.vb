@@ -3,7 +3,7 @@ Imports OA
 Imports Res = OA.My.Resources.Resources
 
 ''' <summary>
-''' The associated e-mail panel (A3) as the add-in shows it: OA.AddinModule joined to the Outlook stand-in, a mail's
+''' The associated e-mail panel as the add-in shows it: OA.AddinModule joined to the Outlook stand-in, a mail's
 ''' inspector opened and the Emails section of the docked SideShowForm read once its search is done.
 ''' </summary>
 Public Class EmailHandleTests
@@ -58,7 +58,7 @@ Public Class EmailHandleTests
     End Sub
 
     <Fact>
-    Public Sub A3_ListsTheSendersOtherMailNewestFirstUpToTheChosenCount()
+    Public Sub ListsTheSendersOtherMailNewestFirstUpToTheChosenCount()
         Assert.Equal({"Today's,Sent to Ann,Last month's", "True,False,True", "In Folder: Sent Mail", "3"}, Start(AddressOf NewestFirst))
     End Sub
 
@@ -80,7 +80,7 @@ Public Class EmailHandleTests
     End Sub
 
     <Fact>
-    Public Sub A3_CompletedResultsTopUpAfterThePartialOnesWithoutRepeats()
+    Public Sub CompletedResultsTopUpAfterThePartialOnesWithoutRepeats()
         Assert.Equal({"Open one,Today's,Sent to Ann,Last month's,Project plan"}, Start(AddressOf PartThenWhole))
     End Sub
 
@@ -97,7 +97,7 @@ Public Class EmailHandleTests
     End Sub
 
     <Fact>
-    Public Sub A3_MailListSavedToAFileLoadsBack()
+    Public Sub MailListSavedToAFileLoadsBack()
         Assert.Equal({"Today's True", "Sent to Ann False"}, Start(AddressOf SavedList, Path.Combine(dir, "list.xml")))
     End Sub
 
@@ -120,7 +120,7 @@ Public Class EmailHandleTests
     End Sub
 
     <Fact>
-    Public Sub A3_FiltersByStatusAndDate()
+    Public Sub FiltersByStatusAndDate()
         Assert.Equal({"Sent to Ann", "Today's,Last month's,Project plan", "Today's", "Sent to Ann,Last month's", "Today's,Sent to Ann,Last month's,Project plan",
                       "Last month's", "", "", "True", String.Format(Res.EH_SNoEmailsOnClickedDate, Date.Today.AddDays(2).ToLongDateString)}, Start(AddressOf Filters))
     End Sub
@@ -138,7 +138,7 @@ Public Class EmailHandleTests
     End Sub
 
     <Fact>
-    Public Sub A3_ExcludedSenderGetsTheLinkToTheListAndAnInvalidSenderOnlyTheMessage()
+    Public Sub ExcludedSenderGetsTheLinkToTheListAndAnInvalidSenderOnlyTheMessage()
         Dim seen() As String = Start(AddressOf Senders)
         Assert.Contains(Res.EH_SExcludeSenderAddress, seen(0))
         Assert.Equal({"True", Res.EH_SRemoveSenderFromExclusionList, "0"}, seen.Skip(1).Take(3))
@@ -157,7 +157,7 @@ Public Class EmailHandleTests
     End Sub
 
     <Fact>
-    Public Sub A3_HoveringTheFirstRowPreviewsItsMailAboveTheList()
+    Public Sub HoveringTheFirstRowPreviewsItsMailAboveTheList()
         Assert.Equal({"True", "Today's", "True", String.Concat(Enumerable.Repeat("0123456789", 10))}, Start(AddressOf Preview))
     End Sub
 End Class

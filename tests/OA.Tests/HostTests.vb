@@ -1,7 +1,7 @@
 Imports Outlook = Interop.Outlook
 
 ''' <summary>
-''' A1, A2, A10 through the add-in as the Outlook host joins it: each start runs in a new AppDomain without
+''' The add-in as the Outlook host joins it: each start runs in a new AppDomain without
 ''' an entry assembly (AddinDomainTests), creates OA.AddinModule by its ProgId, connects it and
 ''' opens an inspector. Local data (settings, user folder, log) and the mailbox live in a temp folder.
 ''' </summary>
@@ -51,7 +51,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub A1_PanelOnlyBesideSentMailOnTheDockStyleSide()
+    Public Sub PanelOnlyBesideSentMailOnTheDockStyleSide()
         Dim seen() As String = Start(AddressOf SidesAndDraft)
         Assert.StartsWith("Left EmailHandle ContactHandle", seen(0))
         Assert.StartsWith("Right EmailHandle ContactHandle", seen(1))
@@ -75,7 +75,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub A2_FirstStartWritesTrialRecordAndExpiredOrNegativeStatusGivePlaceholders()
+    Public Sub FirstStartWritesTrialRecordAndExpiredOrNegativeStatusGivePlaceholders()
         Dim seen() As String = Start(AddressOf FirstStart)
         Assert.Equal("Right EmailHandle ContactHandle Trial expires in 14 days. Click here to buy", seen(0))
         Dim today As String = Format(Date.Now, "dd MMM yyyy zz")
@@ -91,7 +91,7 @@ Public Class HostTests
     End Sub
 
     <Fact>
-    Public Sub A10_EntriesBelowTheLevelAreNotWritten()
+    Public Sub EntriesBelowTheLevelAreNotWritten()
         Start(AddressOf StartAtLevel, CStr(TraceLevel.Warning))
         Dim log As String = File.ReadAllText(logFile)
         Assert.StartsWith("Time" & vbTab & "Module", log)

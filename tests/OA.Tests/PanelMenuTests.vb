@@ -1,7 +1,7 @@
 Imports Outlook = Interop.Outlook
 
 ''' <summary>
-''' A6 to A9: control panel, exclusion list, the panel's rotate menu and the weekly check on send. Each test runs
+''' The control panel, exclusion list, the panel's rotate menu and the weekly check on send. Each test runs
 ''' in a new AppDomain without an entry assembly (as under the Outlook host), with local data (settings, user
 ''' folder) and the mailbox in a temp folder.
 ''' </summary>
@@ -40,12 +40,12 @@ Public Class PanelMenuTests
     End Sub
 
     <Fact>
-    Public Sub A6_ControlPanelOKSavesAllFourAndAppliesTheLevel()
+    Public Sub ControlPanelOKSavesAllFourAndAppliesTheLevel()
         Assert.Equal({"True", "30000", "Verbose", "Mailbox\Contacts", "False", "Verbose"}, Start(AddressOf ControlPanelOK))
     End Sub
 
     <Fact>
-    Public Sub A6_AddonThatCannotBeWrittenThrows()
+    Public Sub AddonThatCannotBeWrittenThrows()
         Assert.ThrowsAny(Of IOException)(Sub() Call New OA.Addon With {.name = "Quick Notes", .progid = "X.Y"}.SaveAs(Path.Combine(dir, "missing", "notes.xml")))
     End Sub
 
@@ -68,7 +68,7 @@ Public Class PanelMenuTests
     End Sub
 
     <Fact>
-    Public Sub A7_ExclusionListLoadsAddsTrimmedOnceRemovesAndSaves()
+    Public Sub ExclusionListLoadsAddsTrimmedOnceRemovesAndSaves()
         Assert.Equal({"old@example.com,ann@example.com", "bob@example.org" & vbLf}, Start(AddressOf ExclusionRoundTrip))
     End Sub
 
@@ -92,7 +92,7 @@ Public Class PanelMenuTests
     End Sub
 
     <Fact>
-    Public Sub A8_RotatePutsEmailsOnTopAndTheNextPanelKeepsIt()
+    Public Sub RotatePutsEmailsOnTopAndTheNextPanelKeepsIt()
         Assert.Equal({"False", "True", "True"}, Start(AddressOf RotateRemembered))
     End Sub
 
@@ -119,7 +119,7 @@ Public Class PanelMenuTests
     End Sub
 
     <Fact>
-    Public Sub A9_FirstSendStoresTheWeekAndASecondSendStartsNoCheck()
+    Public Sub FirstSendStoresTheWeekAndASecondSendStartsNoCheck()
         Dim seen() As String = Start(AddressOf SendTwice)
         Dim week As String = If(seen(3) = "True", CStr(DatePart(DateInterval.WeekOfYear, Now, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)), "")
         ' Without a network the check stores nothing and the next send tries again.
