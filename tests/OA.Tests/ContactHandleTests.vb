@@ -3,7 +3,7 @@ Imports OA
 Imports Res = OA.My.Resources.Resources
 
 ''' <summary>
-''' The associated contact panel (A4) and the contacts merger (A5) as the add-in shows them: OA.AddinModule joined to
+''' The associated contact panel and the contacts merger as the add-in shows them: OA.AddinModule joined to
 ''' the Outlook stand-in, a mail's inspector opened and the Contacts section of the docked SideShowForm read once its
 ''' search is handled. Dan Dup has three contacts: two in Contacts, the third in Clients without a company.
 ''' </summary>
@@ -89,13 +89,13 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_OneContact_ShowsTheChosenFieldsNotesAndLastSeen()
+    Public Sub OneContact_ShowsTheChosenFieldsNotesAndLastSeen()
         Assert.Equal({Res.CH_SContactSingleFound, "E-mail,Full Name,Company,Business Phone,Mobile Phone,Home Phone", "ann.lee@example.com", "Ann Lee", "Example Ltd",
                       "Likes tea.", "6", CStr(#5/2/2024 9:14:00 AM#)}, Start(AddressOf OneContact))
     End Sub
 
     <Fact>
-    Public Sub A4_OneContact_ShowsTheBodyWhenTheStoredRtfHoldsNoText()
+    Public Sub OneContact_ShowsTheBodyWhenTheStoredRtfHoldsNoText()
         Dim file As String = Path.Combine(dir, "mailbox.xml")
         IO.File.WriteAllText(file, IO.File.ReadAllText(file).Replace("<Body>Likes tea.</Body>", "<Body>Likes tea.</Body><prop tag=""10090102""/>"))
         Assert.Equal("Likes tea.", Start(AddressOf OneContact)(5))
@@ -112,7 +112,7 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_CtrlVInTheNotes_PastesOnce()
+    Public Sub CtrlVInTheNotes_PastesOnce()
         Assert.Equal({"Call back. Likes tea.", "True"}, Start(AddressOf PasteIntoNotes))
     End Sub
 
@@ -126,7 +126,7 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_NoContactOffersOneFromTheSenderAndDuplicatesOfferTheMerge()
+    Public Sub NoContactOffersOneFromTheSenderAndDuplicatesOfferTheMerge()
         Assert.Equal({Res.CH_SContactAddNew, "nora@example.com", "Nora New", "False", String.Format(Res.CH_SContactDuplicateFound, 3), "True"}, Start(AddressOf NoneOrSeveral))
     End Sub
 
@@ -138,7 +138,7 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_NewContact_IsSavedIntoTheChosenFolder()
+    Public Sub NewContact_IsSavedIntoTheChosenFolder()
         Assert.Equal({"dan@example.com////333,nora@example.com/Nora New///", Res.CH_ContactSaved}, Start(AddressOf SaveNew))
     End Sub
 
@@ -156,7 +156,7 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_SavesThatFailReturnFalse()
+    Public Sub SavesThatFailReturnFalse()
         Assert.Equal({"False", "False"}, Start(AddressOf SaveFails))
     End Sub
 
@@ -178,7 +178,7 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_Delete_RemovesTheContactForGoodShowsTheNextAndTheMergerGetsTheRest()
+    Public Sub Delete_RemovesTheContactForGoodShowsTheNextAndTheMergerGetsTheRest()
         Assert.Equal({"Dup & Co", "ann.lee@example.com//Example Ltd//,dan@example.com//Dup & Co//", "", "2 Duplicate Contacts Found"}, Start(AddressOf DeleteThenMerge))
     End Sub
 
@@ -194,7 +194,7 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_FieldChoice_IsSavedAndRecalled()
+    Public Sub FieldChoice_IsSavedAndRecalled()
         Assert.Equal({"http://ann.example.com", "Web Page", "WebPage", "http://ann.example.com", "Web Page", "Web Page"}, Start(AddressOf FieldChoice))
     End Sub
 
@@ -212,12 +212,12 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A4_DateFieldThenPlainFieldElsewhere_ShowsBothBoxesAgain()
+    Public Sub DateFieldThenPlainFieldElsewhere_ShowsBothBoxesAgain()
         Assert.Equal({"True", "True", "True"}, Start(AddressOf DateThenPlainField))
     End Sub
 
     <Fact>
-    Public Sub A4_FieldChoiceThatCannotBeWrittenThrows()
+    Public Sub FieldChoiceThatCannotBeWrittenThrows()
         Assert.ThrowsAny(Of IOException)(Sub() Call New OutlookFields().Save(Path.Combine(dir, "missing", "ch.config")))
     End Sub
 
@@ -276,19 +276,19 @@ Public Class ContactHandleTests
     End Sub
 
     <Fact>
-    Public Sub A5_Merge_KeepsThePickedContactWithTheTickedValues()
+    Public Sub Merge_KeepsThePickedContactWithTheTickedValues()
         Assert.Equal({"Business Phone=333,=", "dan@example.com/Dup, Dan/Dup & Co/Sales/333", "ann.lee@example.com//Example Ltd//", "True", "1",
                       "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted, "True"}, Start(AddressOf Merge, "pick"))
     End Sub
 
     <Fact>
-    Public Sub A5_Merge_DefaultOptionAfterAPickKeepsTheFirstContact()
+    Public Sub Merge_DefaultOptionAfterAPickKeepsTheFirstContact()
         Assert.Equal({"Business Phone=333,=", "", "ann.lee@example.com//Example Ltd//,dan@example.com/Dup, Dan/Dup & Co/Sales/", "True", "1",
                       "Contact data has been successfully copied", Res.CH_SContactDuplicateDeleted, "True"}, Start(AddressOf Merge, "back"))
     End Sub
 
     <Fact>
-    Public Sub A5_Merge_CancelOrAFailedSaveDeletesNothingAndIsNotReportedAsDone()
+    Public Sub Merge_CancelOrAFailedSaveDeletesNothingAndIsNotReportedAsDone()
         For Each how As String In {"cancel", "fail"}
             Dim seen() As String = Start(AddressOf Merge, how)
             Assert.Equal({"ann.lee@example.com//Example Ltd//,dan@example.com/Dup, Dan/Dup Ltd/Sales/,dan@example.com//Dup & Co//",

@@ -1,4 +1,4 @@
-''' <summary>The drop-down form of the control panel's folder chooser (A6): its gradient background.</summary>
+''' <summary>The drop-down form of the control panel's folder chooser: its gradient background.</summary>
 Public Class Frm3StateButtonTests
     <Fact>
     Public Sub GradientStartsAtTheClientEdgeWhereverTheFormIs()

@@ -27,7 +27,7 @@ Public Class ListViewExTests
     End Sub
 
     <Fact>
-    Public Sub A5_EditingADateCellKeepsItsTimeUntilADateIsPicked()
+    Public Sub EditingADateCellKeepsItsTimeUntilADateIsPicked()
         Assert.Equal({Edited.ToString, Edited.AddDays(1).ToLongDateString}, Start(AddressOf EditDate))
     End Sub
 End Class
