@@ -76,21 +76,21 @@ Partial Class ContactHandle
     ' Initialize the MRU list
     Private Sub LoadMostRecentlyUsedList()
         Dim MRUList As Queue = My.Settings.ContactMostRecentlyUsedList
-        Dim foldername As ToolStripItem = Nothing
+        Dim mruItem As ToolStripItem = Nothing
         Dim bodyFont As Font = New Font("Verdana", 8, FontStyle.Bold)
         Dim tmpOutlookField As OutlookField
         ' When the settings hold no list, it is only seeded from the file here and no menu items
         ' are added; items appear only when the settings already hold a list.
         If IsNothing(MRUList) Then
             Dim myFields As OutlookFields = OutlookFields.Load(MRUSettingsFile)
-            Dim myItems As Integer
+            Dim index As Integer
             If Not IsNothing(myFields) Then
                 ' An empty file leaves the setting Nothing, so the file is read again on the next
                 ' call.
                 If (myFields.Count = 0) Then Exit Sub
                 MRUList = New Queue
-                For myItems = 0 To myFields.Count - 1
-                    MRUList.Enqueue(myFields.Item(myItems))
+                For index = 0 To myFields.Count - 1
+                    MRUList.Enqueue(myFields.Item(index))
                 Next
                 My.Settings.ContactMostRecentlyUsedList = MRUList
             End If
@@ -98,11 +98,11 @@ Partial Class ContactHandle
             If (MRUList.Count > 0) Then
                 For Each tmpOutlookField In MRUList
                     If Not IsNothing(tmpOutlookField) Then
-                        foldername = RightClickMenu.Items.Add(tmpOutlookField.FriendlyName)
-                        foldername.Tag = tmpOutlookField.MapiId
-                        foldername.Image = Pics.Images.Item("star")
-                        foldername.Font = bodyFont
-                        AddHandler foldername.Click, AddressOf OnChangedContactField
+                        mruItem = RightClickMenu.Items.Add(tmpOutlookField.FriendlyName)
+                        mruItem.Tag = tmpOutlookField.MapiId
+                        mruItem.Image = Pics.Images.Item("star")
+                        mruItem.Font = bodyFont
+                        AddHandler mruItem.Click, AddressOf OnChangedContactField
                     End If
                 Next
                 ' The separator is added only when the menu already has items.
@@ -113,7 +113,7 @@ Partial Class ContactHandle
 
     Private Sub LoadButtonNames()
         Dim myFields As OutlookFields = OutlookFields.Load(MenuSettingsFile)
-        Dim buttonCount As Integer
+        Dim buttonIndex As Integer
         Dim tmpOutlookField As OutlookField
         ' A missing or empty settings file falls back to the field defaults built into the
         ' resources.
@@ -135,11 +135,11 @@ Partial Class ContactHandle
 
         ' Field i labels button i, so the list must hold no more fields than there are buttons;
         ' the MapiId in Tag names the field shown in the matching text box.
-        For buttonCount = 0 To myFields.Count - 1
-            tmpOutlookField = myFields(buttonCount)
+        For buttonIndex = 0 To myFields.Count - 1
+            tmpOutlookField = myFields(buttonIndex)
             If Not IsNothing(tmpOutlookField) Then
-                buttons.Item(buttonCount).Text = tmpOutlookField.FriendlyName
-                buttons.Item(buttonCount).Tag = tmpOutlookField.MapiId
+                buttons.Item(buttonIndex).Text = tmpOutlookField.FriendlyName
+                buttons.Item(buttonIndex).Tag = tmpOutlookField.MapiId
             End If
         Next
         ' The defaults are written only when no file exists, so an existing user file is never
@@ -267,11 +267,11 @@ Partial Class ContactHandle
             Exit Sub
         End If
         myContact.OutlookContact = c
-        Dim AddressCounter As Integer
-        For AddressCounter = 0 To buttons.Count - 1
+        Dim buttonIndex As Integer
+        For buttonIndex = 0 To buttons.Count - 1
             ' textBoxes and buttons are parallel lists: box i shows the field named by button i's
             ' Tag.
-            textBoxes.Item(AddressCounter).Text = myContact(buttons.Item(AddressCounter).Tag)
+            textBoxes.Item(buttonIndex).Text = myContact(buttons.Item(buttonIndex).Tag)
         Next
         RichTextBoxNotes.Rtf = CStr(myContact("RTFBody"))
         ' RTF notes are preferred; plain Body is the fallback when the RTF holds no text (Rtf
@@ -331,7 +331,7 @@ Partial Class ContactHandle
     Protected Overrides Sub Cleanup()
         On Error Resume Next
         MyBase.Cleanup()
-        myResult = Nothing
+        mySearch = Nothing
         myContact = Nothing
         SafeLog("Signed off", TraceLevel.Info, 0)
     End Sub
@@ -347,13 +347,12 @@ Partial Class ContactHandle
     End Sub
 
     Private Sub MergeContact()
-        ' This local shadows the myContact field, which is left unchanged here.
-        Dim myContact As New FrmContactsMerger(myResult.Results)
-        myContact.ShowDialog()
-        If Not myContact.UserCanceled Then
+        Dim merger As New FrmContactsMerger(mySearch.Results)
+        merger.ShowDialog()
+        If Not merger.UserCanceled Then
             ' A completed merge leaves exactly one contact.
             myResultCount = 1
-            PopulateContactView(myContact.GetMergedContact)
+            PopulateContactView(merger.GetMergedContact)
             SafeSetStatus(My.Resources.CH_SContactDuplicateDeleted, ContactHandle.LinkActions.None)
         End If
     End Sub
@@ -482,7 +481,7 @@ Partial Class ContactHandle
         ' Results drops a deleted item, so the next result moves up to this position.
         Static Position As Integer = 1
         Dim vRes As DialogResult = MessageBox.Show("Are you sure you want to delete this contact?", My.Application.Info.ProductName, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        Dim AddressCounter As Integer
+        Dim buttonIndex As Integer
         If vRes = DialogResult.Yes Then
             myContact.Delete()
             myResultCount -= 1
@@ -490,7 +489,7 @@ Partial Class ContactHandle
             ' While duplicates remain, the next search result is shown in place of the deleted
             ' one.
             If myResultCount > 0 Then
-                PopulateContactView(TryCast(myResult.Results.Item(Position), Outlook.ContactItem))
+                PopulateContactView(TryCast(mySearch.Results.Item(Position), Outlook.ContactItem))
             Else
                 SaveButton.Enabled = True
                 MergeButton.Enabled = False
@@ -498,8 +497,8 @@ Partial Class ContactHandle
                 SafeSetStatus(My.Resources.CH_SContactDeleted, ContactHandle.LinkActions.AddContact)
                 ' A fresh unsaved item makes the next save create a new contact.
                 myContact.OutlookContact = CType(MyOutlookInst.CreateItem(Outlook.OlItemType.olContactItem), Outlook.ContactItem)
-                For AddressCounter = 0 To buttons.Count - 1
-                    textBoxes.Item(AddressCounter).Text = String.Empty
+                For buttonIndex = 0 To buttons.Count - 1
+                    textBoxes.Item(buttonIndex).Text = String.Empty
                     Application.DoEvents()
                 Next
                 PopulateAddress(0)

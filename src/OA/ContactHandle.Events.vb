@@ -226,7 +226,7 @@ Partial Friend Class ContactHandle
             MailingAddressCheckBox.Checked = False
         End If
         'This should preserve the current selection!!!
-        Dim o As Outlook.OlMailingAddress = CType(myContact.Item("SelectedMailingAddress"), Outlook.OlMailingAddress)
+        Dim selection As Outlook.OlMailingAddress = CType(myContact.Item("SelectedMailingAddress"), Outlook.OlMailingAddress)
 
         ' Each Tag is assigned before its Text. A TextChanged handler that reads Tag, such as
         ' AddressDetails_TextChanged, then writes to the property of the new address type, not the
@@ -302,7 +302,7 @@ Partial Friend Class ContactHandle
         End Select
         ' Writes back the selection read before the fields were filled, so filling the boxes
         ' cannot leave a different mailing address selected.
-        myContact.Item("SelectedMailingAddress") = o
+        myContact.Item("SelectedMailingAddress") = selection
     End Sub
 
     ''' <summary>

@@ -131,7 +131,7 @@ Partial Friend Class ContactHandle
             WaitState = True
             ' The query runs while the wait panel is shown. SearchTimer stops it after
             ' SearchTimeout milliseconds if it has not finished.
-            myResult = RunQuery(GetQueryStr())
+            mySearch = RunQuery(GetQueryStr())
             SearchTimer.Interval = My.Settings.SearchTimeout
             SearchTimer.Start()
         Else
@@ -147,7 +147,7 @@ Partial Friend Class ContactHandle
         SearchTimer.Stop()
         ' Interval is in milliseconds, so 30000 is logged as 30 seconds.
         SafeLog(String.Format("Search timed-out after {0} seconds", SearchTimer.Interval / 1000), TraceLevel.Info, 0)
-        myResult.Stop()
+        mySearch.Stop()
     End Sub
 
     Private Sub LoadCountries()
@@ -448,28 +448,28 @@ Partial Friend Class ContactHandle
             If Not IsNothing(objSender) Then
                 ' The menu's tag holds the slot index stored by OnShowContactFields. The chosen
                 ' menu item's tag holds the field's MAPI id.
-                Dim ButtonCount As Integer = DirectCast(RightClickMenu.Tag, Integer)
+                Dim buttonIndex As Integer = DirectCast(RightClickMenu.Tag, Integer)
                 Dim MAPIInfo As String = TryCast(objSender.Tag, String)
 
                 If Not IsNothing(MAPIInfo) Then
-                    If (ButtonCount < buttons.Count) Then
-                        buttons(ButtonCount).Text = String.Format("{0} ...", objSender.Text)
-                        buttons(ButtonCount).Tag = MAPIInfo
+                    If (buttonIndex < buttons.Count) Then
+                        buttons(buttonIndex).Text = String.Format("{0} ...", objSender.Text)
+                        buttons(buttonIndex).Tag = MAPIInfo
 
                         ' With no matching contact the slot is cleared rather than filled from
                         ' myContact.
                         If myResultCount > 0 Then
-                            textBoxes(ButtonCount).Text = myContact(MAPIInfo)
+                            textBoxes(buttonIndex).Text = myContact(MAPIInfo)
 
                             If myContact.IsUrl(MAPIInfo) Then
-                                GoToURLToolStripMenuItem.Tag = textBoxes(ButtonCount).Text
+                                GoToURLToolStripMenuItem.Tag = textBoxes(buttonIndex).Text
                                 GoToURLToolStripMenuItem.Enabled = True
                             Else
                                 GoToURLToolStripMenuItem.Enabled = False
                             End If
 
                         Else
-                            textBoxes(ButtonCount).text = String.Empty
+                            textBoxes(buttonIndex).text = String.Empty
                         End If
 
                         Application.DoEvents()
@@ -477,11 +477,11 @@ Partial Friend Class ContactHandle
                         ' The choice is saved at the same index in the menu settings file, then
                         ' recorded as recently used.
                         Dim items As OutlookFields = OutlookFields.Load(MenuSettingsFile)
-                        items(ButtonCount).FriendlyName = objSender.Text
-                        items(ButtonCount).MapiId = MAPIInfo
+                        items(buttonIndex).FriendlyName = objSender.Text
+                        items(buttonIndex).MapiId = MAPIInfo
                         items.Save(MenuSettingsFile)
 
-                        Add2MostRecentlyUsedList(items(ButtonCount))
+                        Add2MostRecentlyUsedList(items(buttonIndex))
 
                         Application.DoEvents()
 
@@ -490,11 +490,11 @@ Partial Friend Class ContactHandle
 
                             ' If the value does not parse as a date, the text is left as it was
                             ' before the picker is shown.
-                            If DateTime.TryParse(CStr(textBoxes(ButtonCount).Text), mydate) Then
-                                textBoxes(ButtonCount).Text = Format(mydate, My.Settings.ContactPropertyDateFormat)
+                            If DateTime.TryParse(CStr(textBoxes(buttonIndex).Text), mydate) Then
+                                textBoxes(buttonIndex).Text = Format(mydate, My.Settings.ContactPropertyDateFormat)
                             End If
 
-                            ShowDateTimeControlAtButton(ButtonCount)
+                            ShowDateTimeControlAtButton(buttonIndex)
                         Else
                             ' A Tag of -1 means the picker is not attached to any slot, so it is
                             ' only hidden when it is visible and sits over a valid slot index.

@@ -22,7 +22,7 @@ Partial Friend Class ContactHandle
     Friend fatalErr As New FatalError
 
     Private myResultCount As Integer
-    Private myResult As Interop.Outlook.Search
+    Private mySearch As Interop.Outlook.Search
     Private mySearchCompleteResults As Interop.Outlook.Results
     Private myContact As New OutlookContactAccess
 
