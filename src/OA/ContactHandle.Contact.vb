@@ -501,7 +501,7 @@ Partial Class ContactHandle
                     textBoxes.Item(buttonIndex).Text = String.Empty
                     Application.DoEvents()
                 Next
-                PopulateAddress(0)
+                PopulateAddress(Outlook.OlMailingAddress.olNone)
                 RichTextBoxNotes.Text = String.Empty
                 RichTextBoxNotes.Rtf = String.Empty
             End If

@@ -338,12 +338,12 @@ Partial Friend Class ContactHandle
         Dim count As Integer
 
         If MySenderInfo.HasSmtpAddress Then 'e-mail1 address
-            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8083"))
-            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8093"))
-            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "80A3"))
-            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8084"))
-            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8094"))
-            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "80A4"))
+            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail1Address))
+            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail2Address))
+            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail3Address))
+            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail1DisplayName))
+            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail2DisplayName))
+            mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail3DisplayName))
 
             For count = 0 To mailProps.Count - 1
                 If queryStr = String.Empty Then
@@ -367,7 +367,7 @@ Partial Friend Class ContactHandle
         If MySenderInfo.HasName Then
             If queryStr <> String.Empty Then queryStr &= " OR "
             queryStr &= String.Format("""{0}"" like '%{1}%'", _
-                                        OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8005"), Replace(MySenderInfo.SenderName, "'", "''"))
+                                        OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.FileAs), Replace(MySenderInfo.SenderName, "'", "''"))
         End If
 
         queryStr = "(" & queryStr & ") AND " & String.Format("""{0}"" ='{1}'", OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.MAPIProp.PR_MESSAGE_CLASS), OutlookHandle.OutlookCommon.GetMessageClass(Outlook.OlItemType.olContactItem))
@@ -380,12 +380,12 @@ Partial Friend Class ContactHandle
         Dim queryStr As String = String.Empty
         Dim count As Integer
 
-        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8083"))
-        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8093"))
-        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "80A3"))
-        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8084"))
-        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "8094"))
-        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, "80A4"))
+        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail1Address))
+        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail2Address))
+        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail3Address))
+        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail1DisplayName))
+        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail2DisplayName))
+        mailProps.Add(OutlookHandle.MapiId.E2K(OutlookHandle.MapiId.IPM_CONTACT_GUID, OutlookHandle.MapiId.EMail3DisplayName))
 
         For count = 0 To mailProps.Count - 1
             If queryStr = String.Empty Then
