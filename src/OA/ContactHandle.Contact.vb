@@ -69,7 +69,6 @@ Partial Class ContactHandle
     End Sub
 
     Private Sub FatalErrorLink_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim loadChecker As String = fatalErr.InfoLinkLabel.Text
     End Sub
 
 
@@ -511,7 +510,6 @@ Partial Class ContactHandle
     End Sub
 
     Private Sub AddNewContact()
-        Dim tempFolder As Outlook.MAPIFolder = Nothing
         Dim defaultContact As Outlook.MAPIFolder = MyOutlookInst.Session.GetDefaultFolder(Outlook.OlDefaultFolders.olFolderContacts)
         Dim folderPath As String = OutlookHandle.OutlookCommon.GetFullPath(defaultContact)
         Dim oResult As DialogResult
@@ -557,7 +555,6 @@ Partial Class ContactHandle
             SafeLog(myContact.LastError, TraceLevel.Error, 0)
             SafeLog(ex.ToString(), TraceLevel.Error, 0)
         Finally
-            If Not IsNothing(tempFolder) Then tempFolder = Nothing
             If Not IsNothing(defaultContact) Then defaultContact = Nothing
         End Try
     End Sub
