@@ -366,13 +366,13 @@ Friend Class FrmContactsMerger
     End Sub
 
     Private Sub Save2Contact(ByVal contactIndex As Integer, Optional ByVal deleteDuplicates As Boolean = True)
-        Dim ctcItemPxy As OutlookContactAccess
+        Dim contactAccess As OutlookContactAccess
         Dim i, progBase As Integer
         Dim Name As String = String.Empty
         Dim value As String = String.Empty
         Dim item As ListViewItem = Nothing
 
-        ctcItemPxy = Nothing
+        contactAccess = Nothing
         Try
             MergeWorker.ReportProgress(5)
 
@@ -381,7 +381,7 @@ Friend Class FrmContactsMerger
                 Exit Sub
             End If
 
-            ctcItemPxy = New OutlookContactAccess(contacts(contactIndex))
+            contactAccess = New OutlookContactAccess(contacts(contactIndex))
 
             ' Notes from the other contacts are appended to the target's Body before the fields
             ' are written and saved.
@@ -396,7 +396,7 @@ Friend Class FrmContactsMerger
                 Name = item.Text
                 value = item.SubItems.Item(1).Text
                 If Not IsNothing(Name) AndAlso Not IsNothing(value) Then
-                    ctcItemPxy.Convert2SupportedValue(Name, value)
+                    contactAccess.Convert2SupportedValue(Name, value)
                 End If
                 MergeWorker.ReportProgress(15 + (progBase * (i + 1)))
                 Application.DoEvents()
@@ -405,8 +405,8 @@ Friend Class FrmContactsMerger
             MergeWorker.ReportProgress(50)
             ' A cancel stops the merge before anything is saved or deleted.
             If MergeWorker.CancellationPending Then Exit Sub
-            If Not ctcItemPxy.Save() Then
-                Log("Saving Contact => " & ctcItemPxy.LastError, TraceLevel.Error)
+            If Not contactAccess.Save() Then
+                Log("Saving Contact => " & contactAccess.LastError, TraceLevel.Error)
                 Exit Sub
             End If
             MergeWorker.ReportProgress(55)
@@ -416,10 +416,10 @@ Friend Class FrmContactsMerger
             ' Attachments are copied before the duplicates are deleted below, because the
             ' duplicates are the copy source.
             If CopyFileAttach2ContactRadioButton.Checked Then
-                ctcItemPxy.CopyAttachments(contacts)
+                contactAccess.CopyAttachments(contacts)
                 ' The copied attachments are kept only once the contact is saved again.
-                If Not ctcItemPxy.Save() Then
-                    Log("Saving Contact => " & ctcItemPxy.LastError, TraceLevel.Error)
+                If Not contactAccess.Save() Then
+                    Log("Saving Contact => " & contactAccess.LastError, TraceLevel.Error)
                     Exit Sub
                 End If
             End If
@@ -442,8 +442,8 @@ Friend Class FrmContactsMerger
             If Not IsNothing(value) Then Log("item value = " & value, TraceLevel.Error)
             Log(ex.ToString, TraceLevel.Error)
         Finally
-            If Not IsNothing(ctcItemPxy) Then
-                ctcItemPxy = Nothing
+            If Not IsNothing(contactAccess) Then
+                contactAccess = Nothing
             End If
         End Try
 
@@ -496,16 +496,16 @@ Friend Class FrmContactsMerger
 
     Private Sub DeleteDuplicateContacts()
         If contacts.Length <= 0 Then Return
-        Dim ctcItemPxy As OutlookContactAccess
+        Dim contactAccess As OutlookContactAccess
         Dim i, progBase As Integer
 
         progBase = (100 - 80) \ contacts.Length
         For i = 0 To contacts.Length - 1
             ' Every contact except the one at selectedContactIndex is deleted.
             If i <> selectedContactIndex Then
-                ctcItemPxy = New OutlookContactAccess(contacts(i))
-                ctcItemPxy.Delete()
-                ctcItemPxy = Nothing
+                contactAccess = New OutlookContactAccess(contacts(i))
+                contactAccess.Delete()
+                contactAccess = Nothing
                 MergeWorker.ReportProgress((progBase * (i + 1)) + 80)
             End If
             Application.DoEvents()
@@ -547,25 +547,25 @@ Friend Class FrmContactsMerger
 
     Private Sub Add2ResultList(ByVal item As ListViewItem)
         'not thread safe
-        Dim txtBoxPxy As ListViewEx
-        Dim itemPxy As ListViewItem
+        Dim resultList As ListViewEx
+        Dim resultRow As ListViewItem
 
         Try
             SuspendLayout()
 
-            txtBoxPxy = ListViewContactResult
+            resultList = ListViewContactResult
             ' Result rows are keyed by property name, so there is one row per property. Ticking
             ' the same field on another contact overwrites the value already in the result list
             ' rather than adding a second row.
-            itemPxy = txtBoxPxy.Items.Item(item.Name)
-            If Not IsNothing(itemPxy) Then
-                itemPxy.SubItems.Item(1).Text = item.SubItems.Item(1).Text
+            resultRow = resultList.Items.Item(item.Name)
+            If Not IsNothing(resultRow) Then
+                resultRow.SubItems.Item(1).Text = item.SubItems.Item(1).Text
             Else
-                itemPxy = txtBoxPxy.Items.Add(item.Name, item.Name, 0)
-                itemPxy.SubItems.Add(item.SubItems.Item(1).Text)
+                resultRow = resultList.Items.Add(item.Name, item.Name, 0)
+                resultRow.SubItems.Add(item.SubItems.Item(1).Text)
             End If
 
-            txtBoxPxy = Nothing
+            resultList = Nothing
 
         Catch ex As Exception
         Finally
@@ -575,18 +575,18 @@ Friend Class FrmContactsMerger
 
     Private Sub RemoveFromResultList(ByVal item As ListViewItem)
         'not thread safe
-        Dim txtBoxPxy As ListViewEx
-        Dim itemPxy As ListViewItem
+        Dim resultList As ListViewEx
+        Dim resultRow As ListViewItem
         ' It may be produce overhead here but it guarantees that data is consistent
 
-        txtBoxPxy = ListViewContactResult
+        resultList = ListViewContactResult
 
-        itemPxy = txtBoxPxy.Items.Item(item.Name)
-        If Not IsNothing(itemPxy) Then
-            itemPxy.Remove()
+        resultRow = resultList.Items.Item(item.Name)
+        If Not IsNothing(resultRow) Then
+            resultRow.Remove()
         End If
 
-        txtBoxPxy = Nothing
+        resultList = Nothing
     End Sub
 
     Private Sub ListViewContact_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles ListViewContact.ItemCheck
