@@ -452,17 +452,14 @@ Friend Class FrmContactsMerger
     Private Sub AppendNotes()
         Dim i As Integer
         Dim notes As String = String.Empty
-        Dim tmp As String
         Dim targetContact As Outlook.ContactItem
 
-        tmp = vbNullString
         If selectedContactIndex >= 0 And selectedContactIndex < contacts.Length Then
             targetContact = contacts(selectedContactIndex)
             For i = 0 To contacts.Length - 1
                 ' Only the target itself is skipped, compared by reference. Empty bodies add
                 ' nothing. Non-empty bodies are joined with no separator between them.
                 If Not IsNothing(contacts(i)) AndAlso contacts(i) IsNot targetContact Then
-                    tmp = Trim(contacts(i).Body)
                     If contacts(i).Body <> String.Empty Then
                         notes &= contacts(i).Body
                     End If
