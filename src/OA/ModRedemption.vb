@@ -70,7 +70,7 @@ Module ModRedemption
         Dim utils As Redemption.MAPIUtils = CreateRedemptionInst("gm.GMMAPIUtils")
         Dim tag As Integer = utils.GetIDsFromNames(item.MAPIOBJECT, appGuid, name, True)
         ' This uses the same string type as GetCustomProperty so both refer to one property.
-        tag = tag + &H1E
+        tag = tag + PropType.PT_STRING8
 
         utils.HrSetOneProp(item.MAPIOBJECT, tag, value, True)
         utils.Cleanup()
@@ -84,7 +84,7 @@ Module ModRedemption
 
         Dim utils As Redemption.MAPIUtils = CreateRedemptionInst("gm.GMMAPIUtils")
         Dim tag As Integer = utils.GetIDsFromNames(item.MAPIOBJECT, appGuid, name, True)
-        tag = tag + &H1E
+        tag = tag + PropType.PT_STRING8
 
         value = utils.HrGetOneProp(item.MAPIOBJECT, tag)
         utils.Cleanup()
@@ -183,10 +183,10 @@ Module ModRedemption
             type = rec.AddressEntry.Type
             senderName = rec.AddressEntry.Name
             ' For "EX" entries, Address is not a plain internet address, so the string property
-            ' &H39FE001E is read instead.
+            ' PR_EMAIL (&H39FE001E) is read instead.
             If type = "EX" Then 'exchange bug workaround
                 Dim utils As Redemption.MAPIUtils = CreateObject("gm.GMMAPIUtils")
-                emailAddress = utils.HrGetOneProp(rec.AddressEntry.MAPIOBJECT, &H39FE001E)
+                emailAddress = utils.HrGetOneProp(rec.AddressEntry.MAPIOBJECT, OutlookHandle.MapiId.MAPIProp.PR_EMAIL)
                 utils.Cleanup()
                 utils = Nothing
             Else
@@ -206,7 +206,7 @@ Module ModRedemption
         Dim emailAddress As String = String.Empty
         Dim mailItem As Redemption.SafeMailItem = CreateRedemptionInst("gm.GMMailItem")
         mailItem.Item = mail
-        type = mailItem.Fields(&HC1E001E)
+        type = mailItem.Fields(OutlookHandle.MapiId.MAPIProp.PR_SENDER_ADDRTYPE)
         senderName = mailItem.SenderName
         ' Address types other than "SMTP" and "EX" give an empty string.
         Select Case type
@@ -214,7 +214,7 @@ Module ModRedemption
                 emailAddress = mailItem.SenderEmailAddress
             Case "EX"
                 sender = mailItem.Sender
-                emailAddress = sender.Fields(&H39FE001E)
+                emailAddress = sender.Fields(OutlookHandle.MapiId.MAPIProp.PR_EMAIL)
         End Select
 
         sender = Nothing
