@@ -178,7 +178,7 @@ Module ModRedemption
         Dim mailItem As Redemption.SafeMailItem = CreateRedemptionInst("gm.GMMailItem")
         Dim rec As Redemption.SafeRecipient
         mailItem.Item = mail
-        If mailItem.Recipients.Count > 0 = True Then
+        If mailItem.Recipients.Count > 0 Then
             rec = mailItem.Recipients(1)
             type = rec.AddressEntry.Type
             senderName = rec.AddressEntry.Name
