@@ -370,7 +370,7 @@ Partial Class ContactHandle
         Dim IndexKey As Integer = 0
         Dim MapiMatch As Match = Match.Empty
         Dim myKey As String
-        Dim sKey As New Collections.Specialized.NameValueCollection
+        Dim displayNames As New Collections.Specialized.NameValueCollection
         For Each btn In buttons
             If Not IsNothing(btn) Then
                 ' Matches any button whose Tag contains one of the three display name fields, in
@@ -380,7 +380,7 @@ Partial Class ContactHandle
                     For lKey = 0 To textBoxes.Count - 1
                         ' A text box's Tag holds the index of the button it belongs to.
                         IndexKey = textBoxes(lKey).Tag
-                        If buttons.Item(IndexKey) Is btn Then sKey.Add(btn.Tag.ToString(), textBoxes.Item(lKey).Text)
+                        If buttons.Item(IndexKey) Is btn Then displayNames.Add(btn.Tag.ToString(), textBoxes.Item(lKey).Text)
                         Application.DoEvents()
                     Next
                 End If
@@ -388,10 +388,10 @@ Partial Class ContactHandle
             Application.DoEvents()
         Next
         SaveMyContact()
-        If sKey.Count > 0 Then
-            For lKey = 0 To sKey.Count - 1
-                myKey = sKey.GetKey(lKey)
-                If Not IsNothing(myKey) Then myContact.Item(myKey) = sKey.Item(myKey)
+        If displayNames.Count > 0 Then
+            For lKey = 0 To displayNames.Count - 1
+                myKey = displayNames.GetKey(lKey)
+                If Not IsNothing(myKey) Then myContact.Item(myKey) = displayNames.Item(myKey)
                 Application.DoEvents()
             Next
             SaveMyContact()
