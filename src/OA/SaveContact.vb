@@ -36,17 +36,17 @@ Friend Class SaveContact
     ''' folder lookup needs.
     ''' </summary>
     Private Sub New()
-        ' This call is required by the Windows Form Designer.
-        InitializeComponent()
-        ' Add any initialization after the InitializeComponent() call.
+            ' This call is required by the Windows Form Designer.
+            InitializeComponent()
+            ' Add any initialization after the InitializeComponent() call.
     End Sub
     Public Sub New(ByVal outlookApp As Interop.Outlook.Application)
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         myOutlookApp = outlookApp
-        ' The designer turns multiple selection on. It is turned off here so that SelectedNode
-        ' is the one folder being checked.
-        OutlookTree.MultipleSelectFolder = False
+            ' The designer turns multiple selection on. It is turned off here so that SelectedNode
+            ' is the one folder being checked.
+            OutlookTree.MultipleSelectFolder = False
         OutlookTree.PopulateDefaultTree(outlookApp)
         OutlookTree.OutlookTreeView.Width = OutlookTree.Width - 21
     End Sub
@@ -85,9 +85,9 @@ Friend Class SaveContact
                 Return isValid
             End If
             selectedFolder = selectedNode.FullPath
-            ' The setting is saved right away, so the choice is kept even if the dialog is not
-            ' closed with OK.
-            My.Settings.ContactSave2Folder = selectedNode.FullPath
+                ' The setting is saved right away, so the choice is kept even if the dialog is not
+                ' closed with OK.
+                My.Settings.ContactSave2Folder = selectedNode.FullPath
             My.Settings.Save()
             newFolder = Nothing
         End If
