@@ -58,6 +58,13 @@ Partial Class Frm3StateButton
     End Sub
 
 
+    ' Draws the close button straight to the window, outside a paint.
+    Private Sub RedrawCloseButton()
+        Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
+            Me.DrawCloseButton(g)
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Draws straight to the window instead of invalidating, so the pressed frame shows at once.
     ''' </summary>
@@ -65,9 +72,7 @@ Partial Class Frm3StateButton
         MyBase.OnMouseDown(e)
         If Me.closeButtonRect.Contains(e.X, e.Y) Then
             Me.closeButtonMouseClick = True
-            Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
-                Me.DrawCloseButton(g)
-            End Using
+            Me.RedrawCloseButton()
         Else
             Me.closeButtonMouseClick = False
         End If
@@ -82,16 +87,12 @@ Partial Class Frm3StateButton
         MyBase.OnMouseMove(e)
         If Me.closeButtonRect.Contains(e.X, e.Y) Then
             Me.closeButtonMouseOver = True
-            Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
-                Me.DrawCloseButton(g)
-            End Using
+            Me.RedrawCloseButton()
         Else
             Dim oldMouseOver As Boolean = Me.closeButtonMouseOver
             Me.closeButtonMouseOver = False
             If oldMouseOver Then
-                Using g As Graphics = System.Drawing.Graphics.FromHwnd(Me.Handle)
-                    Me.DrawCloseButton(g)
-                End Using
+                Me.RedrawCloseButton()
             End If
         End If
 

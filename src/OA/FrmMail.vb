@@ -63,9 +63,7 @@ Friend Class FrmMail
             ' All three date setters write the same label, so the last one called sets both text
             ' and icon.
             FooterStatus.Text = " " & dateSent.ToString
-            Dim oldImage As Image = FooterStatus.Image
-            FooterStatus.Image = My.Resources.mail_sent.ToBitmap()
-            If Not IsNothing(oldImage) Then oldImage.Dispose()
+            SetFooterImage(My.Resources.mail_sent.ToBitmap())
         End Set
     End Property
 
@@ -73,9 +71,7 @@ Friend Class FrmMail
     Public WriteOnly Property SetReceiveOn() As Date
         Set(ByVal dateRec As Date)
             FooterStatus.Text = " " & dateRec.ToString
-            Dim oldImage As Image = FooterStatus.Image
-            FooterStatus.Image = My.Resources.mail_received.ToBitmap()
-            If Not IsNothing(oldImage) Then oldImage.Dispose()
+            SetFooterImage(My.Resources.mail_received.ToBitmap())
         End Set
     End Property
 
@@ -83,11 +79,16 @@ Friend Class FrmMail
     Public WriteOnly Property SetDate() As Date
         Set(ByVal val As Date)
             FooterStatus.Text = " " & val.ToString
-            Dim oldImage As Image = FooterStatus.Image
-            FooterStatus.Image = My.Resources.mail_unread.ToBitmap()
-            If Not IsNothing(oldImage) Then oldImage.Dispose()
+            SetFooterImage(My.Resources.mail_unread.ToBitmap())
         End Set
     End Property
+
+    ' The footer's icon is replaced, and the one it held before is freed.
+    Private Sub SetFooterImage(ByVal image As Image)
+        Dim oldImage As Image = FooterStatus.Image
+        FooterStatus.Image = image
+        If Not IsNothing(oldImage) Then oldImage.Dispose()
+    End Sub
 
 #End Region
 
