@@ -531,8 +531,9 @@ Partial Friend Class SideShowForm
             Dim ErrMsg As String = My.Resources.E_AlreadyActivated.Replace("\n", Environment.NewLine)
             MessageBox.Show(ErrMsg, "Information", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            Dim RegForm As New FrmReg()
-            RegForm.ShowDialog()
+            Using RegForm As New FrmReg()
+                RegForm.ShowDialog()
+            End Using
         End If
 
         
